@@ -1,0 +1,35 @@
+Public Class Line3D
+    Private _Color1 As Color = Color.Gray
+    Private _Color2 As Color = Color.White
+
+    Public Sub New()
+        'Dieser Aufruf ist für den Windows Form-Designer erforderlich.
+        InitializeComponent()
+    End Sub
+
+    Public Property Color1() As Color
+        Get
+            Return _Color1
+        End Get
+        Set(ByVal value As Color)
+            _Color1 = value
+        End Set
+    End Property
+    Public Property Color2() As Color
+        Get
+            Return _Color2
+        End Get
+        Set(ByVal value As Color)
+            _Color2 = value
+        End Set
+    End Property
+    Private Sub Line3D_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        e.Graphics.DrawLine(New Pen(Color1, 1), 1, 1, Me.Size.Width, 1)
+        e.Graphics.DrawLine(New Pen(Color2, 1), 1, 2, Me.Size.Width, 2)
+    End Sub
+
+    Private Sub Line3D_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        ' Height is pinned to 5 pixels whatever size is assigned; width stays free.
+        Me.Height = 5
+    End Sub
+End Class
