@@ -47,4 +47,27 @@ Public Class UpdateTests
         Assert.Equal("http://127.0.0.1/TPA3.zip", p.Link)
     End Sub
 
+    <Theory>
+    <InlineData("3.1.2.1", UpdateState.UpdateFound)>
+    <InlineData(Nothing, UpdateState.ErrorOccurred)>
+    Public Sub UpdateManager_SearchesAtTheConfiguredAddress(offered As String, expected As UpdateState)
+        ' Nothing offered: the address is a local port where no server answers.
+        Dim address = If(offered Is Nothing, "http://127.0.0.1/InfoFiles/UpdateInfo.xml", "file://localhost" & New Uri(InfoFile(offered)).AbsolutePath)
+        Environment.SetEnvironmentVariable("SELLAVIA_UPDATE_INFO_URI", address)
+        Try
+            Dim done As New Threading.ManualResetEventSlim()
+            Dim result As IUpdateResult = Nothing
+            Dim manager As New UpdateManager()
+            AddHandler manager.SearchCompleted, Sub(r)
+                                                    result = r
+                                                    done.Set()
+                                                End Sub
+            manager.SearchUpdate(Installed("TPA3"))
+            Assert.True(done.Wait(10000))
+            Assert.Equal(expected, result.Status)
+        Finally
+            Environment.SetEnvironmentVariable("SELLAVIA_UPDATE_INFO_URI", Nothing)
+        End Try
+    End Sub
+
 End Class

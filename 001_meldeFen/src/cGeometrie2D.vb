@@ -40,6 +40,14 @@ Public Class cGeometrie2D
             End Set
         End Property
 
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal center As Drawing.PointF, ByVal radius As Single)
+            Me.Center = center
+            Me.Radius = radius
+        End Sub
+
     End Class
 
 #End Region
@@ -283,6 +291,13 @@ Public Class cGeometrie2D
         Else
             Return True
         End If
+    End Function
+
+    ''' <summary>
+    ''' Retourne si deux rectangles ne se chevauchent pas. Des bords communs ne comptent pas comme chevauchement.
+    ''' </summary>
+    Shared Function AreRectanglesNotOverlapping(ByVal rect1 As RectangleF, ByVal rect2 As RectangleF) As Boolean
+        Return rect1.Right <= rect2.Left OrElse rect2.Right <= rect1.Left OrElse rect1.Bottom <= rect2.Top OrElse rect2.Bottom <= rect1.Top
     End Function
 
 #End Region

@@ -110,6 +110,16 @@ Public Class SoftwareRegistration
     ' 2. Methoden
     '_______________________________________________________
 
+    Public Sub New()
+        ' Laufwerk des Request-Keys (nur die Seriennummer von C: wird ausgewertet)
+        _Drive = "C:\"
+        ' Gewichte je Stelle eines Schlüssels ohne "-" (bis 12 Stellen); mit ihnen bleibt die
+        ' Prüfsumme des Request-Keys dreistellig hex, wie der Answer-Key sie führt
+        _Gewichtung = New Integer() {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12}
+        ' Tage im Answer-Key zählen ab einem ersten Januar, vierstellig hex
+        m_StartDatum = New Date(2000, 1, 1)
+    End Sub
+
     Private Sub SetWaitingPeriod(ByVal waitingPeriod As Integer)
         Dim answerkey As String
         Dim andereAblaufdatum As Date
@@ -187,7 +197,7 @@ Public Class SoftwareRegistration
         Return _IsOk
     End Function
 
-    Public Function CheckFromSettings() As Boolean
+    Public Function CheckFromSettings() As Boolean Implements IHDSoftReg.CheckFromSettings
         Return CheckFromSettings(3)
     End Function
 

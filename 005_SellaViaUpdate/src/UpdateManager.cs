@@ -41,8 +41,9 @@ namespace SellaVia.Update
 
         public UpdateManager()
         {
-            _localFileName = string.Format("{0}\\DalnonoUpdateManager\\Updates\\UpdateInfo.xml", Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData));
-            _updateInfoFileUri = new Uri(UpdateInfoFilePath);
+            _localFileName = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "DalnonoUpdateManager", "Updates", "UpdateInfo.xml");
+            // The environment variable SELLAVIA_UPDATE_INFO_URI, when set, replaces the default address.
+            _updateInfoFileUri = new Uri(Environment.GetEnvironmentVariable("SELLAVIA_UPDATE_INFO_URI") ?? UpdateInfoFilePath);
             _webClient = new WebClient();
             _webClient.DownloadProgressChanged += new DownloadProgressChangedEventHandler(_webClient_DownloadProgressChanged);
             _webClient.DownloadFileCompleted += new AsyncCompletedEventHandler(_webClient_DownloadFileCompleted);

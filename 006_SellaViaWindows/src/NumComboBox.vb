@@ -67,7 +67,7 @@ Public Class NumComboBox
                     Select Case _RangeOfValue
                         Case NumEdit.RangeValue.Num_Integer, NumEdit.RangeValue.Num_IntegerPlus
                             Me.Text = (Math.Round(Result)).ToString("0")
-                        Case NumEdit.RangeValue.Num_Single, NumEdit.RangeValue.Num_SinglePlus
+                        Case NumEdit.RangeValue.Num_Real, NumEdit.RangeValue.Num_RealPlus
                             Me.Text = Result.ToString()
                     End Select
                 End If
@@ -176,7 +176,7 @@ Public Class NumComboBox
                         Case NumEdit.RangeValue.Num_Integer, NumEdit.RangeValue.Num_IntegerPlus
                             Dim iRet As Integer = CInt(Me.Text)
                             RetValue = iRet.ToString()
-                        Case NumEdit.RangeValue.Num_Single, NumEdit.RangeValue.Num_SinglePlus
+                        Case NumEdit.RangeValue.Num_Real, NumEdit.RangeValue.Num_RealPlus
                             Dim iRet As Double = CDbl(Me.Text)
                             RetValue = iRet.ToString()
                         Case Else

@@ -204,7 +204,7 @@ Partial Public Class cGeometrie_BalkenBinder
     ''' <param name="CloneObj">Referenz auf die zu klonende Instanz</param>
     Public Overloads Sub CloneTo(ByRef CloneObj As cGeometrie_BalkenBinder)
         RemoveEventHandlers()
-        MyBase.CloneTo(CloneObj)
+        MyBase.CloneTo(CType(CloneObj, cGeometrie_BalkenDoppelTtraeger))
 
         ' Fields are set directly for the same reason as in the I-beam's CloneTo.
         With CloneObj

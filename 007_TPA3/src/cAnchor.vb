@@ -215,13 +215,13 @@ Public Class cAnchor
                             Dim wdi As Single = Math.Abs(schw.X - value)
                             ' The half-height dti comes from this anchor's current Y for
                             ' Platte_Standard and Kassettendecke. For Platte_Pi it is half of
-                            ' RippenGeometrie_Y(0): a value of 240 puts the rows 120 on either
+                            ' RippenGeometrie_Y.Achse(0): a value of 240 puts the rows 120 on either
                             ' side of the Schwerpunkt.
                             Dim dti As Single = 0
                             If _ParentPosition.InputData.ElementTyp = cInputData.enElementTyp.Platte_Standard Then
                                 dti = Math.Abs(schw.Y - Me._dY)
                             ElseIf _ParentPosition.InputData.ElementTyp = cInputData.enElementTyp.Platte_Pi Then
-                                dti = _ParentPosition.InputData.Geom_PlattePi.RippenGeometrie_Y(0) / 2
+                                dti = _ParentPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0) / 2
                             ElseIf _ParentPosition.InputData.ElementTyp = cInputData.enElementTyp.Platte_Kassettendecke Then
                                 dti = Math.Abs(schw.Y - Me._dY)
                             End If
@@ -1733,7 +1733,7 @@ Public Class cAnchor
 
                     End If
 
-                ' dY is not stored for Platte_Pi. Its Y rows come from RippenGeometrie_Y(0) in the
+                ' dY is not stored for Platte_Pi. Its Y rows come from RippenGeometrie_Y.Achse(0) in the
                 ' dX setter, under Voll symmetry with four anchors.
                 Case cInputData.enElementTyp.Platte_Pi
 
@@ -3269,9 +3269,9 @@ Public Class cAnchor
         ' cRippenDecke.
         Dim ceilX As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
         Dim ceilY As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
-        ' Axis spacing is taken from RippenGeometrie_X(0) and RippenGeometrie_Y(0).
-        Dim lX As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X(0) '0 = MitteRohbau
-        Dim lY As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y(0)
+        ' Axis spacing is taken from RippenGeometrie_X.Achse(0) and RippenGeometrie_Y.Achse(0).
+        Dim lX As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0) '0 = MitteRohbau
+        Dim lY As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0)
 
         Dim achseX As Integer = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl
         Dim achseY As Integer = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl
@@ -3335,7 +3335,7 @@ Public Class cAnchor
                 'Wenn x-achse grösser als breite des Raums:
                 Dim ceilX As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
                 Dim ceilY As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
-                Dim lX As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X(0)
+                Dim lX As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0)
                 Dim achseX As Integer = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl
                 Dim ost_x As Single = (ceilX - (achseX - 1) * lX) / 2
 
@@ -3364,7 +3364,7 @@ Public Class cAnchor
                 Dim localEIP As cInputData = localPosition.InputData
                 Dim ceilX As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
                 Dim ceilY As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
-                Dim lY As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y(0)
+                Dim lY As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0)
 
                 Dim achseY As Integer = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl
                 Dim ost_y As Single = (ceilY - (achseY - 1) * lY) / 2

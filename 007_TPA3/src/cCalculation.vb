@@ -185,7 +185,7 @@ Public Class cCalculation
                 ' The part of the anchor type name before the first underscore picks the anchor
                 ' family, and with it the length and head columns read below.
                 Select Case locPosition.InputData.Ankertyp.ToString.Split("_")(0)
-                    Case "Frimeda"
+                    Case "Obvotra"
                         value = CInt(locPosition.Results.dsSelAnchors_Ankerdetails.Tables("SelectedAnchors").Rows(i).Item("d_mm"))
                         Try
                             Hoehe = CInt(locPosition.Results.dsSelAnchors_Ankerdetails.Tables("SelectedAnchors").Rows(i).Item("k_mm"))
@@ -212,7 +212,7 @@ Public Class cCalculation
                                 value = CInt(locPosition.Results.dsSelAnchors_Ankerdetails.Tables("SelectedAnchors").Rows(i).Item("Abmessungen_HD-Stabanker_l_mm"))
                         End Select
                         Hoehe = 10
-                    Case "DEHA"
+                    Case "LANLADEX"
                         value = CInt(locPosition.Results.dsSelAnchors_Ankerdetails.Tables("SelectedAnchors").Rows(i).Item("l_mm"))
                         Hoehe = CInt(locPosition.Results.dsSelAnchors_Ankerdetails.Tables("SelectedAnchors").Rows(i).Item("k_mm"))
                     Case "Hulsen"
@@ -712,7 +712,7 @@ Public Class cCalculation
         'Delimiters for interpolated values (since results from SQL-Database need rounding,
         'interpolated values get truncated if the value itself is no integer):
         Select Case inputs.Ankertyp
-            Case enAnkertyp.DEHA_Kugelkopfanker_6000_
+            Case enAnkertyp.LANLADEX_Kugelkopfanker_6000_
                 'load data into dataset for calculation
                 If (inputs.ElementTyp = enElementTyp.Wand_Standard OrElse inputs.ElementTyp = enElementTyp.Balken_Rechteck) _
                 OrElse (inputs.ElementTyp = enElementTyp.Platte_Standard) _
@@ -1197,7 +1197,7 @@ Public Class cCalculation
         interpolationAdapter = New System.Data.OleDb.OleDbDataAdapter(executionCommand)
 
         Select Case inputs.Ankertyp
-            Case enAnkertyp.DEHA_Kugelkopfanker_6000_
+            Case enAnkertyp.LANLADEX_Kugelkopfanker_6000_
                 Select Case inputs.ElementTyp
                     Case enElementTyp.Wand_Standard, enElementTyp.Balken_Rechteck, enElementTyp.Platte_Standard, _
                          enElementTyp.Stuetze, enElementTyp.Rohr, enElementTyp.SchachtKasten_Rund, enElementTyp.SchachtKasten_Rechteckig
@@ -1734,21 +1734,21 @@ Public Class cCalculation
         Dim results As cResults = frmMain.DataBox.LocalPosition.Results
 
         'Wand / Balken: Kugelkopfanker 6000 und Frimeda Spreizanker; sonst Frimeda Aufstellanker, HD-Anker und HD-Stabanker
-        If inputs.Ankertyp = enAnkertyp.DEHA_Kugelkopfanker_6000_ Then
+        If inputs.Ankertyp = enAnkertyp.LANLADEX_Kugelkopfanker_6000_ Then
 
             If inputs.ElementTyp = enElementTyp.Wand_Standard Or inputs.ElementTyp = enElementTyp.Balken_Rechteck Then
                 Return True
             End If
 
-        ElseIf inputs.Ankertyp = enAnkertyp.Frimeda_Spreizanker_TPA_FS Then
+        ElseIf inputs.Ankertyp = enAnkertyp.Obvotra_Spreizanker_TPA_FS Then
             If inputs.ElementTyp = enElementTyp.Wand_Standard Or inputs.ElementTyp = enElementTyp.Balken_Rechteck Then
                 Return True
             End If
 
-        ElseIf inputs.Ankertyp = enAnkertyp.Frimeda_Aufstellanker_TPA_FA Then
+        ElseIf inputs.Ankertyp = enAnkertyp.Obvotra_Aufstellanker_TPA_FA Then
             Return True
 
-        ElseIf inputs.Ankertyp = enAnkertyp.Frimeda_Aufstellanker_TPA_FE Then
+        ElseIf inputs.Ankertyp = enAnkertyp.Obvotra_Aufstellanker_TPA_FE Then
             Return True
 
         ElseIf inputs.Ankertyp = enAnkertyp.HD_HD_Anker_6360_ Then
@@ -2021,7 +2021,7 @@ Public Class cCalculation
 
             If dsDetails.Tables.Count > 0 Then
                 With frmMain.DataBox.LocalPosition.InputData
-                    If .Ankertyp = enAnkertyp.DEHA_Kugelkopfanker_6000_ Then
+                    If .Ankertyp = enAnkertyp.LANLADEX_Kugelkopfanker_6000_ Then
                         If .ElementTyp = enElementTyp.Wand_Standard Or .ElementTyp = enElementTyp.Balken_Rechteck Then
                             If dsDetails.Tables("SelectedAnchors").Rows.Count = 0 Then
                                 'Ohne Artikelnummer gehts Rückwärts...!
@@ -2035,7 +2035,7 @@ Public Class cCalculation
                             End If
 
                         End If
-                    ElseIf .Ankertyp = enAnkertyp.Frimeda_Spreizanker_TPA_FS Then
+                    ElseIf .Ankertyp = enAnkertyp.Obvotra_Spreizanker_TPA_FS Then
                         If .ElementTyp = enElementTyp.Wand_Standard Or .ElementTyp = enElementTyp.Balken_Rechteck Then
                             If dsDetails.Tables("SelectedAnchors").Rows.Count = 0 Then
                                 'Ohne Artikelnummer gehts Rückwärts...!
@@ -2046,7 +2046,7 @@ Public Class cCalculation
                                 End If
                             End If
                         End If
-                    ElseIf .Ankertyp = enAnkertyp.Frimeda_Aufstellanker_TPA_FA Then
+                    ElseIf .Ankertyp = enAnkertyp.Obvotra_Aufstellanker_TPA_FA Then
                         If dsDetails.Tables("SelectedAnchors").Rows.Count = 0 Then
                             'Ohne Artikelnummer gehts Rückwärts...!
                             If mySQL.FirstSearchIsEmpty = False Then
@@ -2055,7 +2055,7 @@ Public Class cCalculation
                                 mySQL.FirstSearchIsEmpty = False
                             End If
                         End If
-                    ElseIf .Ankertyp = enAnkertyp.Frimeda_Aufstellanker_TPA_FE Then
+                    ElseIf .Ankertyp = enAnkertyp.Obvotra_Aufstellanker_TPA_FE Then
                         If dsDetails.Tables("SelectedAnchors").Rows.Count = 0 Then
                             'Ohne Artikelnummer gehts Rückwärts...!
                             If mySQL.FirstSearchIsEmpty = False Then

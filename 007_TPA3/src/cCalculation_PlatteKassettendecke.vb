@@ -12,8 +12,8 @@ Public Class cCalculation_PlatteKassettendecke
 
         Dim RechteckLaenge As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
         Dim RechteckBreite As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
-        Dim RippenAbstand_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X(0)
-        Dim RippenAbstand_Y As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y(0)
+        Dim RippenAbstand_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0)
+        Dim RippenAbstand_Y As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0)
         Dim AchsenAnzahl_X As Integer = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl
         Dim AchsenAnzahl_Y As Integer = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl
         ' Example: length 600 with 5 axes at spacing 120 puts the first axis at (600 - 480) /
@@ -418,7 +418,7 @@ Public Class cCalculation_PlatteKassettendecke
 
             'bei Kettengehaengen abfragen, ob eine Ausgleichswippe vorhanden ist (wichtig fuer die Ankerzuordnung)!
             If loc_InputData.GehaengeTyp = cInputData.enGehaengeTyp.SeilKette Then
-                If Not loc_InputData.AusgleichsWippe = cInputData.enAusgleichsWippe.NotSet Then
+                If Not loc_InputData.AusgleichsWippe = cInputData.enYesNo.No Then
                     bAusgleichsWippeDa = True
                 Else
                     bAusgleichsWippeDa = False
@@ -907,8 +907,8 @@ Public Class cCalculation_PlatteKassettendecke
         ' Example: length 600 with the centre of gravity at 300 targets 150.
         Dim baseOffset_X As Single = Math.Min(ptCOH.X, lenBauteilGesamt - ptCOH.X) / 2
         Dim baseOffset_Y As Single = Math.Min(ptCOH.Y, widBauteilGesamt - ptCOH.Y) / 2
-        Dim space_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X(0)
-        Dim space_Y As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y(0)
+        Dim space_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0)
+        Dim space_Y As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0)
 
         Dim RachsenAnzahl_X As Integer = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl
         Dim RachsenAnzahl_Y As Integer = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl
@@ -1011,8 +1011,8 @@ Public Class cCalculation_PlatteKassettendecke
         Dim ptAnchorLocal() As PointF = Nothing
         Dim baseOffset_X As Single = ptCOH.X / 2
         Dim baseOffset_Y As Single = ptCOH.Y / 2
-        Dim space_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X(0)
-        Dim space_Y As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y(0)
+        Dim space_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0)
+        Dim space_Y As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0)
 
         Dim RachsenAnzahl_X As Integer = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl
         Dim RachsenAnzahl_Y As Integer = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl

@@ -178,9 +178,9 @@ Public Class cCalculation_PlattePi
         ' Gesamtlast is the default for any group other than Werk and Baustelle. Werk takes the
         ' larger of lift-off and transport.
         lastfall_LF = locResults.Gesamtlast
-        If lastfallGruppe = enLastfallGruppe.Werk Then
+        If lastfallGruppe = cInputData.enLastfallGruppe.Fertigteilwerk Then
             lastfall_LF = Math.Max(locResults.Gesamtlast_WerkAbheben, locResults.Gesamtlast_WerkTransport)
-        ElseIf lastfallGruppe = enLastfallGruppe.Baustelle Then
+        ElseIf lastfallGruppe = cInputData.enLastfallGruppe.Baustelle Then
             lastfall_LF = locResults.Gesamtlast_Baustelle
         End If
 
@@ -411,12 +411,12 @@ Public Class cCalculation_PlattePi
 
         ' AnkerLasten is rebuilt on every call, so it is copied per group to keep the factory and
         ' site results apart. Any other group value copies nothing.
-        If lastfallGruppe = enLastfallGruppe.Werk Then
+        If lastfallGruppe = cInputData.enLastfallGruppe.Fertigteilwerk Then
             locResults.AnkerLasten_Werk.Clear()
             For Each ankerlast As Single In locResults.AnkerLasten
                 locResults.AnkerLasten_Werk.Add(ankerlast)
             Next
-        ElseIf lastfallGruppe = enLastfallGruppe.Baustelle Then
+        ElseIf lastfallGruppe = cInputData.enLastfallGruppe.Baustelle Then
             locResults.AnkerLasten_Baustelle.Clear()
             For Each ankerlast As Single In locResults.AnkerLasten
                 locResults.AnkerLasten_Baustelle.Add(ankerlast)
@@ -549,11 +549,11 @@ Public Class cCalculation_PlattePi
         Dim locSchwerpunkt As cPoint3D = CalculateCenterOfHeaviness(locPosition)
         'X-Symetrie
         'oben
-        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Value(0)) / 2
+        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'links unten, oben nicht von Höhe Schwerpunkt abhängig
         Anchor_array(1).Y = Anchor_array(0).Y
         'unten
-        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Value(0)) / 2
+        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'rechts oben, unten, nicht von Höhe Schwerpunkt abhängig
         Anchor_array(3).Y = Anchor_array(2).Y
 
@@ -573,10 +573,10 @@ Public Class cCalculation_PlattePi
         'Y-Symetrie
         'links oben
         Anchor_array(0).X = locSchwerpunkt.X - baseOffset_X
-        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Value(0)) / 2
+        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'links unten
         Anchor_array(2).X = Anchor_array(0).X
-        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Value(0)) / 2
+        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'rechts oben
         Anchor_array(1).X = locSchwerpunkt.X + baseOffset_X
         Anchor_array(1).Y = Anchor_array(0).Y
@@ -603,10 +603,10 @@ Public Class cCalculation_PlattePi
 
         'links oben
         Anchor_array(0).X = locSchwerpunkt.X - baseOffset_X
-        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Value(0)) / 2
+        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'links unten
         Anchor_array(2).X = Anchor_array(0).X
-        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Value(0)) / 2
+        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'rechts oben
         Anchor_array(1).X = locSchwerpunkt.X + baseOffset_X
         Anchor_array(1).Y = Anchor_array(0).Y

@@ -1198,7 +1198,7 @@ Partial Public Class cCalculation_PlatteStandard
                 ' A chain sling without an equalizer carries on two anchors only. Traverse types
                 ' and slings with an equalizer carry on all four.
                 If localData.GehaengeTyp = cInputData.enGehaengeTyp.SeilKette Then
-                    If localData.AusgleichsWippe <> cInputData.enAusgleichsWippe.Nein Then
+                    If localData.AusgleichsWippe <> cInputData.enYesNo.No Then
                         useLastenaufteilung = True
                     Else
                         useLastenaufteilung = False

@@ -422,7 +422,7 @@ Public Class cCalculation_Rohr
         '************************** only for Anchor_Cnt 2 ************************************************
         If locInputData.AnkerAnzahl = 2 Then
             Select Case locInputData.AnkerSymetrie
-                Case cInputData.enAnkerSymetrie.Asymetrisch
+                Case cInputData.enAnkerSymetrie.Frei
                     ' --- Asymetric, we have to do the reset
                     If localPosition.InputData.AnkerAnordnungsPrinzip = cInputData.enAnkerAnordnungsPrinzip.Rohr_ImScheitel Then
                         Dim locPoint As cPoint3D() = Nothing

@@ -577,7 +577,7 @@ Public Class cCalculation_WandStandard
                 If locInput.GehaengeTyp = cInputData.enGehaengeTyp.SeilKette Then
                     ' With rope or chain and no equalising rocker, only two of the four
                     ' anchors are assumed to carry. Every other setup lets all four carry.
-                    If locInput.AusgleichsWippe = cInputData.enAusgleichsWippe.Ohne_Ausgleichswippe Then
+                    If locInput.AusgleichsWippe = cInputData.enYesNo.No Then
                         needCalculation = False
                     Else
                         needCalculation = True

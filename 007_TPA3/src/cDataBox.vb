@@ -20,51 +20,51 @@ Public Class cDataBox
 
         Select Case ankerTyp
 
-            Case "DEHA_Kugelkopfanker_6000_"
+            Case "LANLADEX_Kugelkopfanker_6000_"
                 Return My.Resources.cDataBox_DEHA_Kugelkopfanker_6000_
-            Case "DEHA_Kugelkopf_Stabanker_6050_"
+            Case "LANLADEX_Kugelkopf_Stabanker_6050_"
                 Return My.Resources.cDataBox_DEHA_Kugelkopf_Stabanker_6050_
-            Case "DEHA_Kugelkopf_Augenanker_6001_"
+            Case "LANLADEX_Kugelkopf_Augenanker_6001_"
                 Return My.Resources.cDataBox_DEHA_Kugelkopf_Augenanker_6001_
-            Case "DEHA_Universalanker_6005_"
+            Case "LANLADEX_Universalanker_6005_"
                 Return My.Resources.cDataBox_DEHA_Universalanker_6005_
-            Case "DEHA_Gekropfte_KK_Anker_6002_"
+            Case "LANLADEX_Gekropfte_KK_Anker_6002_"
                 Return My.Resources.cDataBox_DEHA_Gekropfte_KK_Anker_6002_
-            Case "DEHA_KK_Stabanker_gekropft_6052_"
+            Case "LANLADEX_KK_Stabanker_gekropft_6052_"
                 Return My.Resources.cDataBox_DEHA_KK_Stabanker_gekropft_6052_
-            Case "DEHA_Kugelkopf_Plattenanker_6010_"
+            Case "LANLADEX_Kugelkopf_Plattenanker_6010_"
                 Return My.Resources.cDataBox_DEHA_Kugelkopf_Plattenanker_6010_
-            Case "DEHA_Doppelkopfanker_6000_D"
+            Case "LANLADEX_Doppelkopfanker_6000_D"
                 Return My.Resources.cDataBox_DEHA_Doppelkopfanker_6000_D
-            Case "DEHA_Aufstellanker_6006_"
+            Case "LANLADEX_Aufstellanker_6006_"
                 Return My.Resources.cDataBox_DEHA_Aufstellanker_6006_
-            Case "DEHA_Magazinrohranker_6070_"
+            Case "LANLADEX_Magazinrohranker_6070_"
                 Return My.Resources.cDataBox_DEHA_Magazinrohranker_6070_
-            Case "DEHA_DSM_Anker_6073_"
+            Case "LANLADEX_DSM_Anker_6073_"
                 Return My.Resources.cDataBox_DEHA_DSM_Anker_6073_
-            Case "DEHA_DKR_Anker_6003_"
+            Case "LANLADEX_DKR_Anker_6003_"
                 Return My.Resources.cDataBox_DEHA_DKR_Anker_6003_
-            Case "DEHA_KK_Doppelkopfanker_6000D_"
+            Case "LANLADEX_KK_Doppelkopfanker_6000D_"
                 Return My.Resources.cDataBox_DEHA_KK_Doppelkopfanker_6000D_
 
-            Case "Frimeda_Spreizanker_TPA_FS"
-                Return My.Resources.cDataBox_Frimeda_Spreizanker_TPA_FS
-            Case "Frimeda_Zweilochanker_TPA_FZ"
-                Return My.Resources.cDataBox_Frimeda_Zweilochanker_TPA_FZ
-            Case "Frimeda_Sandwichanker_TPA_FX"
-                Return My.Resources.cDataBox_Frimeda_Sandwichanker_TPA_FX
-            Case "Frimeda_Flachfussanker_TPA_FF"
-                Return My.Resources.cDataBox_Frimeda_Flachfussanker_TPA_FF
-            Case "Frimeda_Plattenanker_TPA_FP"
-                Return My.Resources.cDataBox_Frimeda_Plattenanker_TPA_FP
-            Case "Frimeda_Garagenanker_TPA_FG"
-                Return My.Resources.cDataBox_Frimeda_Garagenanker_TPA_FG
-            Case "Frimeda_Doppelkopfanker_TPA_FD"
-                Return My.Resources.cDataBox_Frimeda_Doppelkopfanker_TPA_FD
-            Case "Frimeda_Aufstellanker_TPA_FA"
-                Return My.Resources.cDataBox_Frimeda_Aufstellanker_TPA_FA
-            Case "Frimeda_Aufstellanker_TPA_FE"
-                Return My.Resources.cDataBox_Frimeda_Aufstellanker_TPA_FE
+            Case "Obvotra_Spreizanker_TPA_FS"
+                Return My.Resources.cDataBox_Obvotra_Spreizanker_TPA_FS
+            Case "Obvotra_Zweilochanker_TPA_FZ"
+                Return My.Resources.cDataBox_Obvotra_Zweilochanker_TPA_FZ
+            Case "Obvotra_Sandwichanker_TPA_FX"
+                Return My.Resources.cDataBox_Obvotra_Sandwichanker_TPA_FX
+            Case "Obvotra_Flachfussanker_TPA_FF"
+                Return My.Resources.cDataBox_Obvotra_Flachfussanker_TPA_FF
+            Case "Obvotra_Plattenanker_TPA_FP"
+                Return My.Resources.cDataBox_Obvotra_Plattenanker_TPA_FP
+            Case "Obvotra_Garagenanker_TPA_FG"
+                Return My.Resources.cDataBox_Obvotra_Garagenanker_TPA_FG
+            Case "Obvotra_Doppelkopfanker_TPA_FD"
+                Return My.Resources.cDataBox_Obvotra_Doppelkopfanker_TPA_FD
+            Case "Obvotra_Aufstellanker_TPA_FA"
+                Return My.Resources.cDataBox_Obvotra_Aufstellanker_TPA_FA
+            Case "Obvotra_Aufstellanker_TPA_FE"
+                Return My.Resources.cDataBox_Obvotra_Aufstellanker_TPA_FE
 
             Case "Hulsen_Combianker_6351_"
                 Return My.Resources.cDataBox_Hulsen_Combianker_6351_
@@ -104,10 +104,10 @@ Public Class cDataBox
 
         Select Case ankerTyp
 
-            Case "DEHA"
+            Case "LANLADEX"
                 Return My.Resources.cDataBox_DEHA
-            Case "Frimeda"
-                Return My.Resources.cDataBox_Frimeda
+            Case "Obvotra"
+                Return My.Resources.cDataBox_Obvotra
             Case "Hulsen"
                 Return My.Resources.cDataBox_Hulsen
             Case "HD"
@@ -288,10 +288,10 @@ Public Class cDataBox
         Select Case ankersystem
             Case "Alle"
                 Return My.Resources.frmAnkerauswahl_Alle
-            Case "DEHA_Kugelkopfanker"
-                Return My.Resources.frmAnkerauswahl_DEHA_Kugelkopfanker
-            Case "Frimeda_Ringanker"
-                Return My.Resources.frmAnkerauswahl_Frimeda_Ringanker
+            Case "LANLADEX_Kugelkopfanker"
+                Return My.Resources.frmAnkerauswahl_LANLADEX_Kugelkopfanker
+            Case "Obvotra_Ringanker"
+                Return My.Resources.frmAnkerauswahl_Obvotra_Ringanker
             Case "Hulsenanker"
                 Return My.Resources.frmAnkerauswahl_Hulsenanker
             Case "HD_Anker"

@@ -44,6 +44,9 @@ Imports meldeFen.cGeometrie2D
         SchachtKasten_Rund
         SchachtKasten_Rechteckig
         Kein
+        SandwichPlusWS
+        SandwichPlusWS2
+        TT
     End Enum
 
     Public Enum enDeckelModus As Integer
@@ -2309,7 +2312,7 @@ Imports meldeFen.cGeometrie2D
             Select Case Me.ElementTyp
                 Case enElementTyp.Platte_Standard, enElementTyp.Platte_Pi, enElementTyp.Platte_Kassettendecke, enElementTyp.Wand_Standard, enElementTyp.Balken_Rechteck
                     retVal.Add("- " & My.Resources.cDataBox_Alle & " -")
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker)
                     retVal.Add(My.Resources.cDataBox_Obvotra_Ringanker)
                     retVal.Add(My.Resources.cDataBox_HD_Anker)
                     liAktiveAnkersysteme.Add(enAnkersystem.Alle)
@@ -2320,7 +2323,7 @@ Imports meldeFen.cGeometrie2D
 
                 Case enElementTyp.Wand_Sandwich, enElementTyp.Balken_Doppel_T_Traeger, enElementTyp.Balken_Binder, enElementTyp.Stuetze, enElementTyp.Rohr, enElementTyp.SchachtKasten_Rund, enElementTyp.SchachtKasten_Rechteckig
                     retVal.Add("- " & My.Resources.cDataBox_Alle & " -")
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker)
                     retVal.Add(My.Resources.cDataBox_Obvotra_Ringanker)
                     liAktiveAnkersysteme.Add(enAnkersystem.Alle)
                     liAktiveAnkersysteme.Add(enAnkersystem.LANLADEX_Kugelkopfanker)
@@ -2339,7 +2342,7 @@ Imports meldeFen.cGeometrie2D
 
         ElseIf Me.AnkerVerwendung = enAnkerVerwendung.Aufstellanker Then
             retVal.Add("- " & My.Resources.cDataBox_Alle & " -")
-            retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker)
+            retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker)
             retVal.Add(My.Resources.cDataBox_Obvotra_Ringanker)
             liAktiveAnkersysteme.Add(enAnkersystem.Alle)
             liAktiveAnkersysteme.Add(enAnkersystem.LANLADEX_Kugelkopfanker)
@@ -2373,9 +2376,9 @@ Imports meldeFen.cGeometrie2D
 
             Case enElementTyp.Wand_Standard
                 If Me.AnkerVerwendung = enAnkerVerwendung.Transportanker Then
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker_6000_)
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopf_Stabanker_6050_)
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopf_Augenanker_6001_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker_6000_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopf_Stabanker_6050_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopf_Augenanker_6001_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopfanker_6000_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopf_Stabanker_6050_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopf_Augenanker_6001_)
@@ -2388,7 +2391,7 @@ Imports meldeFen.cGeometrie2D
                     End If
                 End If
                 If Me.AnkerVerwendung = enAnkerVerwendung.Aufstellanker Then
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Aufstellanker_6006_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Aufstellanker_6006_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Aufstellanker_6006_)
                     If Me.Ankertyp = enAnkertyp.LANLADEX_Aufstellanker_6006_ Then
                         tSelectedIndex = 0
@@ -2396,8 +2399,8 @@ Imports meldeFen.cGeometrie2D
                 End If
             Case enElementTyp.Wand_Sandwich
                 If Me.AnkerVerwendung = enAnkerVerwendung.Transportanker Then
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Gekropfte_KK_Anker_6002_)
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_KK_Stabanker_gekropft_6052_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Gekropfte_KK_Anker_6002_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_KK_Stabanker_gekropft_6052_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Gekropfte_KK_Anker_6002_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_KK_Stabanker_gekropft_6052_)
                     If Me.Ankertyp = enAnkertyp.LANLADEX_Gekropfte_KK_Anker_6002_ Then
@@ -2407,7 +2410,7 @@ Imports meldeFen.cGeometrie2D
                     End If
                 End If
                 If Me.AnkerVerwendung = enAnkerVerwendung.Aufstellanker Then
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Aufstellanker_6006_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Aufstellanker_6006_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Aufstellanker_6006_)
                     If Me.Ankertyp = enAnkertyp.LANLADEX_Aufstellanker_6006_ Then
                         tSelectedIndex = 0
@@ -2415,8 +2418,8 @@ Imports meldeFen.cGeometrie2D
                 End If
 
             Case enElementTyp.Platte_Standard, enElementTyp.Platte_Pi, enElementTyp.Platte_Kassettendecke
-                retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker_6000_)
-                retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopf_Plattenanker_6010_)
+                retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker_6000_)
+                retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopf_Plattenanker_6010_)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopfanker_6000_)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopf_Plattenanker_6010_)
                 If Me.Ankertyp = enAnkertyp.LANLADEX_Kugelkopfanker_6000_ Then
@@ -2426,16 +2429,16 @@ Imports meldeFen.cGeometrie2D
                 End If
 
             Case enElementTyp.Balken_Rechteck
-                retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker_6000_)
+                retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker_6000_)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopfanker_6000_)
                 If Me.Ankertyp = enAnkertyp.LANLADEX_Kugelkopfanker_6000_ Then
                     tSelectedIndex = 0
                 End If
 
             Case enElementTyp.Balken_Doppel_T_Traeger, enElementTyp.Balken_Binder
-                retVal.Add(My.Resources.cDataBox_LANLADEX_Doppelkopfanker_6000_D)
-                retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopf_Stabanker_6050_)
-                retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopf_Augenanker_6001_)
+                retVal.Add(My.Resources.cDataBox_DEHA_Doppelkopfanker_6000_D)
+                retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopf_Stabanker_6050_)
+                retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopf_Augenanker_6001_)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Doppelkopfanker_6000_D)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopf_Stabanker_6050_)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopf_Augenanker_6001_)
@@ -2448,15 +2451,15 @@ Imports meldeFen.cGeometrie2D
                 End If
             Case enElementTyp.Stuetze
                 If Me.AnkerVerwendung = enAnkerVerwendung.Transportanker Then
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker_6000_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker_6000_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopfanker_6000_)
                     If Me.Ankertyp = enAnkertyp.LANLADEX_Kugelkopfanker_6000_ Then
                         tSelectedIndex = 0
                     End If
                 End If
                 If Me.AnkerVerwendung = enAnkerVerwendung.Aufstellanker Then
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker_6000_)
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Doppelkopfanker_6000_D)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker_6000_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Doppelkopfanker_6000_D)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopfanker_6000_)
                     liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Doppelkopfanker_6000_D)
                     If Me.Ankertyp = enAnkertyp.LANLADEX_Kugelkopfanker_6000_ Then
@@ -2467,9 +2470,9 @@ Imports meldeFen.cGeometrie2D
                 End If
 
             Case enElementTyp.Rohr
-                retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker_6000_)
-                retVal.Add(My.Resources.cDataBox_LANLADEX_DSM_Anker_6073_)
-                retVal.Add(My.Resources.cDataBox_LANLADEX_DKR_Anker_6003_)
+                retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker_6000_)
+                retVal.Add(My.Resources.cDataBox_DEHA_DSM_Anker_6073_)
+                retVal.Add(My.Resources.cDataBox_DEHA_DKR_Anker_6003_)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopfanker_6000_)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_DSM_Anker_6073_)
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_DKR_Anker_6003_)
@@ -2482,10 +2485,10 @@ Imports meldeFen.cGeometrie2D
                 End If
 
             Case enElementTyp.SchachtKasten_Rund, enElementTyp.SchachtKasten_Rechteckig
-                retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopfanker_6000_)
+                retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopfanker_6000_)
                 If Me.AnkerAnordnungsPrinzip = enAnkerAnordnungsPrinzip.SchachtKasten_InWaendenStirnseitig Then
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Kugelkopf_Stabanker_6050_)
-                    retVal.Add(My.Resources.cDataBox_LANLADEX_Doppelkopfanker_6000_D)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Kugelkopf_Stabanker_6050_)
+                    retVal.Add(My.Resources.cDataBox_DEHA_Doppelkopfanker_6000_D)
                 End If
                 liAktiveAnkertypen.Add(enAnkertyp.LANLADEX_Kugelkopfanker_6000_)
                 If Me.AnkerAnordnungsPrinzip = enAnkerAnordnungsPrinzip.SchachtKasten_InWaendenStirnseitig Then

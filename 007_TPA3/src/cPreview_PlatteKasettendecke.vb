@@ -103,7 +103,7 @@ Public Class cPreview_PlatteKasettendecke
             ' side so the rib group is centred. Example: width 3000, 3 axes, spacing 1000 leave
             ' 1000, so the axes sit at 500, 1500 and 2500. Only the first spacing value is read,
             ' so all axes are evenly spaced.
-            SH_achsen = (CType(inpdata.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite - (inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl - 1) * inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y(0))
+            SH_achsen = (CType(inpdata.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite - (inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl - 1) * inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0))
 
             ' horizontal 
             ptStart.X = -cDimensionLine.DimLinesGap * 0.75
@@ -140,7 +140,7 @@ Public Class cPreview_PlatteKasettendecke
             For i = 1 To inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl - 1
                 ' The first axis is drawn before the loop, so the loop runs AchsenAnzahl - 1 times
                 ' and adds nothing for a single axis.
-                ptStart.Y += inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y(0) * s
+                ptStart.Y += inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0) * s
                 ptEnd.Y = ptStart.Y
                 'Linie oben
                 g.DrawLine(myPen_vector, ptStart, ptEnd)
@@ -161,7 +161,7 @@ Public Class cPreview_PlatteKasettendecke
             Next
 
             ' vertical gelb
-            SH_textfelder = (CType(inpdata.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge - (inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl - 1) * inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X(0))
+            SH_textfelder = (CType(inpdata.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge - (inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl - 1) * inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0))
 
             ' The X ribs are centred along the length in the same way. Example: length 6000, 4
             ' axes, spacing 1500 leave 1500, so the first axis is at 750.
@@ -190,7 +190,7 @@ Public Class cPreview_PlatteKasettendecke
 
             'draw KassettenDecken
             For i = 1 To inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl - 1
-                ptStart.X += inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X(0) * s
+                ptStart.X += inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0) * s
                 ptEnd.X = ptStart.X
 
 
@@ -487,10 +487,10 @@ Public Class cPreview_PlatteKasettendecke
                 ' then AchsenAnzahl - 1 spacings, then margin.
                 g.TranslateTransform(SH_achsen / 2 * s, 0)
                 For i = 0 To inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl - 2
-                    If inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y(0) <> 0 Then
-                        cDimensionLine.Draw(inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y(0), " ay ")
+                    If inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0) <> 0 Then
+                        cDimensionLine.Draw(inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0), " ay ")
                     End If
-                    g.TranslateTransform(inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y(0) * s, 0)
+                    g.TranslateTransform(inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0) * s, 0)
                 Next
                 If SH_achsen / 2 <> 0 Then
                     cDimensionLine.Draw(SH_achsen / 2, "")
@@ -507,10 +507,10 @@ Public Class cPreview_PlatteKasettendecke
                 End If
                 g.TranslateTransform(SH_textfelder / 2 * s, 0)
                 For i = 0 To inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl - 2
-                    If inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X(0) <> 0 Then
-                        cDimensionLine.Draw(inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X(0), " ax ")
+                    If inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0) <> 0 Then
+                        cDimensionLine.Draw(inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0), " ax ")
                     End If
-                    g.TranslateTransform(inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X(0) * s, 0)
+                    g.TranslateTransform(inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0) * s, 0)
                 Next
                 If SH_textfelder / 2 <> 0 Then
                     cDimensionLine.Draw(SH_textfelder / 2, "")
@@ -589,7 +589,7 @@ Public Class cPreview_PlatteKasettendecke
         ribbPoints.Add(New PointF(0, -BauteilHoehe * s))
 
         ' Alle Werte stehen absolut im s-Massstab
-        Dim alphaBreite As Single = PlatteKD.BauteilBreite - (PlatteKD.RippenGeometrie_Y(0) * (PlatteKD.RippenGeometrie_Y.AchsenAnzahl - 1))  ' zB. 2560
+        Dim alphaBreite As Single = PlatteKD.BauteilBreite - (PlatteKD.RippenGeometrie_Y.Achse(0) * (PlatteKD.RippenGeometrie_Y.AchsenAnzahl - 1))  ' zB. 2560
         ' X1 and X2 are the slab-side and tip-side left corners of the first rib, measured from
         ' the plate edge. The first axis lies at alphaBreite / 2. With the sample numbers the axis
         ' is at 1280, the top width is 230 and the bottom width is 480.
@@ -600,13 +600,13 @@ Public Class cPreview_PlatteKasettendecke
             'zeichne die Rippe
             'Oberen Kante zu obersten Kante der Rippen
             'x + Div_innere_Lage (der abstand zwischen den Rippen)
-            ribbPoints.Add(New PointF(X1 * s + PlatteKD.RippenGeometrie_Y(0) * s * i, -BauteilHoehe * s))
+            ribbPoints.Add(New PointF(X1 * s + PlatteKD.RippenGeometrie_Y.Achse(0) * s * i, -BauteilHoehe * s))
             ' Each rib adds four points: slab-side left, tip left, tip right, slab-side right,
             ' each shifted by i spacings. The outline therefore dips into every rib from left to
             ' right.
-            ribbPoints.Add(New PointF(X2 * s + PlatteKD.RippenGeometrie_Y(0) * s * i, -(BauteilHoehe + PlatteKD.RippenGeometrie_Y.RippenHoehe) * s))
-            ribbPoints.Add(New PointF(X2 * s + ((PlatteKD.RippenGeometrie_Y.RippenBreiteUnten) * s) + PlatteKD.RippenGeometrie_Y(0) * s * i, -(BauteilHoehe + PlatteKD.RippenGeometrie_Y.RippenHoehe) * s))
-            ribbPoints.Add(New PointF(X1 * s + ((PlatteKD.RippenGeometrie_Y.RippenBreiteOben) * s) + PlatteKD.RippenGeometrie_Y(0) * s * i, -BauteilHoehe * s))
+            ribbPoints.Add(New PointF(X2 * s + PlatteKD.RippenGeometrie_Y.Achse(0) * s * i, -(BauteilHoehe + PlatteKD.RippenGeometrie_Y.RippenHoehe) * s))
+            ribbPoints.Add(New PointF(X2 * s + ((PlatteKD.RippenGeometrie_Y.RippenBreiteUnten) * s) + PlatteKD.RippenGeometrie_Y.Achse(0) * s * i, -(BauteilHoehe + PlatteKD.RippenGeometrie_Y.RippenHoehe) * s))
+            ribbPoints.Add(New PointF(X1 * s + ((PlatteKD.RippenGeometrie_Y.RippenBreiteOben) * s) + PlatteKD.RippenGeometrie_Y.Achse(0) * s * i, -BauteilHoehe * s))
         Next
         'Gezeichnet sind die unteren und die oberen Linien
         'Dazu zeichne ich die Verbidungslinien
@@ -657,7 +657,7 @@ Public Class cPreview_PlatteKasettendecke
         For i = 0 To PlatteKD.RippenGeometrie_Y.AchsenAnzahl - 1
             ' Axis lines sit at alphaBreite / 2 plus i spacings and reach 0.75 DimLinesGap beyond
             ' the profile at both ends.
-            ptStart.X = (alphaBreite / 2 + PlatteKD.RippenGeometrie_Y(0) * i) * s
+            ptStart.X = (alphaBreite / 2 + PlatteKD.RippenGeometrie_Y.Achse(0) * i) * s
             ptStart.Y = cDimensionLine.DimLinesGap * 0.75
             ptEnd.X = ptStart.X
             ptEnd.Y = -(BauteilHoehe + PlatteKD.RippenGeometrie_Y.RippenHoehe) * s - cDimensionLine.DimLinesGap * 0.75
@@ -789,10 +789,10 @@ Public Class cPreview_PlatteKasettendecke
             End If
 
             For i = 0 To PlatteKD.RippenGeometrie_Y.AchsenAnzahl - 2
-                If BauteilLaenge <> 0 AndAlso PlatteKD.RippenGeometrie_Y(0) <> 0 Then
-                    cDimensionLine.Draw(PlatteKD.RippenGeometrie_Y(0), aText)
+                If BauteilLaenge <> 0 AndAlso PlatteKD.RippenGeometrie_Y.Achse(0) <> 0 Then
+                    cDimensionLine.Draw(PlatteKD.RippenGeometrie_Y.Achse(0), aText)
                 End If
-                g.TranslateTransform(PlatteKD.RippenGeometrie_Y(0) * s, 0)
+                g.TranslateTransform(PlatteKD.RippenGeometrie_Y.Achse(0) * s, 0)
             Next
 
             If BauteilLaenge <> 0 AndAlso alphaBreite <> 0 Then
@@ -921,7 +921,7 @@ Public Class cPreview_PlatteKasettendecke
         ribbPoints.Add(New PointF(0, -BauteilHoehe * s))
 
         ' Alle Werte stehen absolut im s-Massstab
-        Dim alphaBreite As Single = PlatteKD.BauteilLaenge - (PlatteKD.RippenGeometrie_X(0) * (PlatteKD.RippenGeometrie_X.AchsenAnzahl - 1))  ' zB. 2560
+        Dim alphaBreite As Single = PlatteKD.BauteilLaenge - (PlatteKD.RippenGeometrie_X.Achse(0) * (PlatteKD.RippenGeometrie_X.AchsenAnzahl - 1))  ' zB. 2560
         Dim X1 As Single = (alphaBreite / 2) - (PlatteKD.RippenGeometrie_X.RippenBreiteOben / 2) ' Zb. 1165
         Dim X2 As Single = (alphaBreite / 2) - ((PlatteKD.RippenGeometrie_X.RippenBreiteUnten) / 2) ' zB 1040
 
@@ -929,10 +929,10 @@ Public Class cPreview_PlatteKasettendecke
             'zeichne die Rippe
             'Oberen Kante zu obersten Kante der Rippen
             'x + Div_innere_Lage (der abstand zwischen den Rippen)
-            ribbPoints.Add(New PointF(X1 * s + PlatteKD.RippenGeometrie_X(0) * s * i, -BauteilHoehe * s))
-            ribbPoints.Add(New PointF(X2 * s + PlatteKD.RippenGeometrie_X(0) * s * i, -(BauteilHoehe + PlatteKD.RippenGeometrie_X.RippenHoehe) * s))
-            ribbPoints.Add(New PointF(X2 * s + ((PlatteKD.RippenGeometrie_X.RippenBreiteUnten) * s) + PlatteKD.RippenGeometrie_X(0) * s * i, -(BauteilHoehe + PlatteKD.RippenGeometrie_X.RippenHoehe) * s))
-            ribbPoints.Add(New PointF(X1 * s + ((PlatteKD.RippenGeometrie_X.RippenBreiteOben) * s) + PlatteKD.RippenGeometrie_X(0) * s * i, -BauteilHoehe * s))
+            ribbPoints.Add(New PointF(X1 * s + PlatteKD.RippenGeometrie_X.Achse(0) * s * i, -BauteilHoehe * s))
+            ribbPoints.Add(New PointF(X2 * s + PlatteKD.RippenGeometrie_X.Achse(0) * s * i, -(BauteilHoehe + PlatteKD.RippenGeometrie_X.RippenHoehe) * s))
+            ribbPoints.Add(New PointF(X2 * s + ((PlatteKD.RippenGeometrie_X.RippenBreiteUnten) * s) + PlatteKD.RippenGeometrie_X.Achse(0) * s * i, -(BauteilHoehe + PlatteKD.RippenGeometrie_X.RippenHoehe) * s))
+            ribbPoints.Add(New PointF(X1 * s + ((PlatteKD.RippenGeometrie_X.RippenBreiteOben) * s) + PlatteKD.RippenGeometrie_X.Achse(0) * s * i, -BauteilHoehe * s))
         Next
         'Gezeichnet sind die unteren und die oberen Linien
         'Dazu zeichne ich die Verbidungslinien
@@ -980,7 +980,7 @@ Public Class cPreview_PlatteKasettendecke
         myPen_vector.DashPattern = dashVals
 
         For i = 0 To PlatteKD.RippenGeometrie_X.AchsenAnzahl - 1
-            ptStart.X = (alphaBreite / 2 + PlatteKD.RippenGeometrie_X(0) * i) * s
+            ptStart.X = (alphaBreite / 2 + PlatteKD.RippenGeometrie_X.Achse(0) * i) * s
             ptStart.Y = cDimensionLine.DimLinesGap * 0.75
             ptEnd.X = ptStart.X
             ptEnd.Y = -(BauteilHoehe + PlatteKD.RippenGeometrie_X.RippenHoehe) * s - cDimensionLine.DimLinesGap * 0.75
@@ -1095,10 +1095,10 @@ Public Class cPreview_PlatteKasettendecke
 
             g.TranslateTransform(alphaBreite / 2 * s, 0)
             For i = 0 To PlatteKD.RippenGeometrie_X.AchsenAnzahl - 2
-                If BauteilLaenge <> 0 AndAlso PlatteKD.RippenGeometrie_X(0) <> 0 Then
-                    cDimensionLine.Draw(PlatteKD.RippenGeometrie_X(0), " ax ")
+                If BauteilLaenge <> 0 AndAlso PlatteKD.RippenGeometrie_X.Achse(0) <> 0 Then
+                    cDimensionLine.Draw(PlatteKD.RippenGeometrie_X.Achse(0), " ax ")
                 End If
-                g.TranslateTransform(PlatteKD.RippenGeometrie_X(0) * s, 0)
+                g.TranslateTransform(PlatteKD.RippenGeometrie_X.Achse(0) * s, 0)
             Next
 
             If BauteilLaenge <> 0 AndAlso alphaBreite <> 0 Then

@@ -89,15 +89,15 @@ Public Class cPreview_PlattePi
         ' When half the rib spacing is wider than the rib top, the detail shows one rib centred in
         ' half a spacing, capped at the element length. Otherwise it shows one full spacing.
         ' Example: spacing 1.2 and Bso 0.3 give a detail width of 0.6.
-        If 0.5 * ripGeo(0) > ripGeo.RippenBreiteOben Then
-            If plDeck.BauteilLaenge < 0.5 * ripGeo(0) Then
+        If 0.5 * ripGeo.Achse(0) > ripGeo.RippenBreiteOben Then
+            If plDeck.BauteilLaenge < 0.5 * ripGeo.Achse(0) Then
                 Rect.Width = plDeck.BauteilLaenge
             Else
-                Rect.Width = 0.5 * ripGeo(0)
+                Rect.Width = 0.5 * ripGeo.Achse(0)
 
             End If
         Else
-            Rect.Width = ripGeo(0)
+            Rect.Width = ripGeo.Achse(0)
         End If
         Rect.Height = _RippenHoehe
 
@@ -319,7 +319,7 @@ Public Class cPreview_PlattePi
         If elemType = cInputData.enElementTyp.Platte_Pi Then
             'Minimale Plattenbreite als Distanz der Entlast. Rippen plus halbe Rippenbreite oben bzw. unten
 
-            minPlattenBreite = CType(MyLocalInputData.Geom_PlattePi, cRippenDecke).BauteilBreite - (MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.AchsenAnzahl - 1) * MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y(0)
+            minPlattenBreite = CType(MyLocalInputData.Geom_PlattePi, cRippenDecke).BauteilBreite - (MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.AchsenAnzahl - 1) * MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)
 
             ' Rib axes overshoot both slab ends by three quarters of a dimension gap.
             ptStart.X = -cDimensionLine.DimLinesGap * 0.75
@@ -357,7 +357,7 @@ Public Class cPreview_PlattePi
             ' the loop does not run.
             For ax As Integer = 1 To MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.AchsenAnzahl - 1
 
-                ptStart.Y += MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y(0) * cPreviewBase.s
+                ptStart.Y += MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0) * cPreviewBase.s
                 ptEnd.Y = ptStart.Y
                 cPreviewBase.g.DrawLine(myPen, ptStart, ptEnd)
 
@@ -511,7 +511,7 @@ Public Class cPreview_PlattePi
                 ' Anker Kreis
                 Dim AnkerAnordnungsRadius As Single = MyDataBox.LocalPosition.Results.AnkerAnordnungsRadius
                 With MyDataBox.LocalPosition.Results
-                    If MyDataBox.LocalPosition.InputData.AnkerAnordnungsModus = cInputData.enAnkerAnordnungsModus.auto Then
+                    If MyDataBox.LocalPosition.InputData.AnkerAnordnungsModus = cInputData.enAnkerAnordnungsModus.automatisch Then
                         ' The layout circle is shown only in auto mode with exactly three anchors.
                         If MyDataBox.LocalPosition.InputData.AnkerLage.Count = 3 Then
                             cPreviewBase.g.Restore(gsNull)
@@ -619,13 +619,13 @@ Public Class cPreview_PlattePi
                     End If
                     cPreviewBase.g.TranslateTransform(minPlattenBreite / 2 * cPreviewBase.s, 0.0)
                     For ii As Integer = 0 To MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.AchsenAnzahl - 2
-                        If MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y(0) = 0 Then
+                        If MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0) = 0 Then
                         Else
-                            cDimensionLine.Draw(MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y(0), " a ")
+                            cDimensionLine.Draw(MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0), " a ")
                         End If
                         ' The shift is applied even when a zero spacing is not drawn, so later
                         ' parts stay in place.
-                        cPreviewBase.g.TranslateTransform(MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y(0) * cPreviewBase.s, 0.0)
+                        cPreviewBase.g.TranslateTransform(MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0) * cPreviewBase.s, 0.0)
                     Next
                     If minPlattenBreite / 2 = 0 Then
                     Else
@@ -887,7 +887,7 @@ Public Class cPreview_PlattePi
             pts.Add(New PointF(0, -plattenDicke * .s))
             ' pBreite follows the same rule as the plan view's edge width. Example: width 2.4, 2
             ' axes, spacing 1.2 gives pBreite 1.2, so the first axis is at 0.6.
-            Dim pBreite As Single = MyGeom.BauteilBreite - MyGeom.RippenGeometrie_Y(0) * (MyGeom.RippenGeometrie_Y.AchsenAnzahl - 1)
+            Dim pBreite As Single = MyGeom.BauteilBreite - MyGeom.RippenGeometrie_Y.Achse(0) * (MyGeom.RippenGeometrie_Y.AchsenAnzahl - 1)
             Dim ptObenLeft As Single = pBreite / 2 - MyGeom.RippenGeometrie_Y.RippenBreiteOben / 2
             Dim ptUntenLeft As Single = pBreite / 2 - MyGeom.RippenGeometrie_Y.RippenBreiteUnten / 2
 
@@ -895,10 +895,10 @@ Public Class cPreview_PlattePi
             ' symmetric about an axis at pBreite / 2 + spacing * ii. Example: pBreite 1.2, Bso
             ' 0.3, Bsu 0.2 puts the first rib's top at 0.45 to 0.75 and its bottom at 0.5 to 0.7.
             For ii As Integer = 0 To MyGeom.RippenGeometrie_Y.AchsenAnzahl - 1
-                pts.Add(New PointF(ptObenLeft * .s + MyGeom.RippenGeometrie_Y(0) * .s * ii, -plattenDicke * .s))
-                pts.Add(New PointF(ptUntenLeft * .s + MyGeom.RippenGeometrie_Y(0) * .s * ii, -(plattenDicke + MyGeom.RippenGeometrie_Y.RippenHoehe) * .s))
-                pts.Add(New PointF(ptUntenLeft * .s + MyGeom.RippenGeometrie_Y.RippenBreiteUnten * .s + MyGeom.RippenGeometrie_Y(0) * .s * ii, -(plattenDicke + MyGeom.RippenGeometrie_Y.RippenHoehe) * .s))
-                pts.Add(New PointF(ptObenLeft * .s + MyGeom.RippenGeometrie_Y.RippenBreiteOben * .s + MyGeom.RippenGeometrie_Y(0) * .s * ii, -plattenDicke * .s))
+                pts.Add(New PointF(ptObenLeft * .s + MyGeom.RippenGeometrie_Y.Achse(0) * .s * ii, -plattenDicke * .s))
+                pts.Add(New PointF(ptUntenLeft * .s + MyGeom.RippenGeometrie_Y.Achse(0) * .s * ii, -(plattenDicke + MyGeom.RippenGeometrie_Y.RippenHoehe) * .s))
+                pts.Add(New PointF(ptUntenLeft * .s + MyGeom.RippenGeometrie_Y.RippenBreiteUnten * .s + MyGeom.RippenGeometrie_Y.Achse(0) * .s * ii, -(plattenDicke + MyGeom.RippenGeometrie_Y.RippenHoehe) * .s))
+                pts.Add(New PointF(ptObenLeft * .s + MyGeom.RippenGeometrie_Y.RippenBreiteOben * .s + MyGeom.RippenGeometrie_Y.Achse(0) * .s * ii, -plattenDicke * .s))
             Next
 
             pts.Add(New PointF(bauteilBreite * .s, -plattenDicke * .s))
@@ -930,7 +930,7 @@ Public Class cPreview_PlattePi
             myPen.DashPattern = dashVal
 
             For ii As Integer = 0 To MyGeom.RippenGeometrie_Y.AchsenAnzahl - 1
-                ptStart.X = (pBreite / 2 + MyGeom.RippenGeometrie_Y(0) * ii) * .s
+                ptStart.X = (pBreite / 2 + MyGeom.RippenGeometrie_Y.Achse(0) * ii) * .s
                 ' Rib axes overshoot the top and bottom faces by three quarters of a dimension
                 ' gap.
                 ptStart.Y = cDimensionLine.DimLinesGap * 0.75
@@ -1042,12 +1042,12 @@ Public Class cPreview_PlattePi
                     End If
                     For ii As Integer = 0 To MyGeom.RippenGeometrie_Y.AchsenAnzahl - 2
                         If bauteilBreite = 0 Then
-                        ElseIf MyGeom.RippenGeometrie_Y(0) = 0 Then
+                        ElseIf MyGeom.RippenGeometrie_Y.Achse(0) = 0 Then
                         Else
-                            cDimensionLine.Draw(MyGeom.RippenGeometrie_Y(0), rName)
+                            cDimensionLine.Draw(MyGeom.RippenGeometrie_Y.Achse(0), rName)
                         End If
                         ' The shift is applied even when a zero spacing is skipped.
-                        cPreviewBase.g.TranslateTransform(MyGeom.RippenGeometrie_Y(0) * cPreviewBase.s, 0.0)
+                        cPreviewBase.g.TranslateTransform(MyGeom.RippenGeometrie_Y.Achse(0) * cPreviewBase.s, 0.0)
                     Next
                     If bauteilBreite = 0 Then
                     ElseIf pBreite = 0 Then

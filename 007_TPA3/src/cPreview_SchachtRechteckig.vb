@@ -303,7 +303,7 @@ Public Class cPreview_SchachtRechteckig
 
                         With MyDataBox.LocalPosition.Results
                             'Variante 3x3hwechsel 
-                            If MyDataBox.LocalPosition.InputData.AnkerAnordnungsModus = cInputData.enAnkerAnordnungsModus.automatischTraversenhoehenwechsel AndAlso MyDataBox.LocalPosition.InputData.AnkerLage.Count = 3 Then
+                            If MyDataBox.LocalPosition.InputData.AnkerAnordnungsModus = cInputData.enAnkerAnordnungsModus.automatisch AndAlso MyDataBox.LocalPosition.InputData.AnkerLage.Count = 3 Then
                                 ' The circle appears only in the automatic mode with traverse
                                 ' height change and exactly three anchors. DrawEllipse takes the
                                 ' bounding box, so the origin moves to the centre of gravity minus

@@ -309,7 +309,7 @@ Public Class cPreview_SchachtRund
                     '#######################################
                     With MyDataBox.LocalPosition.Results
                         Select Case MyDataBox.LocalPosition.InputData.AnkerAnordnungsModus
-                            Case cInputData.enAnkerAnordnungsModus.auto
+                            Case cInputData.enAnkerAnordnungsModus.automatisch
                                 If MyDataBox.LocalPosition.InputData.AnkerLage.Count = 3 Then
                                     ' The circle is shown only in auto mode with exactly three
                                     ' anchors, and only when the centre of gravity lies within

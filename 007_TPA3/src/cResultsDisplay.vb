@@ -1407,7 +1407,7 @@ Public Class cResultsDisplay
                 myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblBreite_2 & ": ", myGeom.RippenGeometrie_Y.RippenBreiteUnten, 0))
                 ' The rib axis is computed from the part width for the Y ribs and from the part
                 ' length for the X ribs.
-                myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblAchse & ": ", myGeom.RippenGeometrie_Y.RippenAchse(myGeom.BauteilBreite), 0))
+                myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblAchse & ": ", myGeom.RippenGeometrie_Y.Achse(myGeom.BauteilBreite), 0))
             Case cInputData.enElementTyp.Platte_Kassettendecke
                 Dim myGeom As cGeometrie_PlatteKasettendecke = iInputData.Geom_PlatteKasettendecke
                 myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblLaenge & ": ", myGeom.BauteilLaenge, 0))
@@ -1416,12 +1416,12 @@ Public Class cResultsDisplay
                 myLV.Add(AddResultItem(myFont, "Y - " & My.Resources.frmGeometrie_lblDicke_1 & ": ", myGeom.RippenGeometrie_Y.RippenHoehe, 0))
                 myLV.Add(AddResultItem(myFont, "Y - " & My.Resources.frmGeometrie_lblBreite_1 & ": ", myGeom.RippenGeometrie_Y.RippenBreiteOben, 0))
                 myLV.Add(AddResultItem(myFont, "Y - " & My.Resources.frmGeometrie_lblBreite_2 & ": ", myGeom.RippenGeometrie_Y.RippenBreiteUnten, 0))
-                myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblAchse_1 & ": ", myGeom.RippenGeometrie_Y.RippenAchse(myGeom.BauteilBreite), 0))
+                myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblAchse_1 & ": ", myGeom.RippenGeometrie_Y.Achse(myGeom.BauteilBreite), 0))
 
                 myLV.Add(AddResultItem(myFont, "X - " & My.Resources.frmGeometrie_lblDicke_1 & ": ", myGeom.RippenGeometrie_X.RippenHoehe, 0))
                 myLV.Add(AddResultItem(myFont, "X - " & My.Resources.frmGeometrie_lblBreite_1 & ": ", myGeom.RippenGeometrie_X.RippenBreiteOben, 0))
                 myLV.Add(AddResultItem(myFont, "X - " & My.Resources.frmGeometrie_lblBreite_2 & ": ", myGeom.RippenGeometrie_X.RippenBreiteUnten, 0))
-                myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblAchse_2 & ": ", myGeom.RippenGeometrie_X.RippenAchse(myGeom.BauteilLaenge), 0))
+                myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblAchse_2 & ": ", myGeom.RippenGeometrie_X.Achse(myGeom.BauteilLaenge), 0))
 
             Case cInputData.enElementTyp.Wand_Standard
                 Dim myGeom As cGeometrie_WandStandard = iInputData.Geom_WandStd

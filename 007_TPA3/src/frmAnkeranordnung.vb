@@ -687,13 +687,13 @@ Public Class frmAnkeranordnung
                     Me.liAktiveGehaengeTypen_Namen.Add(My.Resources.frmAnkeranordnung_cboGehaengeTyp_SeilKette)
                     Me.liAktiveGehaengeTypen.Add(cInputData.enGehaengeTyp.SeilKette)
                 ElseIf elemTyp = cInputData.enElementTyp.Wand_Standard AndAlso _
-                        inputData.Ankertyp = cInputData.enAnkertyp.DEHA_Aufstellanker_6006_ Then
+                        inputData.Ankertyp = cInputData.enAnkertyp.LANLADEX_Aufstellanker_6006_ Then
                     Me.liAktiveGehaengeTypen_Namen.Add(My.Resources.frmAnkeranordnung_cboGehaengeTyp_Traverse)
                     Me.liAktiveGehaengeTypen.Add(cInputData.enGehaengeTyp.Traverse)
                 ElseIf elemTyp = cInputData.enElementTyp.Wand_Sandwich AndAlso ( _
-                    inputData.Ankertyp = cInputData.enAnkertyp.DEHA_Gekropfte_KK_Anker_6002_ Or _
+                    inputData.Ankertyp = cInputData.enAnkertyp.LANLADEX_Gekropfte_KK_Anker_6002_ Or _
                     inputData.Ankertyp = cInputData.enAnkertyp.Obvotra_Sandwichanker_TPA_FX Or _
-                    inputData.Ankertyp = cInputData.enAnkertyp.DEHA_Aufstellanker_6006_ _
+                    inputData.Ankertyp = cInputData.enAnkertyp.LANLADEX_Aufstellanker_6006_ _
                     ) Then
                     Me.liAktiveGehaengeTypen_Namen.Add(My.Resources.frmAnkeranordnung_cboGehaengeTyp_Traverse)
                     Me.liAktiveGehaengeTypen.Add(cInputData.enGehaengeTyp.Traverse)
@@ -1177,16 +1177,16 @@ Public Class frmAnkeranordnung
                    .AnkerLage(1).dX = .AnkerLage(3).dX AndAlso _
                    .AnkerLage(0).dY = .AnkerLage(1).dY AndAlso _
                    .AnkerLage(2).dY = .AnkerLage(3).dY Then
-                    ' Inside this With the leading dot binds to Results. Here .AnkerLage and
-                    ' .Schwerpunkt are members of Results, not of InputData.
+                    ' Inside this With the leading dot binds to Results (.Schwerpunkt); the
+                    ' anchors are read from InputData.
                     With frmMain.DataBox.LocalPosition.Results
                         Dim adXrel(1) As Single
                         Dim adYrel(1) As Single
                         Dim dTolerance = 0.01F
-                        adXrel(0) = Math.Abs(.AnkerLage(0).dX - .Schwerpunkt.X)
-                        adXrel(1) = Math.Abs(.AnkerLage(1).dX - .Schwerpunkt.X)
-                        adYrel(0) = Math.Abs(.AnkerLage(0).dY - .Schwerpunkt.Y)
-                        adYrel(1) = Math.Abs(.AnkerLage(2).dY - .Schwerpunkt.Y)
+                        adXrel(0) = Math.Abs(frmMain.DataBox.LocalPosition.InputData.AnkerLage(0).dX - .Schwerpunkt.X)
+                        adXrel(1) = Math.Abs(frmMain.DataBox.LocalPosition.InputData.AnkerLage(1).dX - .Schwerpunkt.X)
+                        adYrel(0) = Math.Abs(frmMain.DataBox.LocalPosition.InputData.AnkerLage(0).dY - .Schwerpunkt.Y)
+                        adYrel(1) = Math.Abs(frmMain.DataBox.LocalPosition.InputData.AnkerLage(2).dY - .Schwerpunkt.Y)
                         ' Both axes must be centred on the centroid within 0.01. Example: centroid
                         ' X 2.0 with anchors at 0.5 and 3.5 gives distances of 1.5 and 1.5, a
                         ' difference of 0.

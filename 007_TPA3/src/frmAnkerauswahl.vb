@@ -43,8 +43,8 @@ Public Class frmAnkerauswahl
         liAnkersystemItems.Add("- " & My.Resources.frmAnkerauswahl_Alle & " -")
         ' The order of these entries must match the Case values in
         ' cboAnkersystem_SelectedIndexChanged.
-        liAnkersystemItems.Add(My.Resources.frmAnkerauswahl_DEHA_Kugelkopfanker)
-        liAnkersystemItems.Add(My.Resources.frmAnkerauswahl_Frimeda_Ringanker)
+        liAnkersystemItems.Add(My.Resources.frmAnkerauswahl_LANLADEX_Kugelkopfanker)
+        liAnkersystemItems.Add(My.Resources.frmAnkerauswahl_Obvotra_Ringanker)
         liAnkersystemItems.Add(My.Resources.frmAnkerauswahl_HD_Anker)
 
         cboAnkersystem.Items.Clear()
@@ -120,13 +120,13 @@ Public Class frmAnkerauswahl
 
         Select Case dPos.Ankersystem
 
-            Case cInputData.enAnkersystem.DEHA_Kugelkopfanker
+            Case cInputData.enAnkersystem.LANLADEX_Kugelkopfanker
 
-                cboAnkertyp.Items.AddRange(dPos.Get_DEHA_Kugelkopfanker(index, dPos.AktiveAnkertypen).ToArray)
+                cboAnkertyp.Items.AddRange(dPos.Get_LANLADEX_Kugelkopfanker(index, dPos.AktiveAnkertypen).ToArray)
 
-            Case cInputData.enAnkersystem.Frimeda_Ringanker
+            Case cInputData.enAnkersystem.Obvotra_Ringanker
 
-                cboAnkertyp.Items.AddRange(dPos.Get_Frimeda_Ringanker(index, dPos.AktiveAnkertypen).ToArray)
+                cboAnkertyp.Items.AddRange(dPos.Get_Obvotra_Ringanker(index, dPos.AktiveAnkertypen).ToArray)
 
             Case cInputData.enAnkersystem.Hulsenanker
 
@@ -148,18 +148,18 @@ Public Class frmAnkerauswahl
 
                 temp.Clear()
                 liTypen.Clear()
-                temp = dPos.Get_DEHA_Kugelkopfanker(iTypIndex, liTypen)
+                temp = dPos.Get_LANLADEX_Kugelkopfanker(iTypIndex, liTypen)
                 For i As Integer = 0 To temp.Count - 1
-                    temp.Item(i) = My.Resources.frmAnkerauswahl_DEHA & " " & temp.Item(i)
+                    temp.Item(i) = My.Resources.frmAnkerauswahl_LANLADEX & " " & temp.Item(i)
                 Next
                 liAnker.AddRange(temp)
                 dPos.AktiveAnkertypen.AddRange(liTypen)
 
                 temp.Clear()
                 liTypen.Clear()
-                temp = dPos.Get_Frimeda_Ringanker(iTypIndex, liTypen)
+                temp = dPos.Get_Obvotra_Ringanker(iTypIndex, liTypen)
                 For i As Integer = 0 To temp.Count - 1
-                    temp(i) = My.Resources.frmAnkerauswahl_Frimeda & " " & temp(i)
+                    temp(i) = My.Resources.frmAnkerauswahl_Obvotra & " " & temp(i)
                 Next
                 liAnker.AddRange(temp)
                 dPos.AktiveAnkertypen.AddRange(liTypen)
@@ -331,9 +331,9 @@ Public Class frmAnkerauswahl
             Case 0
                 dPos.Ankersystem = cInputData.enAnkersystem.Alle
             Case 1
-                dPos.Ankersystem = cInputData.enAnkersystem.DEHA_Kugelkopfanker
+                dPos.Ankersystem = cInputData.enAnkersystem.LANLADEX_Kugelkopfanker
             Case 2
-                dPos.Ankersystem = cInputData.enAnkersystem.Frimeda_Ringanker
+                dPos.Ankersystem = cInputData.enAnkersystem.Obvotra_Ringanker
             Case 3
                 dPos.Ankersystem = cInputData.enAnkersystem.HD_Anker
 

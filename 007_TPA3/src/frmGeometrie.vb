@@ -517,7 +517,7 @@ Partial Public Class frmGeometrie
                     liNumerics.Item(5).Value = .RippenGeometrie_Y.RippenBreiteUnten
                     ' The rib spacing is read with the element width as argument. The coffered
                     ' slab reads the X direction with the length.
-                    liNumerics.Item(6).Value = .RippenGeometrie_Y.RippenAbstand(.BauteilBreite)
+                    liNumerics.Item(6).Value = .RippenGeometrie_Y.Achse(.BauteilBreite)
 
                 End With
 
@@ -531,11 +531,11 @@ Partial Public Class frmGeometrie
                     liNumerics.Item(3).Value = .RippenGeometrie_Y.RippenHoehe
                     liNumerics.Item(4).Value = .RippenGeometrie_Y.RippenBreiteOben
                     liNumerics.Item(5).Value = .RippenGeometrie_Y.RippenBreiteUnten
-                    liNumerics.Item(6).Value = .RippenGeometrie_Y.RippenAbstand(.BauteilBreite)
+                    liNumerics.Item(6).Value = .RippenGeometrie_Y.Achse(.BauteilBreite)
                     liNumerics.Item(7).Value = .RippenGeometrie_X.RippenHoehe
                     liNumerics.Item(8).Value = .RippenGeometrie_X.RippenBreiteOben
                     liNumerics.Item(9).Value = .RippenGeometrie_X.RippenBreiteUnten
-                    liNumerics.Item(10).Value = .RippenGeometrie_X.RippenAbstand(.BauteilLaenge)
+                    liNumerics.Item(10).Value = .RippenGeometrie_X.Achse(.BauteilLaenge)
 
                 End With
 
@@ -930,12 +930,12 @@ Partial Public Class frmGeometrie
                                 currentNum.Value = .RippenGeometrie_Y.RippenBreiteUnten
                             End If
                         Case liNumerics.Item(6).Name
-                            ' RippenAbstand takes the element width as argument. Set and read-back
+                            ' Achse takes the element width as argument. Set and read-back
                             ' must pass the same BauteilBreite, or the comparison uses a different
                             ' rib spacing.
-                            .RippenGeometrie_Y.RippenAbstand(.BauteilBreite) = currentNum.Value
-                            If Convert.ToSingle(currentNum.Value) <> .RippenGeometrie_Y.RippenAbstand(.BauteilBreite) Then
-                                currentNum.Value = .RippenGeometrie_Y.RippenAbstand(.BauteilBreite)
+                            .RippenGeometrie_Y.Achse(.BauteilBreite) = currentNum.Value
+                            If Convert.ToSingle(currentNum.Value) <> .RippenGeometrie_Y.Achse(.BauteilBreite) Then
+                                currentNum.Value = .RippenGeometrie_Y.Achse(.BauteilBreite)
                             End If
                     End Select
                 End With
@@ -973,9 +973,9 @@ Partial Public Class frmGeometrie
                                 currentNum.Value = .RippenGeometrie_Y.RippenBreiteUnten
                             End If
                         Case liNumerics.Item(6).Name
-                            .RippenGeometrie_Y.RippenAbstand(.BauteilBreite) = currentNum.Value
-                            If Convert.ToSingle(currentNum.Value) <> .RippenGeometrie_Y.RippenAbstand(.BauteilBreite) Then
-                                currentNum.Value = .RippenGeometrie_Y.RippenAbstand(.BauteilBreite)
+                            .RippenGeometrie_Y.Achse(.BauteilBreite) = currentNum.Value
+                            If Convert.ToSingle(currentNum.Value) <> .RippenGeometrie_Y.Achse(.BauteilBreite) Then
+                                currentNum.Value = .RippenGeometrie_Y.Achse(.BauteilBreite)
                             End If
                         Case liNumerics.Item(7).Name
                             .RippenGeometrie_X.RippenHoehe = currentNum.Value
@@ -994,9 +994,9 @@ Partial Public Class frmGeometrie
                                 currentNum.Value = .RippenGeometrie_X.RippenBreiteUnten
                             End If
                         Case liNumerics.Item(10).Name
-                            .RippenGeometrie_X.RippenAbstand(.BauteilLaenge) = currentNum.Value
-                            If Convert.ToSingle(currentNum.Value) <> .RippenGeometrie_X.RippenAbstand(.BauteilLaenge) Then
-                                currentNum.Value = .RippenGeometrie_X.RippenAbstand(.BauteilLaenge)
+                            .RippenGeometrie_X.Achse(.BauteilLaenge) = currentNum.Value
+                            If Convert.ToSingle(currentNum.Value) <> .RippenGeometrie_X.Achse(.BauteilLaenge) Then
+                                currentNum.Value = .RippenGeometrie_X.Achse(.BauteilLaenge)
                             End If
                     End Select
                 End With

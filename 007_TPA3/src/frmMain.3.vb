@@ -272,7 +272,7 @@ Partial Public Class frmMain
 
         ' The Citrix file stores enums by name via ToString, while the standalone settings store
         ' them as CInt values.
-        sVal = CStr(cSettings.GetValue("General", "Language", meldeFen.cLanguage.eLanguage.deutsch.ToString))
+        sVal = CStr(cSettings.GetValue("General", "Language", meldeFen.cLanguage.eLanguage.Germany.ToString))
         ' Enum.Parse ignores case and accepts both member names and numeric strings. A value that
         ' matches no member throws, and the settings after it are then not loaded.
         Dim lang As meldeFen.cLanguage.eLanguage = CType(CInt([Enum].Parse(GetType(meldeFen.cLanguage.eLanguage), sVal, True)), meldeFen.cLanguage.eLanguage)

@@ -9,14 +9,6 @@ Partial Public Class frmMain
 
 #Region "Member"
 
-   ''' ----------------------------------------------------------------------------------------------------
-   ''' <summary>
-   ''' Eigenes Fenster für die Ansicht aller Resultate
-   ''' </summary>
-   ''' ----------------------------------------------------------------------------------------------------
-   Private Property wPreview As frmPreview
-
-
    Friend WithEvents tsBtnBewehrungsTabelle As ToolStripButton
    Friend WithEvents tsBtnStueckliste_Artikel As ToolStripButton
    Friend WithEvents tsBtnStueckliste_Positionen As ToolStripButton

@@ -16,7 +16,6 @@ Partial Public Class frmMain
 #End Region
 #End Region
 #Region "Properties"
-    Private Property wPreview As frmPreview
 #End Region
 
 #Region "Controls"
@@ -295,9 +294,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        With cGraphSymbol_Anchor
-            .Ankersymboldicke = sValue
-        End With
+        cGraphSymbol_Anchor.Ankersymboldicke = sValue
         ' Forces the preview to repaint with the new thickness.
         wPreview.Invalidate()
 

@@ -18,17 +18,4 @@ Partial Public Class frmMain
     Friend WithEvents tsMnuItemAnkersymboldicke As ToolStripMenuItem
     Friend WithEvents tsMnuCheckUpdate As ToolStripMenuItem
     Friend WithEvents LogToolStripMenuItem As ToolStripMenuItem
-
-    ''' <summary>
-    ''' Standard is declared first, so it has value 0 and is what an enViewMode variable holds
-    ''' before any assignment; adding a member above it changes that default and the numeric values
-    ''' of the members after it.
-    ''' </summary>
-    Private Enum enViewMode
-        Standard
-        ResultsFullView
-        PreviewFullView
-        ResultsFullScreen
-        PreviewFullScreen
-    End Enum
 End Class

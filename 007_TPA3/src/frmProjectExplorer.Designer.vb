@@ -196,7 +196,7 @@ Partial Class frmProjectExplorer
         '
         'capProperties
         '
-        Me.capProperties.ActionIconType = meldeFen.CaptionLabel.enActionIcon.ArrowUp
+        Me.capProperties.ActionIconType = meldeFen.CaptionLabel.enActionIcon.Arrow
         Me.capProperties.BackColor = System.Drawing.SystemColors.ActiveCaption
         resources.ApplyResources(Me.capProperties, "capProperties")
         Me.capProperties.ForeColor = System.Drawing.SystemColors.ActiveCaptionText

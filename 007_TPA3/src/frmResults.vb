@@ -499,7 +499,7 @@ Public Class frmResults
         panErrors.Visible = False
 
         Select Case DetailsViewMode
-          Case enDetailsViewMode.aufLagerung, enDetailsViewMode.mindestmasze  '<- nutzt die gleiche Eingabemaske!
+          Case enDetailsViewMode.datenliste_aktuellePosition, enDetailsViewMode.datenliste_allePositionen  '<- nutzt die gleiche Eingabemaske!
             'you made it!!
           Case Else
             Exit Sub
@@ -602,7 +602,7 @@ Public Class frmResults
         panErrors.Visible = False
 
         Select Case DetailsViewMode
-          Case enDetailsViewMode.aufLagerung, enDetailsViewMode.mindestmasze  '<- nutzt die gleiche Eingabemaske!
+          Case enDetailsViewMode.datenliste_aktuellePosition, enDetailsViewMode.datenliste_allePositionen  '<- nutzt die gleiche Eingabemaske!
             'you made it!!
           Case Else
             Exit Sub

@@ -134,13 +134,13 @@ Public Class frmSplash
         _g.Dispose()
 
         With cboLanguages.Items
-            .Add(New ImageComboItem("Deutsch", cImage.Flag_Deutschland, cLanguage.eLanguage.Deutsch))
+            .Add(New ImageComboItem("Deutsch", cImage.Flag_Deutschland, cLanguage.eLanguage.Germany))
             .Add(New ImageComboItem("English", cImage.Flag_UK, cLanguage.eLanguage.English))
             .Add(New ImageComboItem("Francais", cImage.Flag_France, cLanguage.eLanguage.Francais))
             .Add(New ImageComboItem("Polski", cImage.Flag_Polen, cLanguage.eLanguage.Polski))
-            .Add(New ImageComboItem("Italiano", cImage.Flag_Italy, cLanguage.eLanguage.Italiano))
+            .Add(New ImageComboItem("Italiano", cImage.Flag_Italy, cLanguage.eLanguage.Italy))
             .Add(New ImageComboItem("Slovak", cImage.Flag_Slovakia, cLanguage.eLanguage.Slovak))
-            .Add(New ImageComboItem("norsk (bokmål)" & ChrW(&H202C), cImage.Flag_Norway, cLanguage.eLanguage.NorwegianBokmal))
+            .Add(New ImageComboItem("norsk (bokmål)" & ChrW(&H202C), cImage.Flag_Norway, cLanguage.eLanguage.Norwegen))
         End With
 
         ' Setting SelectedItem raises SelectedIndexChanged, which switches the culture and texts.

@@ -1,0 +1,66 @@
+Namespace Global.SellaVia.ExceptionHandling
+
+    ''' <summary>
+    ''' The exception that frmExceptionInfo shows.
+    ''' </summary>
+    Public Class ExceptionInfo
+
+        Friend ReadOnly Thrown As Exception
+
+        Public Sub New(ByVal ex As Exception)
+            Thrown = ex
+        End Sub
+
+    End Class
+
+    ''' <summary>
+    ''' Modal dialog with the message and details (type, stack trace, inner exceptions) of an
+    ''' exception. The Show... properties choose the optional parts; a checked restart box restarts
+    ''' the application when the dialog closes.
+    ''' </summary>
+    Public Class frmExceptionInfo
+        Inherits Form
+
+        Public Property UnhandledException As Boolean
+        Public Property ShowAppRestartCheckBox As Boolean
+        Public Property ShowReportErrorLabel As Boolean
+        Public Property ShowDebugButton As Boolean
+
+        Private ReadOnly lblMessage As New Label With {.Dock = DockStyle.Top, .AutoSize = False, .Height = 48}
+        Private ReadOnly lblReportError As New Label With {.Dock = DockStyle.Top, .AutoSize = False, .Height = 24, _
+            .Text = "Please report this error, with the details below, to the support."}
+        Private ReadOnly txtDetails As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True, _
+            .ScrollBars = ScrollBars.Both, .WordWrap = False}
+        Private ReadOnly panButtons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True, _
+            .FlowDirection = FlowDirection.RightToLeft}
+        Private ReadOnly btnClose As New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
+        Private ReadOnly btnDebug As New Button With {.Text = "Debug"}
+        Private ReadOnly chkRestart As New CheckBox With {.Text = "Restart application", .AutoSize = True}
+
+        Public Sub New(ByVal info As ExceptionInfo)
+            Size = New Size(640, 420)
+            StartPosition = FormStartPosition.CenterScreen
+            lblMessage.Text = info.Thrown.Message
+            txtDetails.Text = info.Thrown.ToString()
+            panButtons.Controls.AddRange(New Control() {btnClose, btnDebug, chkRestart})
+            Controls.AddRange(New Control() {txtDetails, lblReportError, lblMessage, panButtons})
+            AcceptButton = btnClose
+            AddHandler btnDebug.Click, Sub() Debugger.Break()
+        End Sub
+
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            Text = Application.ProductName & If(UnhandledException, " - Unhandled exception", " - Exception")
+            chkRestart.Visible = ShowAppRestartCheckBox
+            lblReportError.Visible = ShowReportErrorLabel
+            btnDebug.Visible = ShowDebugButton
+            MyBase.OnLoad(e)
+        End Sub
+
+        Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+            MyBase.OnFormClosed(e)
+            If chkRestart.Visible AndAlso chkRestart.Checked Then Application.Restart()
+        End Sub
+
+    End Class
+
+End Namespace
