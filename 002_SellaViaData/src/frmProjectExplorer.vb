@@ -29,12 +29,12 @@ Public Class frmProjectExplorer
 
   Private _IsCopyFromClipBoard As Boolean = False
 
-  Private _Language As Language = Nothing
-  Public Property Language() As Language
+  Private _Language As meldeFen.cLanguage = Nothing
+  Public Property Language() As meldeFen.cLanguage
     Get
       Return _Language
     End Get
-    Set(ByVal Value As Language)
+    Set(ByVal Value As meldeFen.cLanguage)
       _Language = Value
       If Not _Language Is Nothing Then
         AddHandler _Language.Changed, AddressOf _Language_Changed
@@ -293,7 +293,7 @@ Public Class frmProjectExplorer
 
   Public Sub Display(ByVal Data As StructureData)
     _Data = Data
-    If _Language Is Nothing Then _Language = New Language()
+    If _Language Is Nothing Then _Language = New meldeFen.cLanguage()
 
     Me.Show()
   End Sub

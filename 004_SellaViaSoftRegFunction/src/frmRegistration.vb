@@ -85,7 +85,7 @@ Namespace Global.SellaVia.SoftRegAuto
         End Sub
 
         Private Sub btnCheck_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCheck.Click
-            If _SoftReg.Check(txtAnswerKey.Text.Trim.ToUpper) Then
+            If _SoftReg.Check(txtAnswerKey.Text.Trim) Then
                 If _SaveKey Then
                     If _FileName = "" Then _SoftReg.Save() Else _SoftReg.Save(_FileName)
                 End If
