@@ -1,6 +1,7 @@
 Imports TPA3
 Imports Xunit
 
+<Collection("TPA3")>
 Public Class TPA3Tests
 
     ''' <summary>

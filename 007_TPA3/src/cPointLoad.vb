@@ -51,7 +51,7 @@ Public Class cPointLoad
     ''' <summary>Laden der Klasse im XML-Format aus dem übergebenen XML-Knoten.</summary>
     Public Sub LoadXML(node As Xml.XmlNode)
         Me._Num = CInt(meldeFen.cXMLWorks.GetValue(node, 1))
-        Me._Belastung = Single.Parse(meldeFen.cXMLWorks.GetValue(node.SelectSingleNode("Belastungx"), 0).ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me._Belastung = Single.Parse(meldeFen.cXMLWorks.GetValue(node.SelectSingleNode("Belastung"), 0).ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
         Me._dX = Single.Parse(meldeFen.cXMLWorks.GetValue(node.SelectSingleNode("dX"), 0).ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
         Me._dY = Single.Parse(meldeFen.cXMLWorks.GetValue(node.SelectSingleNode("dY"), 0).ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture)
         Me._SchichtNummer = CInt(meldeFen.cXMLWorks.GetValue(node.SelectSingleNode("SchichtNummer"), 1))
