@@ -161,12 +161,12 @@ Public Class frmAnkeranordnung
                 dgvAnkerLage.Columns("dY").Width = CInt((66.0F / DGV_DefaultWidth) * DGV_CurrentWidth)
                 dgvAnkerLage.Columns("dZ").Width = CInt((66.0F / DGV_DefaultWidth) * DGV_CurrentWidth)
             Else
-                ' Two coordinate columns use 44 + 2 × 99 = 242 pixels. dZ gets no width, so the
-                ' visibility loop below leaves it hidden. Example: at 324 pixels each column is
+                ' Two coordinate columns use 44 + 2 × 99 = 242 pixels. dZ keeps the minimum width
+                ' of 2, so the visibility loop below leaves it hidden. Example: at 324 pixels each column is
                 ' 132 wide.
                 dgvAnkerLage.Columns("dX").Width = CInt((99.0F / DGV_DefaultWidth) * DGV_CurrentWidth)
                 dgvAnkerLage.Columns("dY").Width = CInt((99.0F / DGV_DefaultWidth) * DGV_CurrentWidth)
-                dgvAnkerLage.Columns("dZ").Width = 0
+                dgvAnkerLage.Columns("dZ").Width = 2
             End If
 
             ' Uses the unscaled base height from the constructor times sff.Y. Example: a base of

@@ -25,7 +25,11 @@ Public Class frmSplash
     ''' The registration panel appears when fewer than this many days of licence term remain.
     ''' </summary>
     Private _LimitRemainingDays As Integer = 30
-    Private IP_AdressDalnonoWebsite As String = "203.0.113.10"
+    ''' <summary>
+    ''' The address pinged to see whether the website is reachable; the environment variable
+    ''' TPA3_WEBSITE_ADDRESS, when set, replaces the default.
+    ''' </summary>
+    Private IP_AdressDalnonoWebsite As String = If(Environment.GetEnvironmentVariable("TPA3_WEBSITE_ADDRESS"), "203.0.113.10")
     Private myCulture As Globalization.CultureInfo
     Private OS_CulturCode As String
 
