@@ -8,7 +8,7 @@ Public Class TPA3Tests
     ''' The calculation reads frmMain.DataBox (the default instance). The field is set directly:
     ''' the WithEvents property would attach frmMain's handlers, which need the loaded main window.
     ''' </summary>
-    Private Shared Function NewBox() As cDataBox
+    Friend Shared Function NewBox() As cDataBox
         Dim box As New cDataBox
         GetType(frmMain).GetField("_DataBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(TPA3.My.MyProject.Forms.frmMain, box)
         Return box
