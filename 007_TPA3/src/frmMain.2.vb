@@ -430,6 +430,8 @@ Partial Public Class frmMain
           tsBtnResultsFullView.PerformClick()
         Case frmMain.enViewMode.PreviewFullScreen
           tsBtnPreviewFullScreen.PerformClick()
+        Case frmMain.enViewMode.ResultsFullScreen
+          tsBtnResultsFullScreen.PerformClick()
         Case Else
           Exit Sub
       End Select
