@@ -1,4 +1,4 @@
-﻿Imports System.Globalization
+Imports System.Globalization
 Imports meldeFen.cGeometrie2D
 
 <Serializable()> Public Class cInputData
