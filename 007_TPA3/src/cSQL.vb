@@ -14,9 +14,10 @@ Public Class cSQL
     Public Property FirstSearchIsEmpty As Boolean = False
 
     ''' <summary>
-    ''' Sets both commands to their saved queries, or to "" (no search) for a type without one. The
-    ''' details query is chosen by anchor family (the enum name up to the first "_"), for HD anchors
-    ''' by type; both share one selection, so they return the same anchors in the same order.
+    ''' Sets both commands to their saved queries, or to "" (no search) for a type without one or a
+    ''' load group without anchor loads. The details query is chosen by anchor family (the enum
+    ''' name up to the first "_"), for HD anchors by type; both share one selection, so they return
+    ''' the same anchors in the same order.
     ''' </summary>
     Public Sub GetQuery(cmdAnkerdetails As OleDbCommand, cmdBewehrung As OleDbCommand)
         Dim inputs As cInputData = frmMain.DataBox.LocalPosition.InputData
@@ -34,11 +35,13 @@ Public Class cSQL
             Case Else
                 Exit Sub
         End Select
+        Dim werk As Boolean = (cCalculation.AktiveLastfallGruppe = 0)
+        Dim lasten As List(Of Single) = If(werk, results.AnkerLasten_Werk, results.AnkerLasten_Baustelle)
+        ' No anchor loads (an anchor count the element's calculation does not handle): no search.
+        If lasten.Count = 0 Then Exit Sub
         cmdAnkerdetails.CommandText = abfrage & "_Ankerdetails"
         cmdBewehrung.CommandText = "Bewehrung"
 
-        Dim werk As Boolean = (cCalculation.AktiveLastfallGruppe = 0)
-        Dim lasten As List(Of Single) = If(werk, results.AnkerLasten_Werk, results.AnkerLasten_Baustelle)
         ' Pull direction: 0 = axial and oblique up to 30°, 1 = up to 45°, 2 = transverse (tilting up).
         Dim winkel As Single = Math.Max(inputs.Seilneigungswinkel, results.Seilneigungswinkel)
         Dim zugrichtung As Integer = If(inputs.AnkerVerwendung = enAnkerVerwendung.Aufstellanker OrElse winkel > 45, 2, If(winkel > 30, 1, 0))
@@ -48,7 +51,7 @@ Public Class cSQL
             cmd.Parameters.Add("@ankertyp", OleDbType.VarWChar).Value = inputs.Ankertyp.ToString
             cmd.Parameters.Add("@betonklasse", OleDbType.Integer).Value = If(werk, inputs.Betonklasse_Werk, inputs.Betonklasse_Baustelle)
             cmd.Parameters.Add("@zugrichtung", OleDbType.Integer).Value = zugrichtung
-            cmd.Parameters.Add("@ankerlast", OleDbType.Double).Value = If(lasten.Count > 0, lasten.Max(), 0)
+            cmd.Parameters.Add("@ankerlast", OleDbType.Double).Value = lasten.Max()
             cmd.Parameters.Add("@suchlauf", OleDbType.Integer).Value = If(cCalculation.SearchRunIndex = 1 OrElse FirstSearchIsEmpty, 1, 0)
             ' Geometry is in cm, the tables in mm.
             cmd.Parameters.Add("@bauteildicke", OleDbType.Double).Value = GetBauteilDicke(inputs) * 10

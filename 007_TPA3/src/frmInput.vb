@@ -482,9 +482,9 @@ Public Class frmInput
         With wGewicht
             Select Case elemTyp
 
-                Case cInputData.enElementTyp.Balken_Rechteck,
-                    cInputData.enElementTyp.Stuetze,
-                    cInputData.enElementTyp.Wand_Standard
+                Case cInputData.enElementTyp.Platte_Standard,
+                    cInputData.enElementTyp.Platte_Pi,
+                    cInputData.enElementTyp.Platte_Kassettendecke
 
                     .panSpezGewicht.Visible = False
                     .lblSpezGewicht.Location = New Point(CInt(12 * .sff.X), CInt(41 * .sff.Y))

@@ -131,7 +131,8 @@ Partial Public Class frmLastfall
                     'Sandwichelement + WS: Standardwert 1kN, Einstellung nicht möglich 
                     cboSchalungshaftung.SelectedIndex = 0
                 Case Else
-                    cboSchalungshaftung.SelectedIndex = .Schalungshaftung
+                    ' Pipes and walls offer "no adhesion" as their only entry.
+                    cboSchalungshaftung.SelectedIndex = Math.Min(.Schalungshaftung, cboSchalungshaftung.Items.Count - 1)
             End Select
             ' The label mirrors the plant selection. It throws if no class was selected.
             lblBeton_WerkTransport_Value.Text = cboBeton_Werk.SelectedItem.ToString
