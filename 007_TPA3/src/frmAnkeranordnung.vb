@@ -106,7 +106,7 @@ Public Class frmAnkeranordnung
 
             ' Neuen Inhalt und Spalten hinzufügen
             If .AnkerLage.Count > 0 Then
-                dgvAnkerLage.DataSource = .AnkerLage
+                dgvAnkerLage.DataSource = New BindingSource(.AnkerLage, Nothing)
             Else
                 ' With no anchors nothing is bound, so the same column names are added by hand.
                 ' The lookups by name below need these columns to exist either way.

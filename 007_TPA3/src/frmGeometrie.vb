@@ -123,7 +123,7 @@ Partial Public Class frmGeometrie
         ' A non-empty list is bound and supplies the columns. An empty list cannot be bound that
         ' way, so the five required columns are added by hand to keep the headers visible.
         If l.Aussparungen.Count > 0 Then
-            dgvAussparungen.DataSource = l.Aussparungen
+            dgvAussparungen.DataSource = New BindingSource(l.Aussparungen, Nothing)
 
             For Each tempCol As DataGridViewColumn In dgvAussparungen.Columns
                 For Each rCol As String In liRequiredColNames
@@ -221,7 +221,7 @@ Partial Public Class frmGeometrie
         Next
 
         If l.Aussparungen.Count > 0 Then
-            dgvAussparungen.DataSource = l.Aussparungen
+            dgvAussparungen.DataSource = New BindingSource(l.Aussparungen, Nothing)
         Else
             With dgvAussparungen
                 .Columns.Add("Num", "Num")
@@ -294,7 +294,7 @@ Partial Public Class frmGeometrie
         Next
 
         If l.WandSchichten.Item(layerIndex).Aussparungen.Count > 0 Then
-            dgvAussparungen.DataSource = l.WandSchichten.Item(layerIndex).Aussparungen
+            dgvAussparungen.DataSource = New BindingSource(l.WandSchichten.Item(layerIndex).Aussparungen, Nothing)
         Else
             With dgvAussparungen
                 .Columns.Add("Num", "Num")
@@ -365,7 +365,7 @@ Partial Public Class frmGeometrie
                 dgvWandSchichten.Columns.RemoveAt(0)
             Next
 
-            dgvWandSchichten.DataSource = l.WandSchichten
+            dgvWandSchichten.DataSource = New BindingSource(l.WandSchichten, Nothing)
 
             For Each col As System.Windows.Forms.DataGridViewColumn In Me.dgvWandSchichten.Columns
                 col.MinimumWidth = 2

@@ -70,7 +70,7 @@ Public Class frmGewicht
                 Me.dgvSpezGewichte.Columns.RemoveAt(0)
             Next
 
-            Me.dgvSpezGewichte.DataSource = .Geom_WandSandwich.WandSchichten
+            Me.dgvSpezGewichte.DataSource = New BindingSource(.Geom_WandSandwich.WandSchichten, Nothing)
 
             ' Every column is first collapsed to width 2 and hidden. Only the columns given a
             ' width below end up wider than 2 and are made visible by the later loop, so any other
@@ -131,7 +131,9 @@ Public Class frmGewicht
             ' as the bound properties. The layout code below then works in both cases, and the
             ' header row still shows.
             If G.Punktlasten.Count > 0 Then
-                Me.dgvPointLoads.DataSource = G.Punktlasten
+                ' Through a BindingSource, as for every list-bound grid: Mono makes the columns of
+                ' a plain list read-only.
+                Me.dgvPointLoads.DataSource = New BindingSource(G.Punktlasten, Nothing)
             Else
                 With Me.dgvPointLoads
                     .Columns.Add("Num", "Num")
@@ -229,7 +231,7 @@ Public Class frmGewicht
             Dim G As cGeometrie_PlatteStandard = .GetCurrentGeometry
 
             If G.Linienlasten.Count > 0 Then
-                Me.dgvLinearLoads.DataSource = G.Linienlasten
+                Me.dgvLinearLoads.DataSource = New BindingSource(G.Linienlasten, Nothing)
             Else
                 With Me.dgvLinearLoads
                     .Columns.Add("Num", "Num")
@@ -490,8 +492,6 @@ Public Class frmGewicht
     Private Sub dgvLinearloads_RowEnter(sender As Object, e As DataGridViewCellEventArgs)
 
         With frmMain.DataBox.LocalPosition.InputData
-            Call .RemoveEventHandlers()
-
             Dim G As cGeometrie_PlatteStandard = .GetCurrentGeometry
             With G.Linienlasten
                 ' The selection is written and the preview invalidated only when the row actually
@@ -507,8 +507,6 @@ Public Class frmGewicht
     Private Sub dgvPointLoads_RowEnter(sender As Object, e As DataGridViewCellEventArgs)
 
         With frmMain.DataBox.LocalPosition.InputData
-            Call .RemoveEventHandlers()
-
             Dim G As cGeometrie_PlatteStandard = .GetCurrentGeometry
             With G.Punktlasten
                 If .SelectedIndex <> e.RowIndex Then
@@ -540,7 +538,6 @@ Public Class frmGewicht
                 End With
 
         End Select
-        frmMain.DataBox.LocalPosition.InputData.RemoveEventHandlers()
 
     End Sub
     ''' <summary>
