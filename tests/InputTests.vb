@@ -1,0 +1,76 @@
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+Imports TPA3
+Imports Xunit
+Imports ElementTyp = TPA3.cInputData.enElementTyp
+
+''' <summary>
+''' The input pages as a user drives them, on a new DataBox put into frmMain for the test and put
+''' back afterwards (the other TPA3 tests share frmMain): every input change recalculates.
+''' </summary>
+<Collection("TPA3")>
+Public Class InputTests
+
+    Private Shared Sub WithNewBox(work As Action(Of cDataBox))
+        RuntimeHelpers.RunClassConstructor(GetType(AnchorDatabaseTests).TypeHandle)
+        Dim field As FieldInfo = GetType(frmMain).GetField("_DataBox", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim main As frmMain = TPA3.My.MyProject.Forms.frmMain
+        Dim old As Object = field.GetValue(main)
+        Dim box As New cDataBox
+        field.SetValue(main, box)
+        Try
+            work(box)
+        Finally
+            field.SetValue(main, old)
+        End Try
+    End Sub
+
+    Private Shared Function Page(Of T)(input As frmInput, name As String) As T
+        Return DirectCast(GetType(frmInput).GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(input), T)
+    End Function
+
+    ' Part and type picked on the general page, starting from the four-anchor slab: a wall offers one
+    ' adhesion entry ("none"); the sandwich wall is first calculated with the four anchors of the
+    ' standard wall, which it does not carry. Line loads are offered where they are calculated.
+    <Theory>
+    <InlineData(1, 0, ElementTyp.Wand_Standard, False)>
+    <InlineData(1, 1, ElementTyp.Wand_Sandwich, False)>
+    <InlineData(0, 1, ElementTyp.Platte_Pi, True)>
+    Public Sub ChoosingAnElementTypeSetsUpThePagesAndPicksAnAnchor(part As Integer, typ As Integer, expected As ElementTyp, lineLoads As Boolean)
+        WithNewBox(Sub(box)
+                       Using input As New frmInput
+                           input.Show()
+                           Dim auswahl = Page(Of frmAuswahlAllgemein)(input, "wAuswahlAllgemein")
+                           auswahl.cboHebendesElement.SelectedIndex = part
+                           auswahl.cboElementTyp.SelectedIndex = typ
+                           input.tabMainInput.SelectedIndex = 2
+
+                           Assert.Equal(expected, box.LocalPosition.InputData.ElementTyp)
+                           Assert.NotEqual("", box.LocalPosition.InputData.SelectedAnchorMarking)
+                           Assert.Equal(lineLoads, Page(Of frmGewicht)(input, "wGewicht").panLinienlasten.Visible)
+                       End Using
+                   End Sub)
+    End Sub
+
+    ' Selecting a point-load row leaves it editable (Mono makes columns bound straight to a list
+    ' read-only) and the recalculation on: slab 5 x 2.5 x 0.2 m at 50 kN/m³ plus 2 x 10 kN.
+    <Fact>
+    Public Sub PointLoadRowSelectedStaysEditableAndRecalculates()
+        WithNewBox(Sub(box)
+                       Dim data = box.LocalPosition.InputData
+                       For i As Integer = 1 To 2
+                           data.GetCurrentGeometry().Punktlasten.AddLoad(New cPointLoad(i, 10, 100 * i, 100, 1, data.GetCurrentGeometry()))
+                       Next
+                       Using gewicht As New frmGewicht
+                           gewicht.Show()
+                           gewicht.DoPage()
+                           gewicht.dgvPointLoads.CurrentCell = gewicht.dgvPointLoads.Rows(1).Cells("Belastung")
+                           Assert.False(gewicht.dgvPointLoads.CurrentCell.ReadOnly)
+
+                           data.SpezGewicht = 50
+                           Assert.Equal(145, box.LocalPosition.Results.Gewicht, 1)
+                       End Using
+                   End Sub)
+    End Sub
+
+End Class
