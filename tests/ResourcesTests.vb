@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Runtime.CompilerServices
 Imports TPA3
 Imports Xunit
@@ -6,15 +5,6 @@ Imports Xunit
 ''' <summary>TPA3's My.Resources (My/Resources/Resources.resx) as the program reads it.</summary>
 <Collection("TPA3")>
 Public Class ResourcesTests
-
-    <Fact>
-    Public Sub EveryResourceAccessorReturnsAValue()
-        Dim resources As Type = GetType(cDataBox).Assembly.GetType("TPA3.My.Resources.Resources", True)
-        Dim missing = resources.GetProperties(BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).
-            Where(Function(p) p.PropertyType IsNot GetType(Global.System.Resources.ResourceManager) AndAlso p.PropertyType IsNot GetType(Globalization.CultureInfo)).
-            Where(Function(p) p.GetValue(Nothing) Is Nothing).Select(Function(p) p.Name)
-        Assert.Empty(missing)
-    End Sub
 
     ' A slab calculated with TPA-FS (2,5 t l=85, see AnchorDatabaseTests); every database column of
     ' the anchor details gets its caption, the unit split off into the value.

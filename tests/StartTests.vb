@@ -25,20 +25,4 @@ Public Class StartTests
         End Using
     End Sub
 
-    ''' <summary>
-    ''' The first calculation picks the first anchor for the working copy; that is no change to a
-    ''' stored position without a chosen anchor, but choosing another anchor is.
-    ''' </summary>
-    <Fact>
-    Public Sub WorkingCopy_CalculatedDefaultAnchorIsNoChange()
-        Dim box = TPA3Tests.NewBox()
-        box.Calculation.CalculateAnchorPositions_AutoMode()
-        box.Calculation.Calculate()
-        Assert.NotEqual("", box.LocalPosition.InputData.SelectedAnchorMarking)
-        Assert.True(box.CurrentPosition.InputData.DataEquals(box.LocalPosition.InputData))
-
-        box.LocalPosition.InputData.SelectedAnchorMarking = "another anchor"
-        Assert.False(box.CurrentPosition.InputData.DataEquals(box.LocalPosition.InputData))
-    End Sub
-
 End Class

@@ -36,7 +36,7 @@ namespace SellaVia.Update.WpfDialog
                 UpdateSearchCompleted(this, EventArgs.Empty);
 
             if (result.Status == UpdateState.UpdateFound &&
-                MessageBox.Show(string.Format("Version {0} of {1} is available:{2}{3}{2}{2}Open the download link now?", result.Version, _productName, Environment.NewLine, result.UpdateLink),
+                MessageBox.Show(string.Format("Version {0} von {1} ist verfügbar:{2}{3}{2}{2}Download-Link jetzt öffnen?", result.Version, _productName, Environment.NewLine, result.UpdateLink),
                     _productName, MessageBoxButtons.YesNo, MessageBoxIcon.Information) == DialogResult.Yes)
                 Process.Start(result.UpdateLink);
         }

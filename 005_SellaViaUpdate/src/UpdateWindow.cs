@@ -21,7 +21,7 @@ namespace SellaVia.Update.WpfDialog
 
         public UpdateWindow()
         {
-            Text = "Check for updates";
+            Text = "Nach Updates suchen";
             FormBorderStyle = FormBorderStyle.FixedDialog;
             MaximizeBox = false;
             MinimizeBox = false;
@@ -33,7 +33,7 @@ namespace SellaVia.Update.WpfDialog
             _link.SetBounds(12, 56, 396, 20);
             _link.Visible = false;
             _link.LinkClicked += (sender, e) => Process.Start(_link.Text);
-            Button close = new Button { Text = "Close", DialogResult = DialogResult.Cancel };
+            Button close = new Button { Text = "Schließen", DialogResult = DialogResult.Cancel };
             close.SetBounds(333, 95, 75, 25);
             CancelButton = close;
             Controls.AddRange(new Control[] { _status, _progress, _link, close });
@@ -54,7 +54,7 @@ namespace SellaVia.Update.WpfDialog
         private void Search()
         {
             _uiContext = SynchronizationContext.Current;
-            _status.Text = string.Format("Searching for a newer version of {0} {1} ...", Application.ProductName, _currentVersion);
+            _status.Text = string.Format("Suche nach einer neueren Version von {0} {1} ...", Application.ProductName, _currentVersion);
             ProgramData data = new ProgramData { Name = Application.ProductName, MajorRelease = _currentVersion.Major.ToString(), MinorRelease = _currentVersion.Minor.ToString(), Build = _currentVersion.Build.ToString(), Revision = _currentVersion.Revision.ToString() };
             ThreadPool.QueueUserWorkItem(state => _manager.SearchUpdate(data));
         }
@@ -64,14 +64,14 @@ namespace SellaVia.Update.WpfDialog
             _progress.Visible = false;
             if (result.Status == UpdateState.UpdateFound)
             {
-                _status.Text = string.Format("Version {0} of {1} is available for download:", result.Version, Application.ProductName);
+                _status.Text = string.Format("Version {0} von {1} steht zum Download bereit:", result.Version, Application.ProductName);
                 _link.Text = result.UpdateLink;
                 _link.Visible = true;
             }
             else if (result.Status == UpdateState.NoUpdateFound)
-                _status.Text = string.Format("{0} {1} is up to date.", Application.ProductName, _currentVersion);
+                _status.Text = string.Format("{0} {1} ist aktuell.", Application.ProductName, _currentVersion);
             else
-                _status.Text = "The update search failed: the update server did not answer or its update information could not be read.";
+                _status.Text = "Die Suche nach Updates ist fehlgeschlagen: Der Update-Server hat nicht geantwortet oder seine Update-Informationen waren nicht lesbar.";
         }
     }
 }

@@ -44,9 +44,6 @@ Imports meldeFen.cGeometrie2D
         SchachtKasten_Rund
         SchachtKasten_Rechteckig
         Kein
-        SandwichPlusWS
-        SandwichPlusWS2
-        TT
     End Enum
 
     Public Enum enDeckelModus As Integer
@@ -694,16 +691,6 @@ Imports meldeFen.cGeometrie2D
             End If
         End Set
     End Property
-
-    ''' <summary>
-    ''' The first anchor of the parent's calculated selection, or "" when there is none.
-    ''' </summary>
-    Private Function FirstAnchorMarking() As String
-        If _ParentElement Is Nothing OrElse _ParentElement.Results.dsSelAnchors_Ankerdetails Is Nothing Then Return ""
-        Dim dt As System.Data.DataTable = _ParentElement.Results.dsSelAnchors_Ankerdetails.Tables("SelectedAnchors")
-        If dt.Rows.Count = 0 Then Return ""
-        Return CStr(dt.Rows(0).Item(cResultsDisplay.GetFullColumnName(dt, "Artikelbezeichnung", 0)))
-    End Function
 
     Public Property ParentElement() As cDataElement
         Get
@@ -1672,8 +1659,7 @@ Imports meldeFen.cGeometrie2D
         If Not Me.Ankertyp = data.Ankertyp Then Return False
         If Not Me.MatAusfuehrung = data.MatAusfuehrung Then Return False
         If Not Me.Lastaufnahmemittel_Hulsenanker = data.Lastaufnahmemittel_Hulsenanker Then Return False
-        ' An empty marking stands for the anchor the calculation takes first (SetCurrentAnchor).
-        If Not Me.SelectedAnchorMarking = data.SelectedAnchorMarking AndAlso Not (Me.SelectedAnchorMarking = "" AndAlso data.SelectedAnchorMarking = data.FirstAnchorMarking) Then Return False
+        If Not Me.SelectedAnchorMarking = data.SelectedAnchorMarking Then Return False
 
         Return True
     End Function

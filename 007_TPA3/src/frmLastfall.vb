@@ -125,14 +125,13 @@ Partial Public Class frmLastfall
             cboBeton_Werk.SelectedItem = .Betonklasse_Werk.ToString & " N/mm²"
             Select Case .ElementTyp
                 ' For these element types the first adhesion entry is always shown.
-                Case cInputData.enElementTyp.SandwichPlusWS, _
-                     cInputData.enElementTyp.SandwichPlusWS2, _
-                     cInputData.enElementTyp.TT
+                Case cInputData.enElementTyp.Rohr, _
+                     cInputData.enElementTyp.Wand_Standard, _
+                     cInputData.enElementTyp.Wand_Sandwich
                     'Sandwichelement + WS: Standardwert 1kN, Einstellung nicht möglich 
                     cboSchalungshaftung.SelectedIndex = 0
                 Case Else
-                    ' Pipes and walls offer "no adhesion" as their only entry.
-                    cboSchalungshaftung.SelectedIndex = Math.Min(.Schalungshaftung, cboSchalungshaftung.Items.Count - 1)
+                    cboSchalungshaftung.SelectedIndex = .Schalungshaftung
             End Select
             ' The label mirrors the plant selection. It throws if no class was selected.
             lblBeton_WerkTransport_Value.Text = cboBeton_Werk.SelectedItem.ToString
@@ -364,9 +363,9 @@ Partial Public Class frmLastfall
 
             Select Case .ElementTyp
                 ' For these element types the selection is ignored and Keine is stored.
-                Case cInputData.enElementTyp.SandwichPlusWS, _
-                     cInputData.enElementTyp.SandwichPlusWS2, _
-                     cInputData.enElementTyp.TT
+                Case cInputData.enElementTyp.Rohr, _
+                     cInputData.enElementTyp.Wand_Standard, _
+                     cInputData.enElementTyp.Wand_Sandwich
                     'Sandwichelement + WS: Standardwert 1kN, Einstellung nicht möglich 
                     .Schalungshaftung = cInputData.enSchalungshaftung.Keine
                 Case Else

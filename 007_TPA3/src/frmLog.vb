@@ -9,7 +9,7 @@ Namespace Global.SellaVia
         Private ReadOnly rtbLog As New RichTextBox With {.Dock = DockStyle.Fill, .ReadOnly = True}
 
         Public Sub New()
-            Text = Application.ProductName & " - Log"
+            Text = Application.ProductName & " - Protokoll"
             Size = New Size(750, 550)
             StartPosition = FormStartPosition.CenterParent
             Controls.Add(rtbLog)
