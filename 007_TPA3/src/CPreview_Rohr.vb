@@ -97,7 +97,7 @@ Public Class cPreview_Rohr
                 Dim pts(0) As PointF
                 pts(0).X = 0
                 pts(0).Y = 0
-                g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, pts)
+                TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, pts)
                 FireNullChanged_TOP_Platte(pts(0))
 
                 ' Positive model Y points up from here. gsNull holds this flipped origin.
@@ -480,7 +480,7 @@ Public Class cPreview_Rohr
                 Dim pts(0) As PointF
                 pts(0).X = 0
                 pts(0).Y = 0
-                g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, pts)
+                TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, pts)
                 FireNullChanged_TOP_Platte(pts(0))
 
                 g.ScaleTransform(1, -1)

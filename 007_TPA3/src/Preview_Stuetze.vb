@@ -413,7 +413,7 @@ Public Class cPreview_Stuetze
         Dim pt() As PointF = {New PointF(0, 0)}
         ' The corner is turned into page coordinates and reported, because mouse positions are
         ' given relative to that point.
-        g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, pt)
+        TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, pt)
         FireNullChanged_TOP_Platte(pt(0))
 
         g.ScaleTransform(1, -1)

@@ -173,7 +173,7 @@ Public Class cPreviewBase
                     .ScaleTransform(1, -1)
                     ' This turns the pixel position into model coordinates through the inverse
                     ' of the transforms on g.
-                    .TransformPoints(CoordinateSpace.World, CoordinateSpace.Page, myPoints)
+                    TransformPoints(g, CoordinateSpace.World, CoordinateSpace.Page, myPoints)
                     pt = myPoints(0)
                     ptMouseCurrent = New PointF(pt.X, pt.Y)
                     FireInvalidateDrawingSurface(sender)
@@ -222,6 +222,17 @@ Public Class cPreviewBase
         g.DrawString(ViewName, fnt, New SolidBrush(Color.Gray), 0, 0)
         g.ResetTransform()
     End Sub
+    ''' <summary>
+    ''' Graphics.TransformPoints between World and Page, done with the world transform of gr,
+    ''' as libgdiplus (Mono) leaves the points of Graphics.TransformPoints unchanged.
+    ''' </summary>
+    Protected Shared Sub TransformPoints(gr As Graphics, destSpace As CoordinateSpace, srcSpace As CoordinateSpace, pts() As PointF)
+        Using m As Matrix = gr.Transform
+            If destSpace = CoordinateSpace.World Then m.Invert()
+            m.TransformPoints(pts)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' This draws a dashed cross that splits the area into four quarters, inset 4 pixels from
     ''' the edges, in g's current coordinates. For 200 by 100, the horizontal line runs at y=50

@@ -147,7 +147,7 @@ Public Class cPreview_BalkenBinder
             Dim arrNull() As PointF = {New PointF(0, 0)}
             ' The plot origin is converted to page coordinates before the Y flip and reported, so
             ' the drag handling can place symbols against the same origin.
-            g.TransformPoints(Drawing2D.CoordinateSpace.Page,
+            TransformPoints(g, Drawing2D.CoordinateSpace.Page,
                               Drawing2D.CoordinateSpace.World,
                               arrNull)
             Me.FireNullChanged_TOP_Platte(arrNull(0))

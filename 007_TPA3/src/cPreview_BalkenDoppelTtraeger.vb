@@ -395,7 +395,7 @@ Public Class cPreview_BalkenDoppelTtraeger
                 qp(0) = New PointF(0.0F, 0.0F)
                 ' The origin is converted to page coordinates before the Y flip and then
                 ' published. MouseUp_TOP and Draw_TOP_Moving translate to ptNull_TOP_Platte.
-                g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, qp)
+                TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, qp)
                 FireNullChanged_TOP_Platte(qp(0))
 
                 'Y-Achse zeigt nach oben

@@ -48,7 +48,7 @@ Public Class cPreview_PlatteKasettendecke
         Dim pt() As PointF = {New PointF(0, 0)}
         ' The plate zero is converted to page coordinates before the flip, so listeners get the
         ' screen position of the bottom-left corner.
-        g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, pt)
+        TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, pt)
         FireNullChanged_TOP_Platte(pt(0))
 
         ' The y axis is flipped only after gs is saved and the zero point is reported. gs and

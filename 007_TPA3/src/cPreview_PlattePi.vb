@@ -281,7 +281,7 @@ Public Class cPreview_PlattePi
         Dim pts As PointF() = {New PointF(0, 0)}
         ' The origin is reported in page coordinates before the flip. The point (0, 0) is not
         ' moved by the flip.
-        cPreviewBase.g.TransformPoints(CoordinateSpace.Page, CoordinateSpace.World, pts)
+        TransformPoints(cPreviewBase.g, CoordinateSpace.Page, CoordinateSpace.World, pts)
         FireNullChanged_TOP_Platte(pts(0))
         cPreviewBase.g.ScaleTransform(1, -1)
         gsNull = cPreviewBase.g.Save()

@@ -302,7 +302,7 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
                     Dim PointsNullPt() As PointF = {New PointF(0, 0)}
                     ' Page position of the world origin. Starting the clip rectangle at minus
                     ' its X makes the band cover the full preview width from the left edge.
-                    g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, PointsNullPt)
+                    TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, PointsNullPt)
 
                     Dim DrawingArea As Rectangle
                     Select Case .ElementTyp
@@ -380,7 +380,7 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
                     gsNull = g.Save  'Update the "NullStatus"
 
                     Dim PointsNullPt2() As PointF = {New PointF(0, 0)}
-                    g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, PointsNullPt2)
+                    TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, PointsNullPt2)
                     ' The hook band's top and height add up to the base height plus
                     ' TotalHeight * s, so the band ends at the top of the symbol. The base is
                     ' DeckelDicke for a shaft with SchachtKasten_InSohleInnen and the element
@@ -761,7 +761,7 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
                 ' handlers rebuild this transform from ptNull_TOP_Platte to convert clicks and
                 ' drags.
                 Dim PointsNullPt() As PointF = {New PointF(0, 0)}
-                g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, PointsNullPt)
+                TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, PointsNullPt)
                 FireNullChanged_TOP_Platte(PointsNullPt(0))
                 g.ScaleTransform(1, -1)
                 gsNull = g.Save  'Update the "NullStatus"
@@ -1734,7 +1734,7 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
             ' applies the inverse to the click point.
             .TranslateTransform(ptNull_TOP_Platte.X, ptNull_TOP_Platte.Y)
             .ScaleTransform(1, -1)
-            .TransformPoints(Drawing2D.CoordinateSpace.World, Drawing2D.CoordinateSpace.Page, pts)
+            TransformPoints(g, Drawing2D.CoordinateSpace.World, Drawing2D.CoordinateSpace.Page, pts)
             ptMouseMove = pts(0)
             ' ptMousePrevious and ptMouseCurrent stay in flipped pixels. ptMouseMove is
             ' divided by s into model units for the hit tests.

@@ -175,7 +175,7 @@ Public Class cPreview_SchachtRechteckig
                 ' The page position of the element corner is reported out. Draw_TOP_Moving repeats
                 ' the same translate-and-flip from ptNull_TOP_Platte, so dragged symbols line up
                 ' with this drawing only while both points agree.
-                g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, ptPoint)
+                TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, ptPoint)
                 FireNullChanged_TOP_Platte(ptPoint(0))
                 g.ScaleTransform(1, -1)
                 gsNull = g.Save

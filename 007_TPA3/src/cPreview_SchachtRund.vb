@@ -178,7 +178,7 @@ Public Class cPreview_SchachtRund
             ' lower-left corner of the bounding square in page coordinates.
             Dim ptFirstNull(0) As PointF 'Record Origin of coordinate system in device units
             ptFirstNull(0) = New PointF(0, 0) 'With null-reference-point
-            g.TransformPoints(CoordinateSpace.Page, CoordinateSpace.World, ptFirstNull)
+            TransformPoints(g, CoordinateSpace.Page, CoordinateSpace.World, ptFirstNull)
             'Fire Origin of coordinate system in device units to ScreenPreview-Form
             FireNullChanged_TOP_Platte(ptFirstNull(0))
 

@@ -258,7 +258,7 @@ Public Class cPreview_WandSandwich
 
                     gs = cPreviewBase.g.Save()      'verwendet für BBox
                     Dim aPt() As PointF = New PointF() {New PointF(0, 0)}
-                    cPreviewBase.g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, aPt)
+                    TransformPoints(cPreviewBase.g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, aPt)
                     ' Reports the layer origin in page coordinates on every call. In the Top view
                     ' the last call is for layer 0, so its origin is the position reported last.
                     FireNullChanged_TOP_Wand(aPt(0))
@@ -905,7 +905,7 @@ Public Class cPreview_WandSandwich
                     gs = cPreviewBase.g.Save()      'verwendet für BBox
 
                     Dim aPt() As PointF = New PointF() {New PointF(0, 0)}
-                    cPreviewBase.g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, aPt)
+                    TransformPoints(cPreviewBase.g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, aPt)
                     ' The last Draw_FRONT call in a paint is for the selected layer, so its origin
                     ' is the one reported last.
                     FireNullChanged_TOP_Platte(aPt(0))

@@ -215,7 +215,7 @@ Public Class cPreview_WandStd
         ' ------------------
         ' Sets the initial reference point  (not rotaded)
         Dim ptszNull_Global() As PointF = {New PointF(0, 0)}
-        g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, ptszNull_Global)
+        TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, ptszNull_Global)
 
         ' This publishes the page position of the model origin. The mouse handlers translate
         ' by ptNull_TOP_Wand and flip Y in the same way, so both must agree.
@@ -580,7 +580,7 @@ Public Class cPreview_WandStd
         '## Hier eingesetzt
         ' Sets the initial reference point  (not rotaded)
         Dim ptszNull_Global() As PointF = {New PointF(0, 0)}
-        g.TransformPoints(Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, ptszNull_Global)
+        TransformPoints(g, Drawing2D.CoordinateSpace.Page, Drawing2D.CoordinateSpace.World, ptszNull_Global)
         ' The front view publishes its origin through the plate event; clicks in this view are
         ' handled by the plate handlers.
         FireNullChanged_TOP_Platte(ptszNull_Global(0))
@@ -1009,7 +1009,7 @@ Public Class cPreview_WandStd
             ' leaves g's transform changed; Draw begins with ResetTransform.
             .TranslateTransform(ptNull_TOP_Wand.X, ptNull_TOP_Wand.Y)
             .ScaleTransform(1, -1)
-            .TransformPoints(Drawing2D.CoordinateSpace.World, Drawing2D.CoordinateSpace.Page, ptTransform)
+            TransformPoints(g, Drawing2D.CoordinateSpace.World, Drawing2D.CoordinateSpace.Page, ptTransform)
             ptMouse = ptTransform(0)
 
             ptMousePrevious = New PointF(ptMouse.X, ptMouse.Y)
