@@ -11,6 +11,7 @@ Public Class HDPrintPreviewDialog
     Private _PrintDialog As PrintDialog
     Private _VisiblePages As Integer = 1
     Private _TotalPages As Integer = 0
+    Private _PrintController As PrintController
 
     '--------------------------------------------------------------------------
     '   Properties
@@ -26,7 +27,12 @@ Public Class HDPrintPreviewDialog
             _PrintDocument = value
             AddPrintDocumentHandlers(_PrintDocument)
             ' Handlers are attached before the preview gets the document, because rendering the
-            ' preview raises the print events that count the pages.
+            ' preview raises the print events that count the pages. Mono's preview control puts its
+            ' preview controller into the document only if the document has no status-dialog
+            ' controller (as Mono's PrintDialog leaves it) and keeps it there, so the document's own
+            ' controller is kept for printing and given back when the form closes.
+            _PrintController = value?.PrintController
+            If value IsNot Nothing Then value.PrintController = Nothing
             PrintPreviewControl1.Document = _PrintDocument
         End Set
     End Property
@@ -271,11 +277,14 @@ Public Class HDPrintPreviewDialog
         ' Printing raises the same events, so the page count is taken again.
         PrintDialog.Document = _PrintDocument
         If PrintDialog.ShowDialog() = DialogResult.OK Then
+            Dim previewController As PrintController = _PrintDocument.PrintController
+            _PrintDocument.PrintController = _PrintController
             Try
                 _PrintDocument.Print()
             Catch ex As Exception
 
             End Try
+            _PrintDocument.PrintController = previewController
         End If
     End Sub
 
@@ -371,6 +380,7 @@ Public Class HDPrintPreviewDialog
     Private Sub PrintPreviewDialogPlus_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' The caller's document may outlive this form, so the handlers are removed when it closes.
         RemovePrintDocumentHandlers(_PrintDocument)
+        If _PrintDocument IsNot Nothing Then _PrintDocument.PrintController = _PrintController
         My.Settings.WindowState = Me.WindowState
         ' Bounds are saved only in the Normal state, so maximized or minimized bounds never
         ' replace the restore bounds.
