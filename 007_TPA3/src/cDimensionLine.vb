@@ -105,7 +105,10 @@ Public Class cDimensionLine
         g.DrawString(strLenght, TextFont, brushText, pStart.X + (pEnd.X - pStart.X) / 2, pStart.Y, TextFormat)
         Dim sz As SizeF = g.MeasureString(strLenght, TextFont)
         ' The label area is cut out of the clip so the lines drawn next break around the text. It
-        ' must come before the lines. The clip stays reduced after Draw returns.
+        ' must come before the lines. The clip stays reduced after Draw returns. An infinite clip
+        ' is first bounded to the visible area: libgdiplus (Mono) cannot cut a turned rectangle
+        ' out of an infinite clip (vertical dimension lines on a printer page).
+        If g.Clip.IsInfinite(g) Then g.SetClip(g.VisibleClipBounds)
         g.ExcludeClip(New Rectangle(pStart.X + (pEnd.X - pStart.X) / 2 - (sz.Width / 2), _
                                     pStart.Y - (sz.Height / 2), _
                                     sz.Width, sz.Height))
