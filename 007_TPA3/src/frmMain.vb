@@ -441,7 +441,11 @@ Partial Public Class frmMain
             If sender Is Nothing Then Exit Sub
             If TypeOf (sender) Is cAnchor Then
                 If .SelectedIndex <> 4 Then
+                    ' Shown for the first time, the anchor page binds its grid anew (Mono), which
+                    ' enters row 0 and would take the selection from the picked anchor.
+                    Dim iAnker As Integer = DataBox.LocalPosition.InputData.AnkerLage.SelectedIndex
                     .SelectedIndex = 4
+                    DataBox.LocalPosition.InputData.AnkerLage.SelectedIndex = iAnker
                 Else
                     InvalidatePreview_TOP()
                     wInput.DoPage(frmAnkeranordnung)
