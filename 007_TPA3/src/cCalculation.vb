@@ -246,6 +246,7 @@ Public Class cCalculation
         ' An empty result is stored as Nothing. SetCurrentAnchor turns that into an empty marking.
         If locPosition.Results.dsSelAnchors_Ankerdetails.Tables("SelectedAnchors").Rows.Count = 0 Then
             locPosition.Results.dsSelAnchors_Ankerdetails = Nothing
+            locPosition.Results.dsSelAnchors_Bewehrung = Nothing
         End If
     End Sub
 

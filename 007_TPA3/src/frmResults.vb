@@ -287,6 +287,9 @@ Public Class frmResults
           Dim columnname_ArtBez As String = GetFullColumnName(tbl0, "Artikelbezeichnung", 0)
           Dim AnchorMarking As String = frmMain.DataBox.LocalPosition.InputData.SelectedAnchorMarking
           Dim Rowcount As Integer = tbl0.Rows.Count
+          ' Mono keeps the row selected on binding when another row is selected below, so only the
+          ' marked anchor's row stays selected for dgvResults_Click.
+          dgv.ClearSelection()
           Try
             For k As Integer = 0 To Rowcount - 1
               ' Row k of the anchor-details table selects grid row k even when the grid shows the
