@@ -284,9 +284,10 @@ Partial Public Class frmMain
         itm.Checked = True
 
         Dim sValue As Single
-        ' The item text is parsed with the current culture first. If that fails, it is retried
-        ' with "." replaced by ",".
-        If Not Single.TryParse(itm.Text, sValue) Then
+        ' The item text is parsed with the current culture first, without group separators, so
+        ' "2.5" fails where "," is the decimal sign. If that fails, it is retried with "."
+        ' replaced by ",".
+        If Not Single.TryParse(itm.Text, Globalization.NumberStyles.Float, Nothing, sValue) Then
             If Not Single.TryParse(itm.Text.Replace(".", ","), sValue) Then
                 ' If both parses fail, sValue stays 0 after the message, and that 0 is still
                 ' applied below.
