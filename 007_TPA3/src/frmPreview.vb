@@ -357,13 +357,26 @@ Public Class frmPreview
 #Region " frmView PaintEvents "
 
     ''' <summary>
-    ''' The option buttons are hidden at the start of every paint. They become visible again only
-    ''' when the Iso view of a cassette slab or a binder beam is drawn.
+    ''' The option buttons are hidden at the start of every paint, except those the Iso view of a
+    ''' cassette slab (X, Y) or a binder beam (h1, H, h2) shows again: on Mono a change of Visible
+    ''' repaints at once, so hiding and showing them on every paint would never end.
     ''' </summary>
+    Private Sub HideOptionalViews()
+        Dim iShown As Integer = 0
+        With frmMain.DataBox
+            If .CurrentPosition IsNot Nothing AndAlso .LocalPosition IsNot Nothing AndAlso
+               (cPreviewBase.ViewType = cPreviewBase.enViewType.Iso OrElse cPreviewBase.ViewType = cPreviewBase.enViewType.Split) Then
+                If .LocalPosition.InputData.ElementTyp = cInputData.enElementTyp.Platte_Kassettendecke Then iShown = 2
+                If .LocalPosition.InputData.ElementTyp = cInputData.enElementTyp.Balken_Binder Then iShown = 3
+            End If
+        End With
+        If iShown < 1 Then radOptionalView1.Visible = False
+        If iShown < 2 Then radOptionalView2.Visible = False
+        If iShown < 3 Then radOptionalView3.Visible = False
+    End Sub
+
     Private Sub frmPreview_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        radOptionalView1.Visible = False
-        radOptionalView2.Visible = False
-        radOptionalView3.Visible = False
+        HideOptionalViews()
 
         ' With no current position the form is cleared, and the view windows are invalidated so
         ' their own Paint clears them too.
@@ -463,12 +476,13 @@ Public Class frmPreview
 
     ''' <summary>
     ''' Each view window paints with its own Graphics and a ViewType chosen from the sender, and
-    ''' resets ViewType to Split afterwards, in the same way as the mouse handlers.
+    ''' resets ViewType to Split afterwards, in the same way as the mouse handlers. A view window
+    ''' that Mono repaints at once while a single view is shown (an option button being hidden)
+    ''' draws nothing, so the single view keeps its ViewType.
     ''' </summary>
     Private Sub frmView_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles wTOP.Paint, wRIGHT.Paint, wFRONT.Paint, wISO.Paint
-        radOptionalView1.Visible = False
-        radOptionalView2.Visible = False
-        radOptionalView3.Visible = False
+        If cPreviewBase.ViewType <> cPreviewBase.enViewType.Split Then Exit Sub
+        HideOptionalViews()
 
         If frmMain.DataBox.CurrentPosition Is Nothing Then
             ' sender is declared as Object, so BackColor is resolved by late binding at run time.
