@@ -73,4 +73,41 @@ Public Class InputTests
                    End Sub)
     End Sub
 
+    ' The own-items dialog of the formwork adhesion gets only the user's entries: the seven built-in
+    ' entries ("none" last, as enSchalungshaftung counts them) stay, and an added one follows them.
+    <Fact>
+    Public Sub AdhesionOwnItemsFollowTheSevenBuiltInEntries()
+        WithNewBox(Sub(box)
+                       Using lastfall As New frmLastfall
+                           lastfall.Show()
+                           Dim handled As New List(Of Form), listed As New List(Of Integer)
+                           Dim answer As EventHandler = Sub(s, e)
+                                                            Dim dlg = Application.OpenForms.OfType(Of dlgUserItems).FirstOrDefault(Function(f) f.Visible AndAlso Not handled.Contains(f))
+                                                            If dlg Is Nothing Then Return
+                                                            handled.Add(dlg)
+                                                            listed.Add(dlg.lvUserItems.Items.Count)
+                                                            If listed.Count = 1 Then
+                                                                dlg.btnNew.PerformClick()
+                                                                dlg.numWert.Value = 5
+                                                                dlg.txtBeschreibung.Text = "Holz"
+                                                            End If
+                                                            dlg.btnOK.PerformClick()
+                                                        End Sub
+                           AddHandler Application.Idle, answer
+                           Try
+                               lastfall.btnUserItems_Schalungshaftung.PerformClick()
+                               lastfall.btnUserItems_Schalungshaftung.PerformClick()
+                           Finally
+                               RemoveHandler Application.Idle, answer
+                           End Try
+
+                           Assert.Equal({0, 1}, listed)
+                           Dim items = lastfall.cboSchalungshaftung.Items
+                           Assert.Equal({TPA3.My.Resources.Resources.frmLastfall_cboSchalungshaftung_KeineHaftung, "Faktor 5 - Holz"}, {items(6), items(7)})
+                           lastfall.cboSchalungshaftung.SelectedIndex = 6
+                           Assert.Equal(cInputData.enSchalungshaftung.Keine, box.LocalPosition.InputData.Schalungshaftung)
+                       End Using
+                   End Sub)
+    End Sub
+
 End Class

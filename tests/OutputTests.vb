@@ -22,19 +22,35 @@ Public Class OutputTests
         Return box
     End Function
 
+    ''' <summary>Like Mono's printer controller, hands out one Graphics for every page of a job.</summary>
+    Private Class OneGraphicsController
+        Inherits PrintController
+        Private ReadOnly page As New Bitmap(850, 1100)
+        Private ReadOnly g As Graphics = Graphics.FromImage(page)
+        Public ReadOnly ClipLeft As New List(Of Boolean)
+        Public Overrides Function OnStartPage(document As PrintDocument, e As PrintPageEventArgs) As Graphics
+            Return g
+        End Function
+        Public Overrides Sub OnEndPage(document As PrintDocument, e As PrintPageEventArgs)
+            ClipLeft.Add(Not g.Clip.IsInfinite(g))
+        End Sub
+    End Class
+
     ''' <summary>
-    ''' Print preview (K2): cPrinting draws frame, views with their turned dimension lines,
-    ''' calculation, anchor details and input data into a preview controller.
+    ''' Print preview and printing (K1, K2): cPrinting draws frame, views with their turned dimension
+    ''' lines, calculation, anchor details and input data page by page. Where all pages share one
+    ''' Graphics (Mono's printer), no page leaves a clip that would cut the frame and body of the next.
     ''' </summary>
     <Fact>
     Public Sub Printing_ActivePositionGivesItsPages()
         NewBox(cInputData.enAnkertyp.LANLADEX_Kugelkopfanker_6000_)
         Dim printing As New cPrinting With {.PrintGroup = cPrinting.enPrintGroup.ActivePosition}
-        Dim preview As New PreviewPrintController
-        Dim doc As New PrintDocument With {.PrintController = preview}
+        Dim controller As New OneGraphicsController
+        Dim doc As New PrintDocument With {.PrintController = controller}
         AddHandler doc.PrintPage, Sub(s, e) printing.Print(e)
         doc.Print()
-        Assert.True(preview.GetPreviewPageInfo().Length > 1)
+        Assert.True(controller.ClipLeft.Count > 1)
+        Assert.DoesNotContain(True, controller.ClipLeft)
     End Sub
 
     ''' <summary>

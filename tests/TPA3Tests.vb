@@ -67,4 +67,19 @@ Public Class TPA3Tests
         End With
     End Sub
 
+    ''' <summary>
+    ''' The explorer's root node is named after the project file: its last path segment up to the
+    ''' first dot, here under a folder whose name has a dot.
+    ''' </summary>
+    <Fact>
+    Public Sub Project_SavedAsFileNamesTheExplorerRoot()
+        Dim box = NewBox()
+        Using tree As New ProjExplTreeView With {.DataBox = box}
+            Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "plans.2026")
+            IO.Directory.CreateDirectory(folder)
+            box.SaveToFile(IO.Path.Combine(folder, "proj1.TPA"))
+            Assert.Equal("proj1", tree.Nodes(0).Text)
+        End Using
+    End Sub
+
 End Class

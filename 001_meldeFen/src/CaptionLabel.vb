@@ -35,6 +35,19 @@ Public Class CaptionLabel
     Public Event CrossClicked()
     Public Event ArrowClicked()
 
+    Public Sub New()
+        MyBase.New()
+
+        'Dieser Aufruf ist für den Windows Form-Designer erforderlich.
+        InitializeComponent()
+
+        ' Icon 8 x 8, its right edge 10 pixels from the label's right edge; the hot rectangle
+        ' reaches 2 pixels beyond the icon.
+        sizActionIcon = New Size(8, 8)
+        iActionIconOffset = 10
+        iRectOffset = 2
+    End Sub
+
 
     Private Sub CaptionLabel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 

@@ -205,7 +205,7 @@ Public Class frmProjectExplorer
           SetEnabledTreeViewButtons()
           If e.Button Is TBB_Cut Then
             _Data.DeleteCurrentElement()
-            TreeViewProject.Nodes.Remove(TreeViewProject.SelectedNode)
+            TreeViewProject.SelectedNode.Remove()
           End If
         End If
       ElseIf e.Button Is TBB_Insert Then
@@ -240,7 +240,7 @@ Public Class frmProjectExplorer
         ' Button2 makes "No" the default answer.
         If System.Windows.Forms.MessageBox.Show(_msg(0), My.Resources.Messages.Warning, MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
           _Data.DeleteCurrentElement()
-          TreeViewProject.Nodes.Remove(TreeViewProject.SelectedNode)
+          TreeViewProject.SelectedNode.Remove()
         End If
       ElseIf e.Button Is TBB_TreeViewRefresh Then
         NewTreeView()

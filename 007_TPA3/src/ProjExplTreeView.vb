@@ -127,7 +127,7 @@ Public Class ProjExplTreeView
         Dim MyString As String = Me.DataBox.AllgemProjektDaten.ProjectFileName
 
         If MyString <> "" Then
-            Dim sa() As String = MyString.Split(New Char() {"\"c})
+            Dim sa() As String = MyString.Split(New Char() {"\"c, IO.Path.DirectorySeparatorChar})
             MyString = sa(sa.GetUpperBound(0))
             MyString = MyString.Substring(0, MyString.IndexOf("."))
         Else

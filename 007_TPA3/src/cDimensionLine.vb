@@ -107,8 +107,16 @@ Public Class cDimensionLine
         ' The label area is cut out of the clip so the lines drawn next break around the text. It
         ' must come before the lines. The clip stays reduced after Draw returns. An infinite clip
         ' is first bounded to the visible area: libgdiplus (Mono) cannot cut a turned rectangle
-        ' out of an infinite clip (vertical dimension lines on a printer page).
-        If g.Clip.IsInfinite(g) Then g.SetClip(g.VisibleClipBounds)
+        ' out of an infinite clip (vertical dimension lines on a printer page). libgdiplus gives a
+        ' printer page no visible area, so there the view's own area is taken, in page units.
+        If g.Clip.IsInfinite(g) AndAlso g.IsVisibleClipEmpty Then
+            Dim m As Matrix = g.Transform
+            g.ResetTransform()
+            g.SetClip(previewArea)
+            g.Transform = m
+        ElseIf g.Clip.IsInfinite(g) Then
+            g.SetClip(g.VisibleClipBounds)
+        End If
         g.ExcludeClip(New Rectangle(pStart.X + (pEnd.X - pStart.X) / 2 - (sz.Width / 2), _
                                     pStart.Y - (sz.Height / 2), _
                                     sz.Width, sz.Height))

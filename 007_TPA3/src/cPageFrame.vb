@@ -362,6 +362,8 @@ Public Class cPageFrame
       End If
 
       gfx.DrawString(str, myFont, Brushes.Black, rf.X, rf.Y + size.Height)
+      ' The clip is not left for the next page, which may be drawn on the same Graphics.
+      gfx.ResetClip()
     End With
 
   End Sub

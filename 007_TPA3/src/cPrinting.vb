@@ -440,6 +440,9 @@ Public Class cPrinting
                     End Select
                 End If
             End With
+            ' The clip a view leaves (its dimension labels cut out) is not kept for the next view
+            ' or topic.
+            g.ResetClip()
             positionY += viewHeight
         Next
         ev.HasMorePages = False

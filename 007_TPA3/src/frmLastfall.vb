@@ -226,7 +226,7 @@ Partial Public Class frmLastfall
             Case btnUserItems_Schalungshaftung.Name
                 wUserItems.DataType = dlgUserItems.enDataType.Schalungshaftung
                 ' Entries from this index on are sent to the dialog and replaced by its result.
-                iUserStartIndex = 6
+                iUserStartIndex = 7
                 iCurSelIndex = cboSchalungshaftung.SelectedIndex
 
                 If cboSchalungshaftung.Items.Count > iUserStartIndex Then

@@ -5,6 +5,7 @@ Imports SellaVia.Data
 ''' saves it as XML, loads the file into a new document and shows that in the project explorer.
 ''' </summary>
 Module Program
+    <Serializable()>
     Class Room
         Inherits StructurePosition
     End Class
