@@ -109,13 +109,15 @@ Public Class cDimensionLine
         ' is first bounded to the visible area: libgdiplus (Mono) cannot cut a turned rectangle
         ' out of an infinite clip (vertical dimension lines on a printer page). libgdiplus gives a
         ' printer page no visible area, so there the view's own area is taken, in page units.
-        If g.Clip.IsInfinite(g) AndAlso g.IsVisibleClipEmpty Then
-            Dim m As Matrix = g.Transform
-            g.ResetTransform()
-            g.SetClip(previewArea)
-            g.Transform = m
-        ElseIf g.Clip.IsInfinite(g) Then
-            g.SetClip(g.VisibleClipBounds)
+        If g.Clip.IsInfinite(g) Then
+            If g.IsVisibleClipEmpty Then
+                Dim m As Matrix = g.Transform
+                g.ResetTransform()
+                g.SetClip(previewArea)
+                g.Transform = m
+            Else
+                g.SetClip(g.VisibleClipBounds)
+            End If
         End If
         g.ExcludeClip(New Rectangle(pStart.X + (pEnd.X - pStart.X) / 2 - (sz.Width / 2), _
                                     pStart.Y - (sz.Height / 2), _
