@@ -48,11 +48,13 @@ Public Class UpdateTests
     End Sub
 
     <Theory>
-    <InlineData("3.1.2.1", UpdateState.UpdateFound)>
-    <InlineData(Nothing, UpdateState.ErrorOccurred)>
-    Public Sub UpdateManager_SearchesAtTheConfiguredAddress(offered As String, expected As UpdateState)
-        ' Nothing offered: the address is a local port where no server answers.
+    <InlineData("3.1.2.1", False, UpdateState.UpdateFound)>
+    <InlineData("3.1.2.1", True, UpdateState.ErrorOccurred)>
+    <InlineData(Nothing, False, UpdateState.ErrorOccurred)>
+    Public Sub UpdateManager_SearchesAtTheConfiguredAddress(offered As String, cutOff As Boolean, expected As UpdateState)
+        ' Nothing offered: the address is a local port where no server answers. Cut off: the info file ends inside its XML.
         Dim address = If(offered Is Nothing, "http://127.0.0.1/InfoFiles/UpdateInfo.xml", "file://localhost" & New Uri(InfoFile(offered)).AbsolutePath)
+        If cutOff Then File.WriteAllText(New Uri(address).LocalPath, File.ReadAllText(New Uri(address).LocalPath).Remove(60))
         Environment.SetEnvironmentVariable("SELLAVIA_UPDATE_INFO_URI", address)
         Try
             Dim done As New Threading.ManualResetEventSlim()

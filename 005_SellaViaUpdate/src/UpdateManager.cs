@@ -143,7 +143,16 @@ namespace SellaVia.Update
                     if (!FileSizeNotNull())
                         _updateResult.Status = UpdateState.ErrorOccurred;
                     else
-                        CompareVersion();
+                    {
+                        try
+                        {
+                            CompareVersion();
+                        }
+                        catch (Exception)
+                        {
+                            _updateResult.Status = UpdateState.ErrorOccurred;
+                        }
+                    }
                 }
             }
 
