@@ -35,7 +35,7 @@ Public Class cSQL
             Case Else
                 Exit Sub
         End Select
-        Dim werk As Boolean = (cCalculation.AktiveLastfallGruppe = 0)
+        Dim werk As Boolean = (cCalculation.AktiveLastfallGruppe = enLastfallGruppe.Fertigteilwerk)
         Dim lasten As List(Of Single) = If(werk, results.AnkerLasten_Werk, results.AnkerLasten_Baustelle)
         ' No anchor loads (an anchor count the element's calculation does not handle): no search.
         If lasten.Count = 0 Then Exit Sub
