@@ -161,17 +161,17 @@ Public Class StructureComponent
 
 	Public Function AddComponent(ByVal t As Type) As StructureComponent
 		If GetType(StructureComponent).IsAssignableFrom(t) Then
-			Dim newScedule As StructureComponent = Activator.CreateInstance(t)
+			Dim newComponent As StructureComponent = Activator.CreateInstance(t)
 
-			newScedule.Parent = Me
+			newComponent.Parent = Me
 			' Children inherit PositionType so that their AddPosition() creates the same
 			' position type.
-			newScedule.PositionType = PositionType
-			newScedule.Text = DefaulText
-			m_StructureList.Add(newScedule)
+			newComponent.PositionType = PositionType
+			newComponent.Text = DefaulText
+			m_StructureList.Add(newComponent)
 			Changed = True
 
-			Return newScedule
+			Return newComponent
 		End If
 
 		Return Nothing

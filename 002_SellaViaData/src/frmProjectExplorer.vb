@@ -94,7 +94,7 @@ Public Class frmProjectExplorer
     End Set
   End Property
 
-  Private _spv(4) As String
+  Private _nodeCaptions(4) As String
   Private _msg(0) As String
   Private Sub _Language_Changed(ByVal Sender As Object, ByVal e As System.EventArgs)
     SetLanguage()
@@ -118,10 +118,10 @@ Public Class frmProjectExplorer
       TBB_Insert.ToolTipText = .GetString("TBB_Insert_TTT")
 
 
-      _spv(0) = .GetString("TVNode_Root")
-      _spv(1) = .GetString("TVNode_Projekt")
-      _spv(2) = .GetString("TVNode_Positions")
-      _spv(3) = .GetString("TVNode_Pos")
+      _nodeCaptions(0) = .GetString("TVNode_Root")
+      _nodeCaptions(1) = .GetString("TVNode_Projekt")
+      _nodeCaptions(2) = .GetString("TVNode_Positions")
+      _nodeCaptions(3) = .GetString("TVNode_Pos")
       _msg(0) = .GetString("msg_1")
 
       NewComponentToolStripMenuItem.Text = .GetString("mnuNewComponent")
@@ -144,9 +144,9 @@ Public Class frmProjectExplorer
   Private Sub frmProjectExplorer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     ' Falls back to built-in resource texts when no language has been applied yet.
     If _LanguageUsed = False Then
-      _spv(0) = My.Resources.Projectfolder
-      _spv(1) = My.Resources.Project
-      _spv(2) = My.Resources.Positions
+      _nodeCaptions(0) = My.Resources.Projectfolder
+      _nodeCaptions(1) = My.Resources.Project
+      _nodeCaptions(2) = My.Resources.Positions
       _msg(0) = My.Resources.DoYouWantToDeleteThisItem
     End If
     ' These handlers are attached here, not with Handles, so Data_AddNewElement can detach and
@@ -359,15 +359,15 @@ Public Class frmProjectExplorer
       .BeginUpdate()
       .Nodes.Clear()
 
-      Dim index As Integer = .Nodes.Add(New DataTreeNode(_spv(0), 0, 0))
+      Dim index As Integer = .Nodes.Add(New DataTreeNode(_nodeCaptions(0), 0, 0))
       Dim NodePosComponent As DataTreeNode = CType(.Nodes(index), DataTreeNode)
 
-      index = NodePosComponent.Nodes.Add(New DataTreeNode(_spv(1), 1, 1))
+      index = NodePosComponent.Nodes.Add(New DataTreeNode(_nodeCaptions(1), 1, 1))
       Dim NodeProject As DataTreeNode = CType(NodePosComponent.Nodes(index), DataTreeNode)
       NodeProject.NodeDataElement = _Data.Project
 
 
-      index = NodePosComponent.Nodes.Add(New DataTreeNode(_spv(2), 2, 2))
+      index = NodePosComponent.Nodes.Add(New DataTreeNode(_nodeCaptions(2), 2, 2))
       _NodePos = CType(NodePosComponent.Nodes(index), DataTreeNode)
 
       For Each element As StructureElement In _Data.RootComponent.List

@@ -383,8 +383,7 @@ Public Class cPreview_Stuetze
         Dim id As cInputData = MyDataBox.LocalPosition.InputData
 
         ' We need a fixed context for the preview-geometry (no selection!)
-        Dim fmgr As cInputData = id
-        Dim igeom As IGeometryBasics = fmgr.Geom_Stuetze
+        Dim igeom As IGeometryBasics = id.Geom_Stuetze
 
         '----------------------------------------------------------------------
         ' Define Query range
@@ -761,7 +760,6 @@ Public Class cPreview_Stuetze
 
         End If
 
-        fmgr = Nothing
 
         '--------------------------------------------------
 

@@ -1072,7 +1072,6 @@ Public Class cPreview_WandStd
                 Dim tGeom As cGeometrie_PlatteStandard = .GetCurrentGeometry
 
                 '############ ist aus der letzten 14 nacjtrags Version eingesetzt
-                Dim tFrontour As cInputData = MyDataBox.LocalPosition.InputData
                 For i As Integer = 0 To tGeom.Punktlasten.Count - 1
 
                     If tGeom.Punktlasten(i).SchichtNummer = 1 Then
@@ -1094,7 +1093,6 @@ Public Class cPreview_WandStd
                         '***
                     End If
                 Next
-                tFrontour = Nothing
 
                 ' Nothing was hit, so the selection is cleared.
                 FireSelectedGraphicsChanged(Nothing)

@@ -426,8 +426,8 @@ Public Class cWallList
             ' Absolute position is the opening's dX plus its layer's origin. It is turned back
             ' into each layer's local offset: dX 20 at NullOffset_X 50 is 70, so a layer with
             ' NullOffset_X 30 gets dX 40.
-            Dim nnama As Single = openingBackup.dX + Me.Item(SelectedIndex).NullOffset_X
-            Dim ffath As Single = openingBackup.dY + Me.Item(SelectedIndex).NullOffset_Y
+            Dim absoluteX As Single = openingBackup.dX + Me.Item(SelectedIndex).NullOffset_X
+            Dim absoluteY As Single = openingBackup.dY + Me.Item(SelectedIndex).NullOffset_Y
 
             For i As Integer = 0 To Me.Count - 1
                 If i = 1 Then Continue For ' skip original elem
@@ -438,8 +438,8 @@ Public Class cWallList
                     ._Laenge = openingClipboard.Laenge
                     ._Breite = openingClipboard.Breite
 
-                    ._dX = nnama - Me.Item(i).NullOffset_X
-                    ._dY = ffath - Me.Item(i).NullOffset_Y
+                    ._dX = absoluteX - Me.Item(i).NullOffset_X
+                    ._dY = absoluteY - Me.Item(i).NullOffset_Y
                 End With
             Next
         End If

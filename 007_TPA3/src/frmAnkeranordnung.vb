@@ -1152,7 +1152,7 @@ Public Class frmAnkeranordnung
 
         With frmMain.DataBox.LocalPosition.InputData
             ' alten Wert merken
-            Dim japTyp As cInputData.enAnkerSymetrie = .AnkerSymetrie
+            Dim alteSymetrie As cInputData.enAnkerSymetrie = .AnkerSymetrie
             ' neuen Wert setzen
             .AnkerSymetrie = cInputData.enAnkerSymetrie.Voll
 
@@ -1200,7 +1200,7 @@ Public Class frmAnkeranordnung
                 ' stay as they are.
                 If blnSuccess = False Then
                     ' alten Wert zurücksetzen
-                    .AnkerSymetrie = japTyp
+                    .AnkerSymetrie = alteSymetrie
                 End If
             ElseIf .ElementTyp = cInputData.enElementTyp.Wand_Standard Or _
                         .ElementTyp = cInputData.enElementTyp.Wand_Sandwich Or _
@@ -1216,34 +1216,34 @@ Public Class frmAnkeranordnung
                 ' refused for them.
                 Select Case .AnkerAnzahl
                     Case 2
-                        Dim ady(1) As Single
+                        Dim adX(1) As Single
                         Dim dSP_X As Single = frmMain.DataBox.LocalPosition.Results.Schwerpunkt.X
-                        ady(0) = dSP_X - .AnkerLage(0).dX
-                        ady(1) = .AnkerLage(1).dX - dSP_X
-                        Dim dDelta As Single = Math.Abs(ady(0) - ady(1))
+                        adX(0) = dSP_X - .AnkerLage(0).dX
+                        adX(1) = .AnkerLage(1).dX - dSP_X
+                        Dim dDelta As Single = Math.Abs(adX(0) - adX(1))
                         ' Example: with centroid X 2.0, anchors at 0.4 and 3.6 are 1.6 from it on
                         ' both sides, so Voll is accepted.
                         If dDelta < 0.01 Then blnSuccess = True
                     Case 4
-                        Dim ady(3) As Single
-                        Dim adyrel(1) As Single
+                        Dim adX(3) As Single
+                        Dim adXrel(1) As Single
                         Dim dSP_X As Single = frmMain.DataBox.LocalPosition.Results.Schwerpunkt.X
-                        ady(0) = dSP_X - .AnkerLage(0).dX
-                        ady(1) = dSP_X - .AnkerLage(1).dX
-                        ady(2) = .AnkerLage(2).dX - dSP_X
-                        ady(3) = .AnkerLage(3).dX - dSP_X
+                        adX(0) = dSP_X - .AnkerLage(0).dX
+                        adX(1) = dSP_X - .AnkerLage(1).dX
+                        adX(2) = .AnkerLage(2).dX - dSP_X
+                        adX(3) = .AnkerLage(3).dX - dSP_X
 
                         ' Outer anchors 0 and 3, and inner anchors 1 and 2, must be equally far
                         ' from the centroid X. Example: centroid 3.0 and anchors at 0.5, 1.5, 4.5,
                         ' 5.5 give 2.5, 1.5, 1.5, 2.5. Both differences are 0, so the check
                         ' passes.
-                        adyrel(0) = Math.Abs(ady(0) - ady(3))
-                        adyrel(1) = Math.Abs(ady(1) - ady(2))
-                        If adyrel(0) < 0.01 AndAlso adyrel(1) < 0.01 Then blnSuccess = True
+                        adXrel(0) = Math.Abs(adX(0) - adX(3))
+                        adXrel(1) = Math.Abs(adX(1) - adX(2))
+                        If adXrel(0) < 0.01 AndAlso adXrel(1) < 0.01 Then blnSuccess = True
                 End Select
                 If blnSuccess = False Then
                     ' alten Wert zurücksetzen
-                    .AnkerSymetrie = japTyp
+                    .AnkerSymetrie = alteSymetrie
                 End If
             Else
 
@@ -1258,9 +1258,9 @@ Public Class frmAnkeranordnung
         ' Dann auch bei der Symmertie hier auf Richtung_X setzen (und Koord-y unverändert übernehmen und bei Klick einer anderen Richtung "Dialog: Symmetrie zurücksetzen?" aufrufen)
         With frmMain.DataBox.LocalPosition.InputData
             ' alten Wert merken
-            Dim japTyp As cInputData.enAnkerSymetrie = .AnkerSymetrie
+            Dim alteSymetrie As cInputData.enAnkerSymetrie = .AnkerSymetrie
             ' alte bzw. neue Wert analysieren
-            If japTyp = cInputData.enAnkerSymetrie.Richtung_Y Then
+            If alteSymetrie = cInputData.enAnkerSymetrie.Richtung_Y Then
                 Dim msg As String = ""
                 msg &= My.Resources.frmAnkeranordnung_Message_VollSymetrieZuruecksetzen_Line1 & Chr(13) & Chr(10)
                 msg &= My.Resources.frmAnkeranordnung_Message_VollSymetrieZuruecksetzen_Line2
@@ -1294,9 +1294,9 @@ Public Class frmAnkeranordnung
         ' Dann auch bei der Symmertie hier auf Richtung_Y setzen (und Koord-x unverändert übernehmen und bei Klick einer anderen Richtung "Dialog: Symmetrie zurücksetzen?" aufrufen)
         With frmMain.DataBox.LocalPosition.InputData
             ' alten Wert merken
-            Dim japTyp As cInputData.enAnkerSymetrie = .AnkerSymetrie
+            Dim alteSymetrie As cInputData.enAnkerSymetrie = .AnkerSymetrie
             ' alte bzw. neue Wert analysieren
-            If japTyp = cInputData.enAnkerSymetrie.Richtung_X Then
+            If alteSymetrie = cInputData.enAnkerSymetrie.Richtung_X Then
                 Dim msg As String = ""
                 msg &= My.Resources.frmAnkeranordnung_Message_VollSymetrieZuruecksetzen_Line1 & Chr(13) & Chr(10)
                 msg &= My.Resources.frmAnkeranordnung_Message_VollSymetrieZuruecksetzen_Line2
