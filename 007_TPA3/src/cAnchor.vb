@@ -3267,8 +3267,8 @@ Public Class cAnchor
         Dim localEIP As cInputData = localPosition.InputData
         ' DirectCast throws InvalidCastException unless Geom_PlatteKasettendecke is a
         ' cRippenDecke.
-        Dim ceilX As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
-        Dim ceilY As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
+        Dim ceilX As Single = localEIP.Geom_PlatteKasettendecke.BauteilLaenge
+        Dim ceilY As Single = localEIP.Geom_PlatteKasettendecke.BauteilBreite
         ' Axis spacing is taken from RippenGeometrie_X.Achse(0) and RippenGeometrie_Y.Achse(0).
         Dim lX As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0) '0 = MitteRohbau
         Dim lY As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0)
@@ -3333,8 +3333,8 @@ Public Class cAnchor
             Case 0
                 Dim localEIP As cInputData = localPosition.InputData
                 'Wenn x-achse grösser als breite des Raums:
-                Dim ceilX As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
-                Dim ceilY As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
+                Dim ceilX As Single = localEIP.Geom_PlatteKasettendecke.BauteilLaenge
+                Dim ceilY As Single = localEIP.Geom_PlatteKasettendecke.BauteilBreite
                 Dim lX As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0)
                 Dim achseX As Integer = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl
                 Dim ost_x As Single = (ceilX - (achseX - 1) * lX) / 2
@@ -3362,8 +3362,8 @@ Public Class cAnchor
 
             Case 1
                 Dim localEIP As cInputData = localPosition.InputData
-                Dim ceilX As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
-                Dim ceilY As Single = DirectCast(localEIP.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
+                Dim ceilX As Single = localEIP.Geom_PlatteKasettendecke.BauteilLaenge
+                Dim ceilY As Single = localEIP.Geom_PlatteKasettendecke.BauteilBreite
                 Dim lY As Single = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0)
 
                 Dim achseY As Integer = localEIP.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl

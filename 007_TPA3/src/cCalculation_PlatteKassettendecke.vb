@@ -10,8 +10,8 @@ Public Class cCalculation_PlatteKassettendecke
     Public Function FindNearestCrossing(ByVal ptAnchor As PointF, ByVal localPosition As cDataElement) As PointF
         Dim loc_InputData As cInputData = localPosition.InputData
 
-        Dim RechteckLaenge As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
-        Dim RechteckBreite As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
+        Dim RechteckLaenge As Single = loc_InputData.Geom_PlatteKasettendecke.BauteilLaenge
+        Dim RechteckBreite As Single = loc_InputData.Geom_PlatteKasettendecke.BauteilBreite
         Dim RippenAbstand_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0)
         Dim RippenAbstand_Y As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0)
         Dim AchsenAnzahl_X As Integer = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl
@@ -171,8 +171,8 @@ Public Class cCalculation_PlatteKassettendecke
         ' becomes 6.0). Anchor and centre-of-gravity positions elsewhere stay in the undivided
         ' input units.
         Dim dblUnitFactor As Single = 1.0# * 100
-        Dim dblBauteilLaenge As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge / dblUnitFactor
-        Dim dblBauteilBreite As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite / dblUnitFactor
+        Dim dblBauteilLaenge As Single = loc_InputData.Geom_PlatteKasettendecke.BauteilLaenge / dblUnitFactor
+        Dim dblBauteilBreite As Single = loc_InputData.Geom_PlatteKasettendecke.BauteilBreite / dblUnitFactor
         Dim dblPlattenDicke As Single = loc_InputData.Geom_PlatteKasettendecke.PlattenDicke / dblUnitFactor
         Dim dblRippenBreiteOben_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.RippenBreiteOben / dblUnitFactor
         Dim dblRippenBreiteUnten_X As Single = loc_InputData.Geom_PlatteKasettendecke.RippenGeometrie_X.RippenBreiteUnten / dblUnitFactor
@@ -886,8 +886,8 @@ Public Class cCalculation_PlatteKassettendecke
 
         'Fall: Kassettendecke
         Dim unitFactor As Single = 1 * 100
-        Dim lenBauteilGesamt As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
-        Dim widBauteilGesamt As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
+        Dim lenBauteilGesamt As Single = loc_InputData.Geom_PlatteKasettendecke.BauteilLaenge
+        Dim widBauteilGesamt As Single = loc_InputData.Geom_PlatteKasettendecke.BauteilBreite
 
         ' es können keine Ankerpositionen berechnet werden, wenn der SP nicht im Zentrum liegt.
         Dim ptCOH As cPoint3D = CalculateCenterOfHeaviness(localPosition)
@@ -999,8 +999,8 @@ Public Class cCalculation_PlatteKassettendecke
         End If
 
         'Fall: Kassettendecke
-        Dim lenBauteilGesamt As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge
-        Dim widBauteilGesamt As Single = DirectCast(loc_InputData.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite
+        Dim lenBauteilGesamt As Single = loc_InputData.Geom_PlatteKasettendecke.BauteilLaenge
+        Dim widBauteilGesamt As Single = loc_InputData.Geom_PlatteKasettendecke.BauteilBreite
         Dim unitFactor As Single = 1 * 100
 
         Dim ptCOH As New cPoint3D(lenBauteilGesamt / 2, widBauteilGesamt / 2, 0)

@@ -11,8 +11,8 @@ Public Class cCalculation_PlattePi
         Dim cmToM As Single = 100
 
         ' Geometry is stored in cm; dividing by cmToM works volumes and areas in m.
-        Dim bauteilLaenge As Single = CType(locInputData.Geom_PlattePi, cRippenDecke).BauteilLaenge / cmToM
-        Dim bauteilBreite As Single = CType(locInputData.Geom_PlattePi, cRippenDecke).BauteilBreite / cmToM
+        Dim bauteilLaenge As Single = locInputData.Geom_PlattePi.BauteilLaenge / cmToM
+        Dim bauteilBreite As Single = locInputData.Geom_PlattePi.BauteilBreite / cmToM
         Dim plattenDicke As Single = locInputData.Geom_PlattePi.PlattenDicke / cmToM
         Dim rippenDickeOben As Single = locInputData.Geom_PlattePi.RippenGeometrie_Y.RippenBreiteOben / cmToM
         Dim rippenDickeUnten As Single = locInputData.Geom_PlattePi.RippenGeometrie_Y.RippenBreiteUnten / cmToM
@@ -549,11 +549,11 @@ Public Class cCalculation_PlattePi
         Dim locSchwerpunkt As cPoint3D = CalculateCenterOfHeaviness(locPosition)
         'X-Symetrie
         'oben
-        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
+        Anchor_array(0).Y = locPosition.InputData.Geom_PlattePi.BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'links unten, oben nicht von Höhe Schwerpunkt abhängig
         Anchor_array(1).Y = Anchor_array(0).Y
         'unten
-        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
+        Anchor_array(2).Y = locPosition.InputData.Geom_PlattePi.BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'rechts oben, unten, nicht von Höhe Schwerpunkt abhängig
         Anchor_array(3).Y = Anchor_array(2).Y
 
@@ -573,10 +573,10 @@ Public Class cCalculation_PlattePi
         'Y-Symetrie
         'links oben
         Anchor_array(0).X = locSchwerpunkt.X - baseOffset_X
-        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
+        Anchor_array(0).Y = locPosition.InputData.Geom_PlattePi.BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'links unten
         Anchor_array(2).X = Anchor_array(0).X
-        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
+        Anchor_array(2).Y = locPosition.InputData.Geom_PlattePi.BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'rechts oben
         Anchor_array(1).X = locSchwerpunkt.X + baseOffset_X
         Anchor_array(1).Y = Anchor_array(0).Y
@@ -603,10 +603,10 @@ Public Class cCalculation_PlattePi
 
         'links oben
         Anchor_array(0).X = locSchwerpunkt.X - baseOffset_X
-        Anchor_array(0).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
+        Anchor_array(0).Y = locPosition.InputData.Geom_PlattePi.BauteilBreite / 2 - (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'links unten
         Anchor_array(2).X = Anchor_array(0).X
-        Anchor_array(2).Y = CType(locPosition.InputData.Geom_PlattePi, cRippenDecke).BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
+        Anchor_array(2).Y = locPosition.InputData.Geom_PlattePi.BauteilBreite / 2 + (locPosition.InputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)) / 2
         'rechts oben
         Anchor_array(1).X = locSchwerpunkt.X + baseOffset_X
         Anchor_array(1).Y = Anchor_array(0).Y

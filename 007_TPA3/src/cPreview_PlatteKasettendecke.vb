@@ -103,7 +103,7 @@ Public Class cPreview_PlatteKasettendecke
             ' side so the rib group is centred. Example: width 3000, 3 axes, spacing 1000 leave
             ' 1000, so the axes sit at 500, 1500 and 2500. Only the first spacing value is read,
             ' so all axes are evenly spaced.
-            SH_achsen = (CType(inpdata.Geom_PlatteKasettendecke, cRippenDecke).BauteilBreite - (inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl - 1) * inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0))
+            SH_achsen = (inpdata.Geom_PlatteKasettendecke.BauteilBreite - (inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.AchsenAnzahl - 1) * inpdata.Geom_PlatteKasettendecke.RippenGeometrie_Y.Achse(0))
 
             ' horizontal 
             ptStart.X = -cDimensionLine.DimLinesGap * 0.75
@@ -161,7 +161,7 @@ Public Class cPreview_PlatteKasettendecke
             Next
 
             ' vertical gelb
-            SH_textfelder = (CType(inpdata.Geom_PlatteKasettendecke, cRippenDecke).BauteilLaenge - (inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl - 1) * inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0))
+            SH_textfelder = (inpdata.Geom_PlatteKasettendecke.BauteilLaenge - (inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.AchsenAnzahl - 1) * inpdata.Geom_PlatteKasettendecke.RippenGeometrie_X.Achse(0))
 
             ' The X ribs are centred along the length in the same way. Example: length 6000, 4
             ' axes, spacing 1500 leave 1500, so the first axis is at 750.

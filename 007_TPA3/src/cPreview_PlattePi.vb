@@ -319,7 +319,7 @@ Public Class cPreview_PlattePi
         If elemType = cInputData.enElementTyp.Platte_Pi Then
             'Minimale Plattenbreite als Distanz der Entlast. Rippen plus halbe Rippenbreite oben bzw. unten
 
-            minPlattenBreite = CType(MyLocalInputData.Geom_PlattePi, cRippenDecke).BauteilBreite - (MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.AchsenAnzahl - 1) * MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)
+            minPlattenBreite = MyLocalInputData.Geom_PlattePi.BauteilBreite - (MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.AchsenAnzahl - 1) * MyLocalInputData.Geom_PlattePi.RippenGeometrie_Y.Achse(0)
 
             ' Rib axes overshoot both slab ends by three quarters of a dimension gap.
             ptStart.X = -cDimensionLine.DimLinesGap * 0.75
