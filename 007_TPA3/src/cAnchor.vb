@@ -3265,8 +3265,6 @@ Public Class cAnchor
 
         '--> Caissondecke Rechteck + Kreis
         Dim localEIP As cInputData = localPosition.InputData
-        ' DirectCast throws InvalidCastException unless Geom_PlatteKasettendecke is a
-        ' cRippenDecke.
         Dim ceilX As Single = localEIP.Geom_PlatteKasettendecke.BauteilLaenge
         Dim ceilY As Single = localEIP.Geom_PlatteKasettendecke.BauteilBreite
         ' Axis spacing is taken from RippenGeometrie_X.Achse(0) and RippenGeometrie_Y.Achse(0).
