@@ -79,9 +79,10 @@ Public Class CaptionLabel
             ptStart.X -= 1
             ptEnd.X -= 1
             g.DrawLine(p, ptStart, ptEnd)
+            p.Dispose()
         ElseIf Me.ActionIconType = enActionIcon.Arrow Then
             Dim b As Drawing.SolidBrush
-            Dim pe As New Pen(Color.Black)
+            Dim pe As Pen
             If bMouseOver Then
                 b = New Drawing.SolidBrush(System.Drawing.SystemColors.ControlDark)
                 pe = New Pen(System.Drawing.SystemColors.ControlDark)
@@ -126,6 +127,9 @@ Public Class CaptionLabel
                     g.FillPath(b, path)
                     g.DrawPath(pe, path)
             End Select
+            path.Dispose()
+            pe.Dispose()
+            b.Dispose()
         End If
     End Sub
 
@@ -179,6 +183,7 @@ Public Class CaptionLabel
                 Else
                     Me.ArrowState = enArrowState.Down
                 End If
+                Me.Invalidate()
                 RaiseEvent ArrowClicked()
         End Select
     End Sub
