@@ -67,6 +67,7 @@ Public Class LabelWithLine
     Dim vFont As New Font(Me.Font.Name, Me.Font.Size)
     ' Wrapped to the control width. A measured width of 40.3 starts the line at X 41.
     Dim vTextSize As SizeF = OGraphics.MeasureString(Me.Text, vFont, Me.Width)
+    vFont.Dispose()
     '*************************************************************
 
     'Set the start of the line based on the text length
@@ -92,13 +93,17 @@ Public Class LabelWithLine
     'Draw the line
     If Not p2.Y = 0 Then 'very ugly, millisecond flickers on resize
       ' Y is 0 here only with a non-left alignment or a tiny height, and drawing is then skipped.
-      OGraphics.DrawLine(New Pen(Me._LineColor), p1, p2)
+      Using vLinePen As New Pen(Me._LineColor)
+        OGraphics.DrawLine(vLinePen, p1, p2)
+      End Using
       If Me._Bevel Then
         'set start and endpoints so that the bevel is lower by 1 pixel
         p1.Y += 1
         p2.Y = p1.Y
         ' The bevel is drawn one pixel below the line, across the same span.
-        OGraphics.DrawLine(New Pen(Me._BevelColor), p1, p2)
+        Using vBevelPen As New Pen(Me._BevelColor)
+          OGraphics.DrawLine(vBevelPen, p1, p2)
+        End Using
       End If
     End If
   End Sub
