@@ -494,6 +494,7 @@ Public Class cLanguage
 
         Dim sr As StreamReader
         sr = New StreamReader(_FileName, Encoding.Default)
+        Try
 
         Section = "[" & Section.Trim & "]"
 
@@ -533,7 +534,9 @@ Public Class cLanguage
 
         Loop While Not s Is Nothing
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
     End Sub
 
@@ -554,6 +557,7 @@ Public Class cLanguage
 
         Dim sr As StreamReader
         sr = New StreamReader(_FileName, Encoding.Unicode)
+        Try
 
         Do While sr.Peek() >= 0
 
@@ -575,7 +579,9 @@ Public Class cLanguage
 
         Loop
 
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
     End Sub
 
@@ -597,7 +603,7 @@ Public Class cLanguage
             Else
                 Me.SetControlsStrings(ControlItem)
 
-                If TypeOf ControlItem Is Label Then
+                If TypeOf ControlItem Is Label AndAlso Not TypeOf ControlItem Is LinkLabel Then
                     ' Label captions always get a trailing ":", so their stored texts must not
                     ' include one.
                     CType(ControlItem, Label).Text = Me.GetString(ControlItem.Name) & ":"
