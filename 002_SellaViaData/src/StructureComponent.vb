@@ -205,8 +205,8 @@ Public Class StructureComponent
 	Public NotOverridable Overrides Function GetXML() As String
 		Dim xml As String = "<" + StructureComponent.ComponentTag + ">"
 
-		xml += "<Text value=""" & Text & """ />"
-		xml += "<Comment value=""" & m_Comment & """ />"
+		xml += "<Text value=""" & System.Security.SecurityElement.Escape(Text) & """ />"
+		xml += "<Comment value=""" & System.Security.SecurityElement.Escape(m_Comment) & """ />"
 		xml += GetXMLValues()
 
 		' Children are written in list order and Load rebuilds them in document order, so
