@@ -307,6 +307,7 @@ Public MustInherit Class StructureData
 		' Resets the shared template so that loaded positions are built from PositionType
 		' rather than from a leftover template.
 		StructureComponent.SpecificationForNewPosition = Nothing
+		SelectedElement = Nothing
 		_RootComponent.List.Clear()
 		DataElement.Changed = False
 		SetCurrentComponentToRoot()
@@ -371,6 +372,7 @@ Public MustInherit Class StructureData
            Dim oldCulture As CultureInfo
 
 		_FileName = fileName
+		_Error = 0
 
 		' Numbers are parsed under a copy of the current culture whose currency decimal
 		' separator is ".". The previous culture is put back after the tree is read, and also
@@ -420,8 +422,8 @@ Public MustInherit Class StructureData
 		Catch ex As Exception
 			Application.CurrentCulture = oldCulture
                MsgBox(ex.Message, MsgBoxStyle.Critical)
-			' Any failure shows the message and sets the value to 100. No other value is
-			' assigned to this field in this class.
+			' Any failure shows the message and sets the value to 100. Each load resets it
+			' to 0 first.
 			_Error = 100
 		End Try
 
@@ -507,15 +509,18 @@ Public MustInherit Class StructureData
            ci.NumberFormat = nfi
            Application.CurrentCulture = ci
 
-           Dim xmlDoc As New XmlDocument()
+           Try
+               Dim xmlDoc As New XmlDocument()
 
-           ' Parsing first means malformed XML throws before anything is written, so the existing
-           ' file is left as it was.
-           xmlDoc.LoadXml(Me.GetXML)
+               ' Parsing first means malformed XML throws before anything is written, so the existing
+               ' file is left as it was.
+               xmlDoc.LoadXml(Me.GetXML)
 
-           xmlDoc.Save(_FileName)
-           DataElement.Changed = False
-           Application.CurrentCulture = oldCulture
+               xmlDoc.Save(_FileName)
+               DataElement.Changed = False
+           Finally
+               Application.CurrentCulture = oldCulture
+           End Try
        End Sub
 
 #End Region
@@ -657,6 +662,7 @@ Public MustInherit Class StructureData
 				RemoveHandler Me.SelectedElementChanging, AddressOf _CurrentDataForm.DataSelectedElementChanging
 				RemoveHandler Me.SelectedElementChanged, AddressOf _CurrentDataForm.DataSelectedElementChanged
 				CType(_CurrentDataForm, Form).Hide()
+				_CurrentDataForm = Nothing
 			End If
 
 			If Not dataForm Is Nothing Then
