@@ -41,7 +41,7 @@ Public MustInherit Class StructurePosition
 	''' </summary>
 	NotOverridable Overloads Overrides Function GetXML() As String
 		Dim strOutput As String = "<" & PositionTag & ">"
-		strOutput = strOutput & "<Text value=" & controlChars.Quote & Text & controlChars.Quote & " />"
+		strOutput = strOutput & "<Text value=" & controlChars.Quote & System.Security.SecurityElement.Escape(Text) & controlChars.Quote & " />"
 		strOutput = strOutput & GetXMLValues()
 		strOutput = strOutput & "</" & PositionTag & ">"
 		Return strOutput
