@@ -120,12 +120,12 @@ Imports System
 		' value="" />…<PrNr value="" /></Project>.
 		Dim strOutput As String = "<Project>"
 		For i As Integer = 0 To m_BP.GetUpperBound(0)
-			strOutput &= "<BP_" & i.ToString & " value=" & controlChars.Quote & m_BP(i).ToString & controlChars.Quote & " />"
+			strOutput &= "<BP_" & i.ToString & " value=" & controlChars.Quote & System.Security.SecurityElement.Escape(m_BP(i).ToString) & controlChars.Quote & " />"
 		Next
 		For i As Integer = 0 To m_Adr.GetUpperBound(0)
-			strOutput &= "<Adr_" & i.ToString & " value=" & controlChars.Quote & m_Adr(i).ToString & controlChars.Quote & " />"
+			strOutput &= "<Adr_" & i.ToString & " value=" & controlChars.Quote & System.Security.SecurityElement.Escape(m_Adr(i).ToString) & controlChars.Quote & " />"
 		Next
-		strOutput &= "<PrNr value=" & controlChars.Quote & m_PrNr.ToString & controlChars.Quote & " />"
+		strOutput &= "<PrNr value=" & controlChars.Quote & System.Security.SecurityElement.Escape(m_PrNr.ToString) & controlChars.Quote & " />"
 		strOutput &= "</Project>"
 		Return strOutput
 	End Function
