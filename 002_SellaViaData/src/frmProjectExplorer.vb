@@ -163,7 +163,7 @@ Public Class frmProjectExplorer
     AddHandler _Data.AddNewElement, AddressOf Data_AddNewElement
     AddHandler _Data.ElementReplaced, AddressOf Data_ElementReplaced
 
-    ExpandFrame1.HeaderText = My.Resources.Search
+    If _LanguageUsed = False Then ExpandFrame1.HeaderText = My.Resources.Search
     NewTreeView()
 
   End Sub
@@ -263,7 +263,9 @@ Public Class frmProjectExplorer
   Private Function BackgroundImageColor(ByVal image As Image) As Color
     Dim b As Bitmap
     b = New Bitmap(image)
-    Return b.GetPixel(0, 0)
+    Dim c As Color = b.GetPixel(0, 0)
+    b.Dispose()
+    Return c
   End Function
 
   ''' <summary>
@@ -286,6 +288,10 @@ Public Class frmProjectExplorer
         rc = New Rectangle(0, 0, ii.Width, ii.Height)
         g.DrawImage(icon, rc, 0, 0, ii.Width, ii.Height, GraphicsUnit.Pixel, ia)
         TreeViewProject.ImageList.Images.Add(ii)
+        ia.Dispose()
+        g.Dispose()
+        icon.Dispose()
+        ii.Dispose()
       Next
     Next
 
@@ -546,12 +552,12 @@ Public Class frmProjectExplorer
             Dim sourceElement As StructureElement = CType(sourcedataNode.NodeDataElement, StructureElement)
             Dim sourceComponent As StructureComponent = CType(sourcedataNode.NodeDataElement, StructureElement).Parent
             sourceComponent.List.Remove(sourcedataNode.NodeDataElement)
+            sourcedataNode.Remove()
             'Quelle beim Ziel einfügen
             targetComponent.Insert(targetdataNode.Index, sourceElement)
             ' The same node object is moved, so its child nodes move with it.
             Dim newNode As DataTreeNode = sourcedataNode
             newNode.NodeDataElement = sourceElement
-            sourcedataNode.Remove()
             targetdataNode.Parent.Nodes.Insert(targetdataNode.Index, newNode)
             If Not newNode.Text.Equals(newNode.NodeDataElement.Text) Then newNode.Text = newNode.NodeDataElement.Text
           ElseIf TypeOf targetdataNode.NodeDataElement Is StructureComponent Then
