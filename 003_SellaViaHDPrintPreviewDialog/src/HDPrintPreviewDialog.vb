@@ -282,6 +282,7 @@ Public Class HDPrintPreviewDialog
             Try
                 _PrintDocument.Print()
             Catch ex As Exception
+                MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End Try
             _PrintDocument.PrintController = previewController
