@@ -46,6 +46,7 @@ Public Class DropDownButton
 
     Public Sub New()
         Me.Text = String.Empty
+        Me.Image = If(_Style = ButtonStyle.Drop, _DropImage, _DownImage)
 
         AddHandler Me.Click, AddressOf DropDownButton_Click
     End Sub
