@@ -52,9 +52,10 @@ Public Class ExpandButton
 
 #Region "Overrides EventMethod"
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        If _bmpOffscreen Is Nothing Then
-            ' Created only once, at the client size of the first paint. Later resizes keep drawing
-            ' into this same bitmap.
+        If _bmpOffscreen Is Nothing OrElse _bmpOffscreen.Width <> Me.ClientSize.Width OrElse _bmpOffscreen.Height <> Me.ClientSize.Height Then
+            ' Created at the current client size, and created again whenever the client size
+            ' changes.
+            If Not (_bmpOffscreen Is Nothing) Then _bmpOffscreen.Dispose()
             _bmpOffscreen = New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height)
         End If
 
@@ -97,9 +98,11 @@ Public Class ExpandButton
 
             ' 화살표 그림을 그린다.   
             g.DrawImage(img, rect, 0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
+            ia.Dispose()
 
         End If
 
+        g.Dispose()
         e.Graphics.DrawImage(_bmpOffscreen, 0, 0)
 
         ' 이벤트 전달
@@ -130,9 +133,10 @@ Public Class ExpandButton
 #Region "Method"
 
     Private Function BackgroundImageColor(ByVal image As Image) As Color
-        Dim bitmap As New Bitmap(image)
+        Using bitmap As New Bitmap(image)
 
-        Return bitmap.GetPixel(0, 0)
+            Return bitmap.GetPixel(0, 0)
+        End Using
 
     End Function
 
