@@ -1,7 +1,7 @@
 Public Class ExpandFrame
 
     ''' <summary>
-    ''' Height restored on expand. It is overwritten with the current height at every collapse.
+    ''' Height restored on expand. It is overwritten with the current height at every collapse of an open frame.
     ''' </summary>
     Private _max As Integer = 200
     Private _expand As Boolean = True
@@ -66,7 +66,7 @@ Public Class ExpandFrame
             Me.Height = _max
         Else
             ' Saving the height here means a frame resized while open reopens at that size.
-            _max = Me.Height
+            If Me.Height > HeaderPanel.Height Then _max = Me.Height
             ' A collapsed frame shows only the header strip.
             Me.Height = HeaderPanel.Height
         End If
