@@ -71,9 +71,9 @@ Partial Public Class ExpandablePanel
                 Dim control As System.Windows.Forms.Control
                 ' Children whose Top is at or below the new height are hidden, and shown again on
                 ' expand. The drop button sits at Top = ButtonOffset, so it stays visible while
-                ' Height is larger than that.
+                ' Height is larger than that and Expandable is True.
                 For Each control In Me.Controls
-                    control.Visible = (control.Top < Me.Height)
+                    control.Visible = (control.Top < Me.Height) And (control IsNot DropDownButton1 Or _Expandable)
                 Next
 
                 Invalidate()
