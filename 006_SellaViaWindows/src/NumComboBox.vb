@@ -111,6 +111,7 @@ Public Class NumComboBox
                     e.Handled = True
                     If Me.Text.IndexOf(_NumberDecimalSeparator) >= 0 And Me.Text.IndexOf(_NumberDecimalSeparator) < Me.Text.Length Then Exit Select
                     Me.Text += _NumberDecimalSeparator
+                    Me.SelectionStart = Me.Text.Length
                 Else
                 End If
             Case 45 '-
