@@ -74,11 +74,13 @@ Public Class NumEditNL
 
                 Case EditType.int
                     If Me.SelectedText <> Me.Text Then
-                        e.Handled = Not Integer.TryParse(Me.Text & e.KeyChar, anInt)
+                        e.Handled = Not Integer.TryParse(Me.Text & e.KeyChar, NumberStyles.Integer Or NumberStyles.AllowTrailingSign, NumberFormatInfo.CurrentInfo, anInt)
                     Else
-                        ' A lone "-" does not parse as Integer, so an integer cannot be started
-                        ' with a minus sign here.
-                        e.Handled = Not Integer.TryParse(e.KeyChar, anInt)
+                        ' A lone "-" does not parse as Integer, so a minus is let through
+                        ' as a first character.
+                        If e.KeyChar <> "-" Then
+                            e.Handled = Not Integer.TryParse(e.KeyChar, anInt)
+                        End If
                     End If
 
             End Select
