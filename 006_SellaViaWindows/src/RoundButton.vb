@@ -167,13 +167,18 @@ Partial Public Class RoundButton
                 ' edge.
                 GB.WrapMode = Drawing2D.WrapMode.TileFlipX
                 G.FillPath(GB, ButtonPath)
+                GB.Dispose()
             Case eState.Click
-                G.FillPath(New SolidBrush(_ColorDown), ButtonPath)
+                Using downBrush As New SolidBrush(_ColorDown)
+                    G.FillPath(downBrush, ButtonPath)
+                End Using
         End Select
 
         'Drawing Button Border
         G.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        G.DrawPath(New Pen(Me.ColorLine, 1.0F), ButtonPath)
+        Using linePen As New Pen(Me.ColorLine, 1.0F)
+            G.DrawPath(linePen, ButtonPath)
+        End Using
         ' Smoothing was on only for the border, so the fill edge, image and text stay aliased.
         G.SmoothingMode = Drawing2D.SmoothingMode.Default
         'Drawing Image
@@ -192,20 +197,29 @@ Partial Public Class RoundButton
                 ' image.
                 imageAttr.SetColorKey(BackgroundImageColor(Image), BackgroundImageColor(Image))
                 G.DrawImage(Image, Rec, 0, 0, Image.Width, Image.Height, GraphicsUnit.Pixel, imageAttr)
+                imageAttr.Dispose()
 
             End If
             If State = eState.MouseOver Then
-                G.DrawString(Me.Text, ButtonFont, New SolidBrush(Me.ForeColor), PosX - 1, PosY + 1)
+                Using textBrush As New SolidBrush(Me.ForeColor)
+                    G.DrawString(Me.Text, ButtonFont, textBrush, PosX - 1, PosY + 1)
+                End Using
             Else
 
 
-                G.DrawString(Me.Text, ButtonFont, New SolidBrush(Me.ForeColor), PosX - 1, PosY + 1)
+                Using textBrush As New SolidBrush(Me.ForeColor)
+                    G.DrawString(Me.Text, ButtonFont, textBrush, PosX - 1, PosY + 1)
+                End Using
             End If
         Else
             'Drawing the shadow of the text
-            G.DrawString(Me.Text, ButtonFont, New SolidBrush(Color.White), PosX, PosY + 2)
+            Using shadowBrush As New SolidBrush(Color.White)
+                G.DrawString(Me.Text, ButtonFont, shadowBrush, PosX, PosY + 2)
+            End Using
             'Drawing the text
-            G.DrawString(Me.Text, ButtonFont, New SolidBrush(Color.Gray), PosX - 1, PosY + 1)
+            Using grayBrush As New SolidBrush(Color.Gray)
+                G.DrawString(Me.Text, ButtonFont, grayBrush, PosX - 1, PosY + 1)
+            End Using
         End If
 
 
@@ -228,12 +242,14 @@ Partial Public Class RoundButton
 
             G.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             G.DrawPath(p, ButtonPath)
+            p.Dispose()
             G.SmoothingMode = Drawing2D.SmoothingMode.Default
         End If
         ButtonPath.Dispose()
         ' Turns every BackColor pixel transparent, including any in the face, image or text that
         ' match it.
         offscreenImage.MakeTransparent(Me.BackColor)
+        G.Dispose()
         e.Graphics.DrawImage(offscreenImage, 0, 0)
         offscreenImage.Dispose()
     End Sub
@@ -323,7 +339,8 @@ Partial Public Class RoundButton
     ''' key.
     ''' </summary>
     Private Function BackgroundImageColor(ByVal image As Image) As Color
-        Dim b As Bitmap = New Bitmap(image)
-        Return b.GetPixel(0, 0)
+        Using b As Bitmap = New Bitmap(image)
+            Return b.GetPixel(0, 0)
+        End Using
     End Function
 End Class
