@@ -48,6 +48,7 @@ Public Class TransparencyControl
 
         e.Graphics.DrawImage(OffscreenBitmap, 0, 0)
 
+        OffscreenGraphic.Dispose()
         OffscreenBitmap.Dispose()
 
     End Sub
