@@ -13,6 +13,7 @@ Public Class VisualStatus
         End Get
         Set(ByVal value As eVisualStatus)
             _VisualStatus = value
+            Me.Invalidate()
         End Set
     End Property
     Private Sub VisualStatus_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
