@@ -253,12 +253,16 @@ Public Class ZoomPictureBox
 
         'Ergebniss bilden
         mF.Multiply(mD)
+        mR.Dispose()
+        mD.Dispose()
 
         'Ergebniss in die Matrix rüberkopieren
+        Me.mat.Dispose()
         Me.mat = Me.matBase.Clone
         ' The offset is the current cursor minus the anchor, both in image coordinates; prepending
         ' it keeps the grabbed point under the cursor.
         Me.mat.Translate(mF.OffsetX, mF.OffsetY)
+        mF.Dispose()
 
         'Refresh
         Me.Invalidate()
@@ -281,6 +285,7 @@ Public Class ZoomPictureBox
                     Dim g As Graphics = Graphics.FromImage(b)
                     g.Transform = Me.mat
                     g.DrawImage(Me.Image, 0, 0)
+                    g.Dispose()
                     If Not b Is Nothing Then
                         ' True keeps the bitmap on the clipboard after the application exits.
                         Clipboard.SetDataObject(b, True)
