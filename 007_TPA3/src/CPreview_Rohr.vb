@@ -121,11 +121,13 @@ Public Class cPreview_Rohr
                 r2 = New RectangleF(0, da / 2 * s, l * s, da / 2 * s)
                 lgBrush = New Drawing2D.LinearGradientBrush(r2, Color.White, colorDk, 90)
                 g.FillRectangle(lgBrush, r2)
+                lgBrush.Dispose()
 
                 r2 = New RectangleF(0, 0, l * s, da / 2 * s)
                 lgBrush = New Drawing2D.LinearGradientBrush(r2, colorDk, Color.White, 90)
                 lgBrush.WrapMode = Drawing2D.WrapMode.TileFlipXY
                 g.FillRectangle(lgBrush, r2)
+                lgBrush.Dispose()
 
                 g.DrawRectangle(penLine, r1.X, r1.Y, r1.Width, r1.Height)
 
@@ -148,6 +150,7 @@ Public Class cPreview_Rohr
                 ptEnd.X = l * s
                 ptEnd.Y = ptStart.Y
                 g.DrawLine(dPen, ptStart, ptEnd)
+                dPen.Dispose()
 
                 'draw point loads
                 If ViewType = enViewType.Top Then
@@ -499,11 +502,13 @@ Public Class cPreview_Rohr
                 r2 = New RectangleF(0, di / 2 * s, l * s, di / 2 * s)
                 lgBrush = New Drawing2D.LinearGradientBrush(r2, Color.White, colorDk, 90)
                 g.FillRectangle(lgBrush, r2)
+                lgBrush.Dispose()
 
                 r2 = New RectangleF(0, 0, l * s, di / 2 * s)
                 lgBrush = New Drawing2D.LinearGradientBrush(r2, colorDk, Color.White, 90)
                 lgBrush.WrapMode = Drawing2D.WrapMode.TileFlipXY
                 g.FillRectangle(lgBrush, r2)
+                lgBrush.Dispose()
 
                 g.DrawRectangle(penLine, r1.X, r1.Y, r1.Width, r1.Height)
 
@@ -523,6 +528,7 @@ Public Class cPreview_Rohr
                 ptEnd.X = l * s
                 ptEnd.Y = ptStart.Y
                 g.DrawLine(dPen, ptStart, ptEnd)
+                dPen.Dispose()
 
                 'draw point loads
                 If ViewType = enViewType.Top Then
@@ -811,7 +817,7 @@ Public Class cPreview_Rohr
                                 g.Restore(gs)
                                 gs = g.Save
                                 g.TranslateTransform(.AnkerLage(0).dY * s, 1 * cDimensionLine.DimLinesGap)
-                                cDimensionLine.Draw(l - .AnkerLage(1).dY, " A1y> ")
+                                cDimensionLine.Draw(l - .AnkerLage(0).dY, " A1y> ")
                             End If
 
                         ElseIf inpData.AnkerAnordnungsPrinzip = cInputData.enAnkerAnordnungsPrinzip.Rohr_ImKaempfer Then
