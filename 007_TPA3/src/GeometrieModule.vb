@@ -410,14 +410,14 @@ Partial Public Class cGeometrie_BalkenDoppelTtraeger
         _BauteilBreite = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("Geometry_PlatteStandard/BauteilBreite"), 40).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
         _BauteilDicke = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("Geometry_PlatteStandard/BauteilDicke"), 120).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
         _BreiteOben = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("BreiteOben"), 40).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
-        ' Missing entries fall back to the literals given here, which for BreiteMitte and the four
-        ' heights are not the constructor defaults.
-        _BreiteMitte = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("BreiteMitte"), 40).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
+        ' Missing entries fall back to the literals given here, which match the constructor
+        ' defaults.
+        _BreiteMitte = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("BreiteMitte"), 20).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
         _BreiteUnten = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("BreiteUnten"), 40).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
-        _HoeheGurtOben = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("HoeheGurtOben"), 40).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
-        _HoeheGurtUnten = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("HoeheGurtUnten"), 40).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
-        _HoeheSchraegeOben = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("HoeheSchraegeOben"), 40).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
-        _HoeheSchraegeUnten = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("HoeheSchraegeUnten"), 40).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
+        _HoeheGurtOben = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("HoeheGurtOben"), 15).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
+        _HoeheGurtUnten = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("HoeheGurtUnten"), 15).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
+        _HoeheSchraegeOben = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("HoeheSchraegeOben"), 15).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
+        _HoeheSchraegeUnten = Single.Parse(cXMLWorks.GetValue(node.SelectSingleNode("HoeheSchraegeUnten"), 15).ToString.Replace(",", "."), CultureInfo.InvariantCulture)
         AddEventHandlers()
     End Sub
 
