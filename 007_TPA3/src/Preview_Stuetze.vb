@@ -251,6 +251,7 @@ Public Class cPreview_Stuetze
         ptEnd.X = previewAreaScaled.Width * scale + cDimensionLine.DimLinesGap * 0.5
         ptEnd.Y = ptStart.Y
         g.DrawLine(symbolPenLightGray, ptStart, ptEnd)
+        symbolPenLightGray.Dispose()
 
 
         ' -----------------------------------------------------------------
@@ -446,6 +447,7 @@ Public Class cPreview_Stuetze
         Dim symbolPenLightGray = New Pen(Color.Black)
         symbolPenLightGray.DashPattern = pattern
         symbolPenLightGray.DashStyle = Drawing2D.DashStyle.Solid
+        symbolPenLightGray.Dispose()
 
         ' Aktuelle Geometrie als Referenz verwenden 
         With id.GetCurrentGeometry().Punktlasten
@@ -639,6 +641,7 @@ Public Class cPreview_Stuetze
                                                            er * 2 * s,
                                                            er * 2 * s))
                     g.SmoothingMode = Drawing2D.SmoothingMode.Default
+                    ppp.Dispose()
                 End If
                 res = Nothing
             End If
