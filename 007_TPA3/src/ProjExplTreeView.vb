@@ -414,6 +414,7 @@ Public Class ProjExplTreeView
                 e.CancelEdit = True
                 MessageBox.Show(My.Resources.cDataBox_NameAlreadyExists, "TPA 3")
                 e.Node.BeginEdit()
+                Exit Sub
 
             Else
 
