@@ -124,7 +124,7 @@ Public Class cAnchor
         Else
             Me._dZ = 0
         End If
-        Me._Randabstand = 1.0F
+        Me._Randabstand = randabstand
         Me._Valid = valid
         ' _Valid keeps the value passed in until IsValid is called. The constructor does not call
         ' it.
