@@ -1319,7 +1319,7 @@ Public Class cCalculation
     ''' <returns>Interpolated result</returns>
     ''' <remarks></remarks>
     Private Function Interpolate(ByVal currHeight As Single, ByVal minHeight As Single, ByVal maxHeight As Single, ByVal minValue As Single, ByVal maxValue As Single) As Single
-        ' Because of Abs the result never falls below minValue, even when maxValue is smaller.
+        ' The result lies between minValue and maxValue, also when maxValue is smaller.
         ' Example: height 15 between 10 and 20, with values 4 and 6, gives 4 + 5 / 10 * 2 = 5.
         Dim dH As Single
         Dim dT As Single
@@ -1330,7 +1330,7 @@ Public Class cCalculation
         If dH < 0.1 Then
             Return minValue
         Else
-            dT = System.Math.Abs(maxValue - minValue)
+            dT = maxValue - minValue
             Return (minValue + (currHeight - minHeight) / dH * dT)
         End If
     End Function
@@ -2234,7 +2234,7 @@ Public Class cCalculation
             usedColName = arColName(arColName.GetLength(0) - 1)
             If usedColName.StartsWith("Artikelbezeichnung") Then
                 For x As Integer = 0 To tblDetails.Rows.Count - 1
-                    arMatName = CStr(tblDetails.Rows(x).Item(usedColName))
+                    arMatName = CStr(tblDetails.Rows(x).Item(ColName.ColumnName))
                     If tblDetails.Rows(x).Item(ColName.ColumnName) = "-" Then
                         ' Rows filled by the adapter are Unchanged, so Delete only marks them, and
                         ' the index x stays valid until AcceptChanges. The reinforcement row at
@@ -2440,11 +2440,10 @@ Public Class cCalculation
                 End If
             Next
             If MarkingIsDouble Then
-                ' The row before the duplicate is deleted, in both tables, not the duplicate
-                ' itself. i is at least 1 here, because the first row always goes into the list.
-                ' For a run A, A, A rows 0 and 1 go and the last A stays.
-                tblBew.Rows(i - 1).Delete()
-                tblDetails.Rows(i - 1).Delete()
+                ' The duplicate itself is deleted, in both tables, and the first row with that
+                ' designation stays. For a run A, A, A rows 1 and 2 go and the first A stays.
+                tblBew.Rows(i).Delete()
+                tblDetails.Rows(i).Delete()
             Else
                 ExistingMarkings.Add(CStr(tblBew.Rows(i).Item(WorkColName)))
             End If
