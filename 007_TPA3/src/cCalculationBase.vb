@@ -378,16 +378,16 @@ Public Class cCalculationBase
         '------------------------------ Berechnung Anker 3
 
         Dim qResult(0 To 1) As Single
-        ' AnkerLast(3) is a ratio of sums weighted by the rope lengths Haken_AnkerDist. Loads 0 to
-        ' 2 are then only FaktorAnkerVec times AnkerLast(3), so all four loads follow from this
-        ' single value.
+        ' AnkerLast(3) is a ratio of sums weighted by the rope lengths Haken_AnkerDist, rope 3 with
+        ' its own length and the sign negative. Loads 0 to 2 are then SeilLast plus FaktorAnkerVec
+        ' times AnkerLast(3), so all four loads follow from this single value.
         qResult(0) = (Haken_AnkerDist(0) * FaktorAnkerVec(0) * SeilLast(0) + Haken_AnkerDist(1) * FaktorAnkerVec(1) * SeilLast(1) + Haken_AnkerDist(2) * FaktorAnkerVec(2) * SeilLast(2))
         qResult(1) = (Haken_AnkerDist(0) * FaktorAnkerVec(0) * FaktorAnkerVec(0) + Haken_AnkerDist(1) * FaktorAnkerVec(1) * FaktorAnkerVec(1) + Haken_AnkerDist(2) * FaktorAnkerVec(2) * FaktorAnkerVec(2))
 
-        AnkerLast(3) = qResult(0) / qResult(1)
-        AnkerLast(0) = AnkerLast(3) * FaktorAnkerVec(0)
-        AnkerLast(1) = AnkerLast(3) * FaktorAnkerVec(1)
-        AnkerLast(2) = AnkerLast(3) * FaktorAnkerVec(2)
+        AnkerLast(3) = -qResult(0) / (qResult(1) + Haken_AnkerDist(3))
+        AnkerLast(0) = SeilLast(0) + AnkerLast(3) * FaktorAnkerVec(0)
+        AnkerLast(1) = SeilLast(1) + AnkerLast(3) * FaktorAnkerVec(1)
+        AnkerLast(2) = SeilLast(2) + AnkerLast(3) * FaktorAnkerVec(2)
 
         Return AnkerLast
 
