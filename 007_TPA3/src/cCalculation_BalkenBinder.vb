@@ -1016,6 +1016,8 @@ Public Class cCalculation_BalkenBinder
 
                     Dim AnkerLast As Single = 0
 
+                    symmetrieCheck = Not (InputData.GehaengeTyp = cInputData.enGehaengeTyp.SeilKette AndAlso InputData.AusgleichsWippe = 0)
+
                     If symmetrieCheck Then
                         Results.AnzahlTragAnker = 4
 
