@@ -442,7 +442,7 @@ Public Class cCalculation_Rohr
             End Select
             '***************************** for 1 Anchor ****************************************************************
         ElseIf locInputData.AnkerAnzahl = 1 Then
-            SetAnchorPositions_1Anchor_Auto(locCenterOfHeaviness)
+            CalculateAnchorPositions_1Anchor_Auto(localPosition)
         End If
     End Sub
 
