@@ -206,16 +206,16 @@ Public Class cCalculation_SchachtRund
         '#################################################################################################################
         '#################################################################################################################
         DD(0) = pAbstand_P0(0) * pDyn(0) * pStatic(0) + pAbstand_P0(1) * pDyn(1) * pStatic(1) + pAbstand_P0(2) * pDyn(2) * pStatic(2)
-        ' Each term is weighted by its rope length pAbstand_P0. Anchor 3's own length does not
-        ' enter DD(1).
-        DD(1) = pAbstand_P0(0) * pDyn(0) * pDyn(0) + pAbstand_P0(1) * pDyn(1) * pDyn(1) + pAbstand_P0(2) * pDyn(2) * pDyn(2)
+        ' Each term is weighted by its rope length pAbstand_P0. Anchor 3 enters DD(1) with its
+        ' own length, since its unit force is 1.
+        DD(1) = pAbstand_P0(0) * pDyn(0) * pDyn(0) + pAbstand_P0(1) * pDyn(1) * pDyn(1) + pAbstand_P0(2) * pDyn(2) * pDyn(2) + pAbstand_P0(3)
 
         '#################################################################################################################
         '#################################################################################################################
-        locAnchorPower(3) = DD(0) / DD(1)
-        locAnchorPower(0) = locAnchorPower(3) * pDyn(0)
-        locAnchorPower(1) = locAnchorPower(3) * pDyn(1)
-        locAnchorPower(2) = locAnchorPower(3) * pDyn(2)
+        locAnchorPower(3) = -DD(0) / DD(1)
+        locAnchorPower(0) = pStatic(0) + locAnchorPower(3) * pDyn(0)
+        locAnchorPower(1) = pStatic(1) + locAnchorPower(3) * pDyn(1)
+        locAnchorPower(2) = pStatic(2) + locAnchorPower(3) * pDyn(2)
 
         Return locAnchorPower
 
