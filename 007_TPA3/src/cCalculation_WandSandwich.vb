@@ -368,8 +368,8 @@ Public Class cCalculation_WandSandwich : Inherits cCalculationBase
                     Dim abstand(1) As Single
                     ' Lever arms measured from the centre of gravity. Both are positive only while
                     ' anchor 0 lies left of it and anchor 1 right of it.
-                    abstand(0) = R.Schwerpunkt.X - I.AnkerLage(0).dX
-                    abstand(1) = I.AnkerLage(1).dX - R.Schwerpunkt.X
+                    abstand(0) = R.Schwerpunkt.X - I.Geom_WandSandwich.WandSchichten(0).NullOffset_X - I.AnkerLage(0).dX
+                    abstand(1) = I.AnkerLage(1).dX - (R.Schwerpunkt.X - I.Geom_WandSandwich.WandSchichten(0).NullOffset_X)
                     Dim abstandSumme As Single = abstand(0) + abstand(1)
 
                     Dim hakenHoehe As Single = Calculate_HakenHoehe(locPosition)
