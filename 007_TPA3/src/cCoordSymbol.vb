@@ -38,7 +38,7 @@ Public Class cCoordSymbol
                 DrawCoordAxes("Y", AxeColor_2, "Z", AxeColor_3, "X", AxeColor_1)
 
             Case cPreviewBase.enViewType.Left
-                DrawCoordAxes("-Y", AxeColor_2, "Z", AxeColor_3, "X", AxeColor_1)
+                DrawCoordAxes("-Y", AxeColor_2, "Z", AxeColor_3, "-X", AxeColor_1)
 
             Case cPreviewBase.enViewType.Iso
 
@@ -74,7 +74,7 @@ Public Class cCoordSymbol
                 DrawCoordAxes("Y", AxeColor_2, "Z", AxeColor_3, "X", AxeColor_1)
 
             Case cPreviewBase.enViewType.Left
-                DrawCoordAxes("-Y", AxeColor_2, "Z", AxeColor_3, "X", AxeColor_1)
+                DrawCoordAxes("-Y", AxeColor_2, "Z", AxeColor_3, "-X", AxeColor_1)
 
             Case cPreviewBase.enViewType.Iso
 
@@ -123,8 +123,10 @@ Public Class cCoordSymbol
         cPreviewBase.g.TranslateTransform(straightAxeLenght, straightAxeLenght)
 
         '==== Axe #1 ====
-        cPreviewBase.g.DrawLine(New Pen(axe1Color), 0, 0, axeLenght, 0)
-        DrawArrow(New PointF(axeLenght, 0), New Pen(axe1Color), 6, 3)
+        pAxe = New Pen(axe1Color)
+        cPreviewBase.g.DrawLine(pAxe, 0, 0, axeLenght, 0)
+        DrawArrow(New PointF(axeLenght, 0), pAxe, 6, 3)
+        pAxe.Dispose()
 
         ' DrawArrow resets the transform, so the flipped state must be restored here before the
         ' next Save.
@@ -135,7 +137,9 @@ Public Class cCoordSymbol
         cPreviewBase.g.TranslateTransform(axe3TextOffset, straightAxeLenght)
         ' Flips the text back so it reads upright under the flipped Y axis.
         cPreviewBase.g.ScaleTransform(1, -1)
-        cPreviewBase.g.DrawString(axe1Name, fontComponentTitle, New SolidBrush(axe1Color), 0, 0, stringFormatCenter)
+        Using brushAxe As New SolidBrush(axe1Color)
+            cPreviewBase.g.DrawString(axe1Name, fontComponentTitle, brushAxe, 0, 0, stringFormatCenter)
+        End Using
 
         cPreviewBase.g.Restore(gs)
 
@@ -144,11 +148,13 @@ Public Class cCoordSymbol
 
         '==== axe #2 ====
         cPreviewBase.g.TranslateTransform(straightAxeLenght, straightAxeLenght)
-        cPreviewBase.g.DrawLine(New Pen(axe2Color), 0, 0, 0, axeLenght)
+        pAxe = New Pen(axe2Color)
+        cPreviewBase.g.DrawLine(pAxe, 0, 0, 0, axeLenght)
         cPreviewBase.g.TranslateTransform(0, axeLenght)
         ' Turns the arrow head, which is built along +X, so it points along the vertical axis.
         cPreviewBase.g.RotateTransform(90)
-        DrawArrow(New PointF(0, 0), New Pen(axe2Color), 6, 3)
+        DrawArrow(New PointF(0, 0), pAxe, 6, 3)
+        pAxe.Dispose()
 
         cPreviewBase.g.Restore(gs)
 
@@ -156,7 +162,9 @@ Public Class cCoordSymbol
 
         cPreviewBase.g.TranslateTransform(straightAxeLenght, axe3TextOffset)
         cPreviewBase.g.ScaleTransform(1, -1)
-        cPreviewBase.g.DrawString(axe2Name, fontComponentTitle, New SolidBrush(axe2Color), 0, 0, stringFormatCenter)
+        Using brushAxe As New SolidBrush(axe2Color)
+            cPreviewBase.g.DrawString(axe2Name, fontComponentTitle, brushAxe, 0, 0, stringFormatCenter)
+        End Using
 
         cPreviewBase.g.Restore(gs)
 
@@ -165,9 +173,15 @@ Public Class cCoordSymbol
         '==== axe #3 ====
         cPreviewBase.g.TranslateTransform(straightAxeLenght + axeTextOffset, straightAxeLenght + axeTextOffset)
         cPreviewBase.g.ScaleTransform(1, -1)
-        cPreviewBase.g.DrawString(axe3Name, fontComponentTitle, New SolidBrush(axe3Color), 0, 0, stringFormatCenter)
+        Using brushAxe As New SolidBrush(axe3Color)
+            cPreviewBase.g.DrawString(axe3Name, fontComponentTitle, brushAxe, 0, 0, stringFormatCenter)
+        End Using
 
         cPreviewBase.g.ResetTransform()
+
+        brushBlack.Dispose()
+        fontComponentTitle.Dispose()
+        stringFormatCenter.Dispose()
 
     End Sub
 
