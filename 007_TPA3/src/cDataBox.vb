@@ -650,6 +650,7 @@ Public Class cDataBox
         Dim newPosition As New cDataElement(SetUniquePositionName)
         newPosition.Parent = CurrentComponent
         newPosition.IsSelected = True
+        CurrentComponent.IsSelected = False
         CurrentComponent.PositionsList.Add(newPosition)
         CurrentComponent.PositionsList.Sort()
         CurrentPosition = newPosition
@@ -675,6 +676,7 @@ Public Class cDataBox
 
         newPosition.Parent = CurrentComponent
         newPosition.IsSelected = True
+        CurrentComponent.IsSelected = False
         CurrentComponent.PositionsList.Add(newPosition)
         CurrentComponent.PositionsList.Sort()
         CurrentPosition = newPosition
@@ -704,7 +706,7 @@ Public Class cDataBox
         If CurrentComponent.IsSelected Then
             ClipboardComponent = CurrentComponent.Clone()
             ClipboardPosition = Nothing
-        ElseIf CurrentPosition.IsSelected Then
+        ElseIf CurrentPosition IsNot Nothing AndAlso CurrentPosition.IsSelected Then
             ClipboardPosition = CurrentPosition.Clone()
             ClipboardComponent = Nothing
         End If
@@ -809,7 +811,7 @@ Public Class cDataBox
 
             End If
 
-        ElseIf CurrentPosition.IsSelected Then
+        ElseIf CurrentPosition IsNot Nothing AndAlso CurrentPosition.IsSelected Then
 
             Dim msg As String = ""
             msg += My.Resources.cDataBox_ReallyDeletePosition
@@ -1258,6 +1260,7 @@ Public Class cDataBox
 
         Try
             xmlDoc.Load(fileName)
+            If Not HasDataBoxSections(xmlDoc) Then Throw New XmlException("The file does not contain the expected project data.")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Exit Sub
@@ -1285,6 +1288,8 @@ Public Class cDataBox
         ' rebuilt. AddEventHandlers at the end re-attaches them, so an exception in between leaves
         ' them detached. Each Remove must be paired with exactly one Add, or every event is
         ' forwarded twice.
+        If Not HasDataBoxSections(xmlDoc) Then Throw New XmlException("The file does not contain the expected project data.")
+
         RemoveEventHandlers()
 
         Dim xn As XmlNode, xnSec As XmlNode
@@ -1347,6 +1352,16 @@ Public Class cDataBox
         AddEventHandlers()
 
     End Sub
+
+    Private Shared Function HasDataBoxSections(ByVal xmlDoc As XmlDocument) As Boolean
+
+        If xmlDoc.DocumentElement Is Nothing Then Return False
+        Dim xnBox As XmlNode = xmlDoc.DocumentElement.SelectSingleNode("DATABOX")
+        Return xnBox IsNot Nothing AndAlso xnBox.SelectSingleNode("BasicProjectData") IsNot Nothing _
+            AndAlso xnBox.SelectSingleNode("Data/Component") IsNot Nothing _
+            AndAlso xnBox.SelectSingleNode("Management") IsNot Nothing
+
+    End Function
 
 
     ''' <summary>
