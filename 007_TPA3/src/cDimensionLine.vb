@@ -28,10 +28,10 @@ Public Class cDimensionLine
             TextFont = _TextFont
         End Get
         Set(ByVal value As System.Drawing.Font)
-            ' _TextHoehe takes the new font's Height, so a later TextHoehe or DimTextMode change
+            ' _TextHoehe takes the new font's point size, so a later TextHoehe or DimTextMode change
             ' rebuilds the font at that size.
             _TextFont = value
-            _TextHoehe = _TextFont.Height
+            _TextHoehe = CInt(Math.Round(_TextFont.SizeInPoints))
         End Set
     End Property
     Public Shared Property TextHoehe() As Integer
@@ -60,13 +60,13 @@ Public Class cDimensionLine
     ''' </summary>
     Private Shared Sub SetTextFont(ByVal value As enDimTextMode)
         If value = enDimTextMode.Number Then
-            If SystemFonts.GetFontByName("Arial Narrow") IsNot Nothing Then
+            If IsFontInstalled("Arial Narrow") Then
                 _TextFont = New Font("Arial Narrow", _TextHoehe, FontStyle.Bold)
             Else
                 _TextFont = New Font("Arial", _TextHoehe, FontStyle.Bold)
             End If
         Else
-            If SystemFonts.GetFontByName("Arial Narrow") IsNot Nothing Then
+            If IsFontInstalled("Arial Narrow") Then
                 _TextFont = New Font("Arial Narrow", _TextHoehe, FontStyle.Bold)
             Else
                 _TextFont = New Font("Arial", _TextHoehe, FontStyle.Bold)

@@ -233,6 +233,12 @@ Public Class cPreviewBase
         End Using
     End Sub
 
+    Protected Shared Function IsFontInstalled(ByVal name As String) As Boolean
+        Using f As New Font(name, 10)
+            Return String.Equals(f.Name, name, StringComparison.OrdinalIgnoreCase)
+        End Using
+    End Function
+
     ''' <summary>
     ''' This draws a dashed cross that splits the area into four quarters, inset 4 pixels from
     ''' the edges, in g's current coordinates. For 200 by 100, the horizontal line runs at y=50
