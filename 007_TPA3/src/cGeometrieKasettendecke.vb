@@ -111,9 +111,9 @@ Public Class cRippenDecke
 #Region "Helpers"
     Protected Sub UpdateAchsenAnzahl_X(ByVal bauteilLaenge As Single)
         Dim _AchsenAnzahl As Integer
-        ' Example: length 500 with axis spacing 80 gives 500 \ 80 = 6, plus 1 = 7 axes. The
+        ' Example: length 500 with axis spacing 80 gives Floor(500 / 80) = 6, plus 1 = 7 axes. The
         ' remainder 500 Mod 80 = 20 then decides between 7 and 6.
-        _AchsenAnzahl = (bauteilLaenge \ RippenGeometrie_X.Achse(0)) + 1
+        _AchsenAnzahl = CInt(Math.Floor(bauteilLaenge / RippenGeometrie_X.Achse(0))) + 1
         ' Fewer than two axes means the length is shorter than one spacing, so the count is stored
         ' without checking the remainder.
         If _AchsenAnzahl < 2 Then ' Wenn die Deckenlänge kleiner als das Felder-Breite ist
@@ -136,7 +136,7 @@ Public Class cRippenDecke
         Dim _AchsenAnzahl As Integer
         ' Same rule as the X direction. Example: width 250 with spacing 80 gives 4 axes, remainder
         ' 10.
-        _AchsenAnzahl = (bauteilBreite \ RippenGeometrie_Y.Achse(0)) + 1
+        _AchsenAnzahl = CInt(Math.Floor(bauteilBreite / RippenGeometrie_Y.Achse(0))) + 1
         If _AchsenAnzahl < 2 Then ' Wenn die Deckenbreite kleiner als das Felder-Breite ist
             ' Ohne Rippen
             RippenGeometrie_Y._AchsenAnzahl = _AchsenAnzahl
@@ -196,6 +196,7 @@ Public Class cRippenDecke
         ' Handlers are removed so that loading raises no change notifications; they must be
         ' re-added on every path.
         RemoveEventHandlers() ' disable events
+        Try
 
         ' The base part is expected under Geometry_PlatteStandard, which must match what the base
         ' GetXML writes.
@@ -215,7 +216,9 @@ Public Class cRippenDecke
 
 
         End With
-        AddEventHandlers() ' enable events
+        Finally
+            AddEventHandlers() ' enable events
+        End Try
     End Sub
 
 #Region "Clone"
