@@ -15,7 +15,9 @@ Public Class cGeometrie_WandStandard
             Return _Wand
         End Get
         Set(ByVal value As cWall)
+            RemoveEventHandlers()
             _Wand = value
+            AddEventHandlers()
             RaiseEvent ValueChanged(_Wand)
         End Set
     End Property
