@@ -151,7 +151,7 @@ Public Class cGraphSymbol_Anchor
                 sf.LineAlignment = StringAlignment.Center
 
                 Dim font As Font
-                If System.Drawing.SystemFonts.GetFontByName("Arial Narrow") IsNot Nothing Then
+                If IsFontInstalled("Arial Narrow") Then
                     font = New Font("Arial Narrow", FontH, Drawing.FontStyle.Bold)
                 Else
                     font = New Font("Arial", FontH, Drawing.FontStyle.Bold)
@@ -260,6 +260,8 @@ Public Class cGraphSymbol_Anchor
                 End If
 
                 g.Restore(state)
+                font.Dispose()
+                sf.Dispose()
             End If
 
             MirrorDescription = False
@@ -364,7 +366,7 @@ Public Class cGraphSymbol_AnchorHook
                 sf.LineAlignment = StringAlignment.Center
 
                 Dim font As Font
-                If System.Drawing.SystemFonts.GetFontByName("Arial Narrow") IsNot Nothing Then
+                If IsFontInstalled("Arial Narrow") Then
                     font = New Font("Arial Narrow", FontH, Drawing.FontStyle.Bold)
                 Else
                     font = New Font("Arial", FontH, Drawing.FontStyle.Bold)
@@ -395,6 +397,8 @@ Public Class cGraphSymbol_AnchorHook
                 g.DrawString(text, font, brushText, 0, CDbl(OffsetRigth * 2.25), sf)
 
                 g.Restore(state)
+                font.Dispose()
+                sf.Dispose()
             End If
 
             ' Both settings apply to one call only.
