@@ -125,10 +125,20 @@ Public Class cGraphSymbol_Gehaenge
         ' Only the arrow head is smoothed. SmoothingMode is left at Default afterwards, whatever
         ' it was before the call.
         g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-        g.FillPath(New SolidBrush(p.Color), gp)
+        Using b As New SolidBrush(p.Color)
+            g.FillPath(b, gp)
+        End Using
         g.DrawPath(p, gp)
         g.SmoothingMode = Drawing2D.SmoothingMode.Default
+        gp.Dispose()
+        p.Dispose()
 
+    End Sub
+
+    Private Shared Sub DrawHookConnector(ByVal s As Single)
+        Using pc As New Pen(cGraphSymbol_AnchorHook.penSymbol.Color, 2)
+            g.DrawLine(pc, 0.0F, 0.0F, 0.0F, (2.0F * s))
+        End Using
     End Sub
 
     ''' <summary>
@@ -667,7 +677,7 @@ Public Class cGraphSymbol_Gehaenge
                             ' A short line of 2 units, starting at the top of a lower beam,
                             ' bridges the 2-unit gap to the upper beam. Its length and the + 2.0F
                             ' offsets must match.
-                            g.DrawLine(New Pen(cGraphSymbol_AnchorHook.penSymbol.Color, 2), 0.0F, 0.0F, 0.0F, (2.0F * s))
+                            DrawHookConnector(s)
 
                             g.Restore(gsNull)
                             gsNull = g.Save
@@ -676,7 +686,7 @@ Public Class cGraphSymbol_Gehaenge
                             Else
                                 g.TranslateTransform(.AnkerLage(1).dX * s, (h + OffsetY + 0.0F + AXE_OFFSET) * s)
                             End If
-                            g.DrawLine(New Pen(cGraphSymbol_AnchorHook.penSymbol.Color, 2), 0.0F, 0.0F, 0.0F, (2.0F * s))
+                            DrawHookConnector(s)
 
                             g.Restore(gsNull)
                             gsNull = g.Save
@@ -795,7 +805,7 @@ Public Class cGraphSymbol_Gehaenge
                             Else
                                 g.TranslateTransform(results.Schwerpunkt.X * s, (h + OffsetY + 0.0F + AXE_OFFSET) * s)
                             End If
-                            g.DrawLine(New Pen(cGraphSymbol_AnchorHook.penSymbol.Color, 2), 0.0F, 0.0F, 0.0F, (2.0F * s))
+                            DrawHookConnector(s)
 
                             g.Restore(gsNull)
                             gsNull = g.Save
@@ -1268,7 +1278,7 @@ Public Class cGraphSymbol_Gehaenge
                                 g.TranslateTransform(results.Schwerpunkt.Y * s, (h + OffsetY + 0.0F + AXE_OFFSET) * s)
                             End If
 
-                            g.DrawLine(New Pen(cGraphSymbol_AnchorHook.penSymbol.Color, 2), 0.0F, 0.0F, 0.0F, (2.0F * s))
+                            DrawHookConnector(s)
 
                             g.Restore(gsNull)
                             gsNull = g.Save
@@ -1398,7 +1408,7 @@ Public Class cGraphSymbol_Gehaenge
                             End If
                             ' Bridges the 2-unit gap between the lower block at anchor 0 and the
                             ' upper beam. The same is drawn at anchor 2 below.
-                            g.DrawLine(New Pen(cGraphSymbol_AnchorHook.penSymbol.Color, 2), 0.0F, 0.0F, 0.0F, (2.0F * s))
+                            DrawHookConnector(s)
 
                             g.Restore(gsNull)
                             gsNull = g.Save
@@ -1407,7 +1417,7 @@ Public Class cGraphSymbol_Gehaenge
                             Else
                                 g.TranslateTransform(.AnkerLage(2).dY * s, (h + OffsetY + 0.0F + AXE_OFFSET) * s)
                             End If
-                            g.DrawLine(New Pen(cGraphSymbol_AnchorHook.penSymbol.Color, 2), 0.0F, 0.0F, 0.0F, (2.0F * s))
+                            DrawHookConnector(s)
 
                             g.Restore(gsNull)
                             gsNull = g.Save
