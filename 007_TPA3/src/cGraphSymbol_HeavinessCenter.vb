@@ -106,7 +106,7 @@ Public Class cGraphSymbol_HeavinessCenter
             sf.LineAlignment = StringAlignment.Center
 
             Dim font As Font
-            If System.Drawing.SystemFonts.GetFontByName("Arial Narrow") IsNot Nothing Then
+            If IsFontInstalled("Arial Narrow") Then
                 font = New Font("Arial Narrow", FontH, Drawing.FontStyle.Bold)
             Else
                 font = New Font("Arial", FontH, Drawing.FontStyle.Bold)
@@ -164,6 +164,8 @@ Public Class cGraphSymbol_HeavinessCenter
             g.DrawString(text, font, brushText, 0, 0, sf)
 
             g.Restore(state)
+            font.Dispose()
+            sf.Dispose()
         End If
 
         DescriptionAligment = 0
