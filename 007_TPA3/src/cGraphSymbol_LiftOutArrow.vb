@@ -93,6 +93,7 @@ Public Class cGraphSymbol_LiftOutArrow
         ' and later drawing on the shared g keep the default mode.
         g.SmoothingMode = SmoothingMode.HighQuality
         g.FillPath(brushSymbol, path)
+        path.Dispose()
         g.SmoothingMode = SmoothingMode.Default
         ' The shaft runs from the origin to the tip of the head.
         g.DrawLine(penSymbol, 0, 0, 0, rectSymbol.Height)
