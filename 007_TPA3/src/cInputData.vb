@@ -379,7 +379,7 @@ Imports meldeFen.cGeometrie2D
             ' Pipes allow only classes 35, 45 and 55. For example {15, 25, 35} becomes {35}, and a
             ' list with none of them also becomes {35}. The current Werk and Baustelle classes are
             ' then checked against the result. Other types store the array unchanged.
-            If Me.ElementTyp = enElementTyp.Rohr Then
+            If Me.ElementTyp = enElementTyp.Rohr AndAlso value IsNot Nothing Then
                 Dim liAktiveBk As New List(Of Integer)
                 For z As Integer = 0 To value.GetLength(0) - 1
                     If value(z) = 35 Or value(z) = 45 Or value(z) = 55 Then
@@ -1342,6 +1342,27 @@ Imports meldeFen.cGeometrie2D
             Case enElementTyp.Platte_Kassettendecke
                 If Me.Geom_PlatteKasettendecke Is Nothing Then Exit Sub
                 elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlatteKasettendecke.BauteilLaenge, Me.Geom_PlatteKasettendecke.BauteilBreite)
+            Case enElementTyp.Wand_Standard
+                If Me.Geom_WandStd Is Nothing Then Exit Sub
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_WandStd.Wand.BauteilLaenge, Me.Geom_WandStd.Wand.BauteilDicke)
+            Case enElementTyp.Wand_Sandwich
+                If Me.Geom_WandSandwich Is Nothing Then Exit Sub
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_WandSandwich.WandSchichten.Item(0).BauteilLaenge, Me.Geom_WandSandwich.WandSchichten.Item(0).BauteilDicke)
+            Case enElementTyp.Balken_Rechteck
+                If Me.Geom_BalkenRechteck Is Nothing Then Exit Sub
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenRechteck.BauteilLaenge, Me.Geom_BalkenRechteck.BauteilBreite)
+            Case enElementTyp.Balken_Doppel_T_Traeger
+                If Me.Geom_BalkenDoppelTtraeger Is Nothing Then Exit Sub
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenDoppelTtraeger.BauteilLaenge, Me.Geom_BalkenDoppelTtraeger.BreiteOben)
+            Case enElementTyp.Balken_Binder
+                If Me.Geom_BalkenBinder Is Nothing Then Exit Sub
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenBinder.BauteilLaenge, Me.Geom_BalkenBinder.BreiteOben)
+            Case enElementTyp.SchachtKasten_Rund
+                If Me.Geom_SchachtRund Is Nothing Then Exit Sub
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_SchachtRund.DurchmesserAussen, Me.Geom_SchachtRund.DurchmesserAussen)
+            Case enElementTyp.SchachtKasten_Rechteckig
+                If Me.Geom_SchachtRechteckig Is Nothing Then Exit Sub
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_SchachtRechteckig.BauteilLaenge, Me.Geom_SchachtRechteckig.BauteilBreite)
         End Select
 
         Dim geoBasis As cGeometrie_PlatteStandard
@@ -2156,12 +2177,11 @@ Imports meldeFen.cGeometrie2D
 
     ''' <summary>
     ''' The family is the enum name up to the first underscore, so Obvotra_Zweilochanker_TPA_FZ
-    ''' gives Obvotra. The type is read from the input data of
-    ''' My.Forms.frmMain.DataBox.LocalPosition, so the main form must exist. Alle and Kein match no
+    ''' gives Obvotra. The type is read from this instance. Alle and Kein match no
     ''' family and return Nothing.
     ''' </summary>
     Public Function Get_Betonklassen() As Integer()
-        Dim dp As cInputData = My.Forms.frmMain.DataBox.LocalPosition.InputData
+        Dim dp As cInputData = Me
         Dim ankTypSplitted() As String = dp.Ankertyp.ToString.Split("_"c)
         If ankTypSplitted(0) = "LANLADEX" Then
             Return GetBetonklassen_LANLADEX_KKT()
@@ -2180,7 +2200,7 @@ Imports meldeFen.cGeometrie2D
     ''' Same family rule and same source as Get_Betonklassen; Alle and Kein return Nothing.
     ''' </summary>
     Public Function Get_MatAusfuehrungen() As enMatAusfuehrung()
-        Dim dp As cInputData = My.Forms.frmMain.DataBox.LocalPosition.InputData
+        Dim dp As cInputData = Me
         Dim ankTypSplitted() As String = dp.Ankertyp.ToString.Split("_"c)
         If ankTypSplitted(0) = "LANLADEX" Then
             Return GetMatAusfuehrungen_LANLADEX_KKT07()
