@@ -42,10 +42,12 @@ Public Class cLinearLoadList
         RaiseEvent ValueChanged(Me)
     End Sub
     Public Sub RemoveLoadAt(index As Integer)
+        RemoveHandler Me.Item(index).ValueChanged, AddressOf cLinearLoad_ValueChanged
         MyBase.RemoveAt(index)
         For i As Integer = 0 To Me.Count - 1
             Me.Item(i).Num = i + 1
         Next
+        If Me._SelectedIndex >= Me.Count Then Me._SelectedIndex = Math.Max(0, Me.Count - 1)
         RaiseEvent ValueChanged(Me)
     End Sub
     Public Sub New()
