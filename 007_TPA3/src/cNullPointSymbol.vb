@@ -164,7 +164,7 @@ Public Class cGraphSymbol_PointLoad
 			Dim format As New StringFormat()
 			format.LineAlignment = StringAlignment.Center
 			Dim oFont As Font
-			If SystemFonts.GetFontByName("Arial Narrow") Is Nothing Then
+			If Not IsFontInstalled("Arial Narrow") Then
 				oFont = New Font("Arial", iTextHeight, FontStyle.Bold)
 			Else
 				oFont = New Font("Arial Narrow", iTextHeight, FontStyle.Bold)
@@ -224,6 +224,8 @@ Public Class cGraphSymbol_PointLoad
 
 			' Restoring undoes the label transforms so later symbols start at the load position.
 			g.Restore(oGStateX)
+			oFont.Dispose()
+			format.Dispose()
 		End If
 
 		' The description flags are one-shot. They are reset after every call, so a caller must
@@ -278,7 +280,7 @@ Public Class cGraphSymbol_PointLoad
 		Dim format As New StringFormat()
 		format.LineAlignment = StringAlignment.Center
 		Dim oFont As Font
-		If SystemFonts.GetFontByName("Arial Narrow") Is Nothing Then
+		If Not IsFontInstalled("Arial Narrow") Then
 			oFont = New Font("Arial", iTextHeight, FontStyle.Bold)
 		Else
 			oFont = New Font("Arial Narrow", iTextHeight, FontStyle.Bold)
@@ -320,6 +322,8 @@ Public Class cGraphSymbol_PointLoad
 		g.DrawString(sNextText, oFont, brushText, 0, iDistLeft * 2.25F, format)
 
 		g.Restore(oGStateX)
+		oFont.Dispose()
+		format.Dispose()
 	End Sub
 End Class
 #End Region
@@ -460,7 +464,7 @@ Public Class cGraphSymbol_LinearLoad
 			Dim format As New StringFormat()
 			format.LineAlignment = StringAlignment.Center
 			Dim oFont As Font
-			If SystemFonts.GetFontByName("Arial Narrow") Is Nothing Then
+			If Not IsFontInstalled("Arial Narrow") Then
 				oFont = New Font("Arial", iTextHeight, FontStyle.Bold)
 			Else
 				oFont = New Font("Arial Narrow", iTextHeight, FontStyle.Bold)
@@ -621,10 +625,12 @@ Public Class cGraphSymbol_LinearLoad
 
 			'Seil bis Startpunkt
 			g.DrawLine(penSymbol, 0, 0, dx, dy)
+			oFont.Dispose()
+			format.Dispose()
 		End With
 
-		cGraphSymbol_PointLoad.MirrorDescription = False
-		cGraphSymbol_PointLoad.ShowDescription = True
+		cGraphSymbol_LinearLoad.MirrorDescription = False
+		cGraphSymbol_LinearLoad.ShowDescription = True
 	End Sub
 
 	Public Shared Sub DrawMoving(Optional ByVal index As Integer = -1)
