@@ -398,13 +398,18 @@ Public Class cOpeningsList
     ''' Remaining openings are renumbered 1..Count.
     ''' </summary>
     Public Sub RemoveOpeningAt(index As Integer)
+        Dim removed As cOpening = Me(index)
+        RemoveHandler removed.ValueChanged, AddressOf cOpening_ValueChanged
         RemoveAt(index)
         For i As Integer = 0 To Count - 1
             Me(i).Num = i + 1
         Next
-        ' The selection moves only when the removed item was the last one. For example, removing
+        ' The selection shifts down when an earlier item is removed, and moves to the new last item
+        ' when the removed item was the last one. For example, removing
         ' index 2 of 3 selects index 1, and emptying the list leaves 0.
-        If index = Count Then
+        If index < _SelectedIndex Then
+            _SelectedIndex -= 1
+        ElseIf index = Count Then
             _SelectedIndex = Count - 1
             If _SelectedIndex < 0 Then
                 _SelectedIndex = 0
