@@ -38,13 +38,15 @@ Public Class cPointLoadList
     End Sub
     ''' <summary>
     ''' Nums are rebuilt as 1..Count; e.g. removing index 0 from three loads turns Nums 2, 3
-    ''' into 1, 2. SelectedIndex is not adjusted.
+    ''' into 1, 2. A selection past the end moves to the new last load.
     ''' </summary>
     Public Sub RemoveLoadAt(index As Integer)
+        RemoveHandler Me.Item(index).ValueChanged, AddressOf cLoad_ValueChanged
         MyBase.RemoveAt(index)
         For i As Integer = 0 To Me.Count - 1
             Me.Item(i).Num = i + 1
         Next
+        If Me._SelectedIndex >= Me.Count Then Me._SelectedIndex = Math.Max(0, Me.Count - 1)
         RaiseEvent ValueChanged(Me)
     End Sub
     Public Sub New()
