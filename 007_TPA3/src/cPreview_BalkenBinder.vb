@@ -24,6 +24,19 @@ Public Class cPreview_BalkenBinder
         End Set
     End Property
 
+    ' Symbol pens and brushes for the top view, created once and reused on every redraw.
+    Private Shared ReadOnly penTopPointLoadAxe As New Pen(Color.Green)
+    Private Shared ReadOnly penTopPointLoadSymbol As New Pen(Color.DarkGreen)
+    Private Shared ReadOnly brushTopPointLoad As New SolidBrush(Color.Green)
+    Private Shared ReadOnly penTopAnchorValidAxe As New Pen(Color.Blue)
+    Private Shared ReadOnly penTopAnchorValidSymbol As New Pen(Color.Blue)
+    Private Shared ReadOnly brushTopAnchorValid As New SolidBrush(Color.Blue)
+    Private Shared ReadOnly penTopAnchorInvalidAxe As New Pen(Color.Red)
+    Private Shared ReadOnly penTopAnchorInvalidSymbol As New Pen(Color.Red)
+    Private Shared ReadOnly brushTopAnchorInvalid As New SolidBrush(Color.Red)
+    Private Shared ReadOnly penTopMovingGray As New Pen(Color.Gray)
+    Private Shared ReadOnly brushTopMovingGray As New SolidBrush(Color.Gray)
+
     Protected Overrides Function SetScale(elemType As cInputData.enElementTyp) As Single
 
         Dim InputData As cInputData = MyDataBox.LocalPosition.InputData
@@ -239,9 +252,9 @@ Public Class cPreview_BalkenBinder
                 g.TranslateTransform(PLL(i).dX * s, PLL(i).dY * s)
                 ' The symbol pens are set before every draw because Draw_TOP_Moving switches the
                 ' same members to gray.
-                cGraphSymbol_PointLoad.penAxe = New Pen(Color.Green)
-                cGraphSymbol_PointLoad.penSymbol = New Pen(Color.DarkGreen)
-                cGraphSymbol_PointLoad.brushSymbol = New SolidBrush(Color.Green)
+                cGraphSymbol_PointLoad.penAxe = penTopPointLoadAxe
+                cGraphSymbol_PointLoad.penSymbol = penTopPointLoadSymbol
+                cGraphSymbol_PointLoad.brushSymbol = brushTopPointLoad
                 cGraphSymbol_PointLoad.Draw(i)
                 ' The selection marker appears only on the weight tab.
                 If i = PLL.SelectedIndex AndAlso DataSectionName = "tpGewicht" Then
@@ -301,13 +314,13 @@ Public Class cPreview_BalkenBinder
                                                  .AnkerLage(i).dY * s)
                             ' Valid anchors are drawn in blue and invalid ones in red.
                             If .AnkerLage(i).Valid Then
-                                cGraphSymbol_Anchor.penAxe = New Pen(Color.Blue)
-                                cGraphSymbol_Anchor.penSymbol = New Pen(Color.Blue)
-                                cGraphSymbol_Anchor.brushSymbol = New SolidBrush(Color.Blue)
+                                cGraphSymbol_Anchor.penAxe = penTopAnchorValidAxe
+                                cGraphSymbol_Anchor.penSymbol = penTopAnchorValidSymbol
+                                cGraphSymbol_Anchor.brushSymbol = brushTopAnchorValid
                             Else
-                                cGraphSymbol_Anchor.penAxe = New Pen(Color.Red)
-                                cGraphSymbol_Anchor.penSymbol = New Pen(Color.Red)
-                                cGraphSymbol_Anchor.brushSymbol = New SolidBrush(Color.Red)
+                                cGraphSymbol_Anchor.penAxe = penTopAnchorInvalidAxe
+                                cGraphSymbol_Anchor.penSymbol = penTopAnchorInvalidSymbol
+                                cGraphSymbol_Anchor.brushSymbol = brushTopAnchorInvalid
                             End If
 
                             cGraphSymbol_Anchor.Draw(i)
@@ -697,7 +710,7 @@ Public Class cPreview_BalkenBinder
             gsNull = g.Save()
             ' The side face spans between the lower and the higher of the two heights. Abs makes
             ' it work whichever end is taller.
-            g.TranslateTransform(0, Math.Min(geometrie.BinderHoeheStart, geometrie.BinderHoeheMitte) * bauteilSkalierung)
+            g.TranslateTransform((r.Width - geometrie.BreiteOben) / 2 * bauteilSkalierung, Math.Min(geometrie.BinderHoeheStart, geometrie.BinderHoeheMitte) * bauteilSkalierung)
             Dim r1 As New RectangleF(0, 0, 1, 1)
             r1.Width = geometrie.BreiteOben * s
             r1.Height = Math.Abs(geometrie.BinderHoeheMitte - geometrie.BinderHoeheStart) * s
@@ -750,7 +763,7 @@ Public Class cPreview_BalkenBinder
             'Draw side facing
             g.Restore(gsNull) 'restore cplot
             gsNull = g.Save()
-            g.TranslateTransform(0, Math.Min(geometrie.BinderHoeheEnde, geometrie.BinderHoeheMitte) * bauteilSkalierung)
+            g.TranslateTransform((r.Width - geometrie.BreiteOben) / 2 * bauteilSkalierung, Math.Min(geometrie.BinderHoeheEnde, geometrie.BinderHoeheMitte) * bauteilSkalierung)
             Dim r2 As New RectangleF(0, 0, 1, 1)
             r2.Width = geometrie.BreiteOben * s
             r2.Height = Math.Abs(geometrie.BinderHoeheMitte - geometrie.BinderHoeheEnde) * s
@@ -808,6 +821,7 @@ Public Class cPreview_BalkenBinder
             gsNull = g.Save()
             ' These lines join the flange underside heights h1 - go, H - go and h2 - go at x 0 and
             ' at x bo.
+            g.TranslateTransform((r.Width - geometrie.BreiteOben) / 2 * bauteilSkalierung, 0)
             g.DrawLine(penLine, 0, (geometrie.BinderHoeheStart - geometrie.HoeheGurtOben) * bauteilSkalierung, 0, (geometrie.BinderHoeheMitte - geometrie.HoeheGurtOben) * bauteilSkalierung)
             g.DrawLine(penLine, 0, (geometrie.BinderHoeheMitte - geometrie.HoeheGurtOben) * bauteilSkalierung, 0, (geometrie.BinderHoeheEnde - geometrie.HoeheGurtOben) * bauteilSkalierung)
             g.DrawLine(penLine, geometrie.BreiteOben * s, (geometrie.BinderHoeheStart - geometrie.HoeheGurtOben) * bauteilSkalierung, geometrie.BreiteOben * s, (geometrie.BinderHoeheMitte - geometrie.HoeheGurtOben) * bauteilSkalierung)
@@ -1283,7 +1297,9 @@ Public Class cPreview_BalkenBinder
 
         ' Draws the dragged symbol in gray while the mouse moves, free of the geometry bounds.
         Dim scale As Single = s
-        Dim pen As Pen = New Pen(Color.Gray)
+        Dim pen As Pen = penTopMovingGray
+        ' cGraphSymbol_Anchor.Draw widens its pens to the anchor symbol thickness.
+        pen.Width = 1
 
         ' The symbol rides at half the top width, which is the centre line of the top view when
         ' the top is the wider side. Example: top width 0.5 at s 35 gives 8.75.
@@ -1309,27 +1325,31 @@ Public Class cPreview_BalkenBinder
         If TypeOf (objSelectedGraphics) Is cAnchor Then
 
             Dim ancor As cAnchor = DirectCast(objSelectedGraphics, cAnchor)
-            ' Overwrites the shared symbol pens with gray; Draw_TOP sets its own colours again on
-            ' the next full redraw.
+            ' Overwrites the shared symbol pens with gray; penBasic is put back after the draw and
+            ' Draw_TOP sets its own colours again on the next full redraw.
+            Dim penBasicPrev As Pen = cGraphSymbol_Anchor.penBasic
             cGraphSymbol_Anchor.penAxe = pen
             cGraphSymbol_Anchor.penBasic = pen
             cGraphSymbol_Anchor.penSymbol = pen
-            cGraphSymbol_Anchor.brushSymbol = New SolidBrush(pen.Color)
+            cGraphSymbol_Anchor.brushSymbol = brushTopMovingGray
             Dim localGS As Object = g.Save 'z.B. für isometrie gesichert
             ' The grab offset is converted back to pixels, so the symbol keeps the point where it
             ' was picked up. Only the horizontal position follows the mouse.
             g.TranslateTransform(ptMouseCurrent.X - sizMouseDelta.Width * scale, MoveHeight)
             cGraphSymbol_Anchor.Draw(-1)
+            cGraphSymbol_Anchor.penBasic = penBasicPrev
             g.Restore(localGS) ' restore cplot
         ElseIf TypeOf (objSelectedGraphics) Is cPointLoad Then
             Dim PL As cPointLoad = DirectCast(objSelectedGraphics, cPointLoad)
+            Dim penBasicPrev As Pen = cGraphSymbol_PointLoad.penBasic
             cGraphSymbol_PointLoad.penAxe = pen
             cGraphSymbol_PointLoad.penBasic = pen
             cGraphSymbol_PointLoad.penSymbol = pen
-            cGraphSymbol_PointLoad.brushSymbol = New SolidBrush(pen.Color)
+            cGraphSymbol_PointLoad.brushSymbol = brushTopMovingGray
             Dim localGS As Object = g.Save 'z.B. für isometrie gesichert
             g.TranslateTransform(ptMouseCurrent.X - sizMouseDelta.Width * scale, MoveHeight)
             cGraphSymbol_PointLoad.Draw(-1)
+            cGraphSymbol_PointLoad.penBasic = penBasicPrev
             g.Restore(localGS) ' restore cplot
         End If
 
