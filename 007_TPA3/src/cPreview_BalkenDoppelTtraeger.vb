@@ -484,6 +484,9 @@ Public Class cPreview_BalkenDoppelTtraeger
                 End If
 
                 'Punktlasten: 
+                penLKL.Dispose()
+                penDims.Dispose()
+
                 Dim pl As cPointLoadList = Eingabe.GetCurrentGeometry().Punktlasten
                 For p As Integer = 0 To pl.Count - 1
 
@@ -779,9 +782,8 @@ Public Class cPreview_BalkenDoppelTtraeger
                         g.Restore(gsNull)
                         gsNull = g.Save()
 
-                        ' Schwerpunkt.Z is counted from the opposite face to the one the drawing's
-                        ' Y runs from, hence depth minus Z. Example: depth 1.0 and Z 0.4 give 0.6.
-                        g.TranslateTransform(.Schwerpunkt.X * s, (dblWidth - .Schwerpunkt.Z) * s)
+                        ' Schwerpunkt.Z is counted from the bottom face, as the drawing's Y.
+                        g.TranslateTransform(.Schwerpunkt.X * s, .Schwerpunkt.Z * s)
 
                         'Schwerpunkt zeichnen.
                         cGraphSymbol_HeavinessCenter.Draw(-1)
@@ -955,6 +957,7 @@ Public Class cPreview_BalkenDoppelTtraeger
                 Dim gpa As New Drawing2D.GraphicsPath(poi, typ)
                 g.FillPath(brushFilling, gpa)
                 g.DrawPath(penLine, gpa)
+                gpa.Dispose()
 
                 'Schwerpunkt des Resultats übernehmen
                 If MyDataBox.LocalPosition.Results.IsValid Then
@@ -1167,6 +1170,7 @@ Public Class cPreview_BalkenDoppelTtraeger
             penLine.Width = 2
             g.DrawPath(penLine, gpa)
             penLine.Width = penWidth
+            gpa.Dispose()
 
             'gestrichelte Linie zeichnen.
             Dim LKLpattern(3) As Single
