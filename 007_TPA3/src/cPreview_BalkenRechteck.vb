@@ -6,6 +6,11 @@ Imports HDZeichenFunktionen.BasicsToolBox
 Public Class cPreview_BalkenRechteck
     Inherits cPreview_PlatteStd
 
+    Private ReadOnly mPenMove As New Pen(Color.Gray)
+    ' A point load keeps its own pen, as cGraphSymbol_Anchor.Draw widens mPenMove.
+    Private ReadOnly mPenMovePointLoad As New Pen(Color.Gray)
+    Private ReadOnly mBrushMove As New SolidBrush(Color.Gray)
+
     ''' <summary>
     ''' TOP-View -> call base class, then draw own dimension lines
     ''' </summary>
@@ -353,7 +358,7 @@ Public Class cPreview_BalkenRechteck
     Protected Overrides Sub Draw_TOP_Moving(ByVal elemType As cInputData.enElementTyp)
 
         Dim saveS As Single = s
-        Dim penMove As New Pen(Color.Gray)
+        Dim penMove As Pen = mPenMove
 
         Dim dimBalkenBreite As Single = 0.0!
 
@@ -382,7 +387,7 @@ Public Class cPreview_BalkenRechteck
             cGraphSymbol_Anchor.penAxe = penMove
             cGraphSymbol_Anchor.penBasic = penMove
             cGraphSymbol_Anchor.penSymbol = penMove
-            cGraphSymbol_Anchor.brushSymbol = New SolidBrush(penMove.Color)
+            cGraphSymbol_Anchor.brushSymbol = mBrushMove
             Dim objGState_anchor As Object = g.Save
             ' Same position as the drop calculation but in drawing units, so the grab offset
             ' is multiplied by s here instead of the mouse being divided by it. Example: 300 -
@@ -392,10 +397,10 @@ Public Class cPreview_BalkenRechteck
             g.Restore(CType(objGState_anchor, Drawing2D.GraphicsState))
         ElseIf TypeOf objSelectedGraphics Is cPointLoad Then
             Dim objNewPointLoad As cPointLoad = DirectCast(objSelectedGraphics, cPointLoad)
-            cGraphSymbol_PointLoad.penAxe = penMove
-            cGraphSymbol_PointLoad.penBasic = penMove
-            cGraphSymbol_PointLoad.penSymbol = penMove
-            cGraphSymbol_PointLoad.brushSymbol = New SolidBrush(penMove.Color)
+            cGraphSymbol_PointLoad.penAxe = mPenMovePointLoad
+            cGraphSymbol_PointLoad.penBasic = mPenMovePointLoad
+            cGraphSymbol_PointLoad.penSymbol = mPenMovePointLoad
+            cGraphSymbol_PointLoad.brushSymbol = mBrushMove
             Dim objGState_pointLoad As Object = g.Save
             g.TranslateTransform(ptMouseCurrent.X - sizMouseDelta.Width * saveS, dimBalkenBreite)
             cGraphSymbol_PointLoad.Draw(-1)
