@@ -219,6 +219,8 @@ Public Class cPreview_PlatteKasettendecke
         myPen_vector.DashStyle = Drawing2D.DashStyle.Solid
 
         penAxes.DashStyle = Drawing2D.DashStyle.Solid
+        myPen_vector.Dispose()
+        penAxes.Dispose()
 
         ' draw Punkt-Lasten 
         Dim pLastenListe As cPointLoadList = inpDB.GetCurrentGeometry.Punktlasten
@@ -390,6 +392,7 @@ Public Class cPreview_PlatteKasettendecke
                             ' right after, so later lines keep the normal rendering.
                             g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
                             g.DrawEllipse(zirklepen, New RectangleF(0, 0, (ra * s * 2), (ra * s * 2)))
+                            zirklepen.Dispose()
                             g.SmoothingMode = Drawing2D.SmoothingMode.Default
                         End If
                     End If
@@ -663,6 +666,8 @@ Public Class cPreview_PlatteKasettendecke
             ptEnd.Y = -(BauteilHoehe + PlatteKD.RippenGeometrie_Y.RippenHoehe) * s - cDimensionLine.DimLinesGap * 0.75
             g.DrawLine(myPen_vector, ptStart, ptEnd)
         Next
+        myPen_vector.Dispose()
+        RibbsGraphicsPath.Dispose()
 
 
         'Einstellung einer neuen Pen
@@ -700,6 +705,7 @@ Public Class cPreview_PlatteKasettendecke
             ' to Solid after each opening.
             penLine.DashStyle = Drawing2D.DashStyle.Solid
         Next
+        brushEmpty.Dispose()
 
         If MyDataBox.LocalPosition.Results.IsValid Then
 
@@ -986,6 +992,8 @@ Public Class cPreview_PlatteKasettendecke
             ptEnd.Y = -(BauteilHoehe + PlatteKD.RippenGeometrie_X.RippenHoehe) * s - cDimensionLine.DimLinesGap * 0.75
             g.DrawLine(myPen_vector, ptStart, ptEnd)
         Next
+        myPen_vector.Dispose()
+        RibbsGraphicsPath.Dispose()
 
 
         'Einstellung einer neuen Pen
@@ -997,8 +1005,8 @@ Public Class cPreview_PlatteKasettendecke
         dashVals(3) = 2
         ' Diverse Aussparungen am Seitenflaecheteil (Hier(show detaile wird nichts gezeichnet)
         For i = 0 To PlatteKD.Aussparungen.Count - 1
-            If PlatteKD Is inpdata.Geom_PlatteStd Then
-                If inpdata.Geom_PlatteStd.Aussparungen(i).dY <= 0 Then
+            If PlatteKD Is inpdata.Geom_PlatteKasettendecke Then
+                If PlatteKD.Aussparungen(i).dY <= 0 Then
                     penLine.DashStyle = Drawing2D.DashStyle.Solid
                 Else
                     penLine.DashPattern = dashVals
@@ -1020,6 +1028,7 @@ Public Class cPreview_PlatteKasettendecke
             ' The style is reset after each opening for the same reason as in the side view.
             penLine.DashStyle = Drawing2D.DashStyle.Solid
         Next
+        brushEmpty.Dispose()
 
         If MyDataBox.LocalPosition.Results.IsValid Then
 
