@@ -701,8 +701,8 @@ Public Class cPreview_PlattePi
             ' ------------------- Aussparungen zeichnen -------------------
             For ii As Integer = 0 To MyGeom.Aussparungen.Count - 1
 
-                If MyGeom Is MyElement.Geom_PlatteStd Then
-                    If MyElement.Geom_PlatteStd.Aussparungen(ii).dY <= 0 Then
+                If MyGeom IsNot Nothing Then
+                    If MyGeom.Aussparungen(ii).dY <= 0 Then
                         cPreviewBase.penLine.DashStyle = Drawing2D.DashStyle.Solid
                     Else
                         cPreviewBase.penLine.DashPattern = dashVal
@@ -961,14 +961,14 @@ Public Class cPreview_PlattePi
                 ptStart.Y = 0
 
                 ptEnd.X = ptStart.X
-                ptEnd.Y = plattenDicke * .s
+                ptEnd.Y = -plattenDicke * .s
                 .g.DrawLine(.penLine, ptStart, ptEnd)
 
                 ptStart.X = (MyGeom.Aussparungen(ii).dY + MyGeom.Aussparungen(ii).Breite) * .s
                 ptStart.Y = 0
 
                 ptEnd.X = ptStart.X
-                ptEnd.Y = plattenDicke * .s
+                ptEnd.Y = -plattenDicke * .s
                 .g.DrawLine(.penLine, ptStart, ptEnd)
 
                 .penLine.DashStyle = Drawing2D.DashStyle.Solid
