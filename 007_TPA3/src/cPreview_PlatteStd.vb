@@ -8,6 +8,12 @@ Imports meldeFen
 ''' </summary>
 Public Class cPreview_PlatteStd : Inherits cPreviewBase
     Protected Shared MIN_GEHAENGEHOEHE_INVIEW As Integer = 50
+    Private Shared ReadOnly penAnkerAxeValid As New Pen(Color.Blue)
+    Private Shared ReadOnly penAnkerSymbolValid As New Pen(Color.Blue)
+    Private Shared ReadOnly brushAnkerValid As New SolidBrush(Color.Blue)
+    Private Shared ReadOnly penAnkerAxeInvalid As New Pen(Color.Red)
+    Private Shared ReadOnly penAnkerSymbolInvalid As New Pen(Color.Red)
+    Private Shared ReadOnly brushAnkerInvalid As New SolidBrush(Color.Red)
 #Region "Construction"
 
 #End Region
@@ -132,13 +138,13 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
                     End If
                     ' Blue marks a valid anchor position, red an invalid one.
                     If .AnkerLage(i).Valid Then
-                        cGraphSymbol_Anchor.penAxe = New Pen(Color.Blue)
-                        cGraphSymbol_Anchor.penSymbol = New Pen(Color.Blue)
-                        cGraphSymbol_Anchor.brushSymbol = New SolidBrush(Color.Blue)
+                        cGraphSymbol_Anchor.penAxe = penAnkerAxeValid
+                        cGraphSymbol_Anchor.penSymbol = penAnkerSymbolValid
+                        cGraphSymbol_Anchor.brushSymbol = brushAnkerValid
                     Else
-                        cGraphSymbol_Anchor.penAxe = New Pen(Color.Red)
-                        cGraphSymbol_Anchor.penSymbol = New Pen(Color.Red)
-                        cGraphSymbol_Anchor.brushSymbol = New SolidBrush(Color.Red)
+                        cGraphSymbol_Anchor.penAxe = penAnkerAxeInvalid
+                        cGraphSymbol_Anchor.penSymbol = penAnkerSymbolInvalid
+                        cGraphSymbol_Anchor.brushSymbol = brushAnkerInvalid
                     End If
                     cGraphSymbol_Anchor.ShowDescription = False
                     ' MirrorDescription and MoveDescription are shared settings. A branch that
@@ -1612,7 +1618,7 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
                     Case cInputData.enElementTyp.Wand_Standard
                         myGeometry = .Geom_WandStd.Wand
                     Case cInputData.enElementTyp.Wand_Sandwich
-                        myGeometry = Nothing
+                        myGeometry = .Geom_WandSandwich.WandSchichten(.Geom_WandSandwich.WandSchichten.SelectedIndex)
                     Case cInputData.enElementTyp.Balken_Rechteck
                         myGeometry = .Geom_BalkenRechteck
                     Case cInputData.enElementTyp.Balken_Doppel_T_Traeger
@@ -1624,11 +1630,12 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
                 End Select
                 Dim elemHeight As Single = myGeometry.BauteilBreite
                 Dim elemLength As Single = myGeometry.BauteilLaenge
-                Dim WhitePen As New Pen(Color.White)
+                Using WhitePen As New Pen(Color.White)
                 If openning.dX = 0 Then g.DrawLine(WhitePen, rectOpenning.Left, rectOpenning.Top, rectOpenning.Left, rectOpenning.Bottom)
                 If openning.dY = 0 Then g.DrawLine(WhitePen, rectOpenning.Left, rectOpenning.Top, rectOpenning.Right, rectOpenning.Top)
                 If openning.dY + openning.Breite = elemHeight Then g.DrawLine(WhitePen, rectOpenning.Left, rectOpenning.Bottom, rectOpenning.Right, rectOpenning.Bottom)
                 If openning.dX + openning.Laenge = elemLength Then g.DrawLine(WhitePen, rectOpenning.Right, rectOpenning.Bottom, rectOpenning.Right, rectOpenning.Top)
+                End Using
 
             End With
         End With
@@ -1910,7 +1917,7 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
         With MyDataBox.LocalPosition.InputData
             Dim cEven As cInputData
             ' Input-data events are detached while the new position is written. They are
-            ' attached again after the calculation in the moving branch.
+            ' attached again once the drop is handled, after the calculation if something moved.
             .RemoveEventHandlers()
             cEven = MyDataBox.LocalPosition.InputData
             Dim myGeometry As IGeometryBasics = GetGeometryObj(elemType)
@@ -1954,6 +1961,9 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
                             End If
                         Case cInputData.enElementTyp.SchachtKasten_Rund, cInputData.enElementTyp.SchachtKasten_Rechteckig
                             ' Shafts keep the anchor's dZ.
+                            cNeuerAnker = New cAnchor(cAnker.Num, ptNeueAnkerLage.X, ptNeueAnkerLage.Y, cAnker.dZ, cAnker.Randabstand, cAnker.Valid, cAnker.ParentPosition)
+                        Case Else
+                            ' The other element types also keep the anchor's dZ.
                             cNeuerAnker = New cAnchor(cAnker.Num, ptNeueAnkerLage.X, ptNeueAnkerLage.Y, cAnker.dZ, cAnker.Randabstand, cAnker.Valid, cAnker.ParentPosition)
 
                     End Select
@@ -2087,8 +2097,8 @@ Public Class cPreview_PlatteStd : Inherits cPreviewBase
                 End If
                 MyDataBox.Calculation.Calculate()
 
-                MyDataBox.LocalPosition.InputData.AddEventHandlers()
             End If
+            MyDataBox.LocalPosition.InputData.AddEventHandlers()
             ' The drag start is cleared and the surface repainted even when nothing moved.
             Me.ptMouseMoveBegin = PointF.Empty
             Me.FireInvalidateDrawingSurface(sender)
