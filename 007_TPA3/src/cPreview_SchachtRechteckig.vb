@@ -505,6 +505,7 @@ Public Class cPreview_SchachtRechteckig
                 ptEnd.Y = ptStart.Y
                 g.DrawLine(BlackWhitePen, ptStart, ptEnd)
             End If
+            BlackWhitePen.Dispose()
 
             If MyDataBox.LocalPosition.Results.IsValid Then
                 'Schwerpunktschild
@@ -676,11 +677,14 @@ Public Class cPreview_SchachtRechteckig
             'Deckel oben (Y = 0)
             If geo.DeckelModus = cInputData.enDeckelModus.Unten Then
                 ptStart.Y = geo.DeckelDicke * s
+                ptEnd.Y = ptStart.Y
+                g.DrawLine(BlackWhitePen, ptStart, ptEnd)
             ElseIf geo.DeckelModus = cInputData.enDeckelModus.Oben Then
                 ptStart.Y = elemDicke * s - geo.DeckelDicke * s
+                ptEnd.Y = ptStart.Y
+                g.DrawLine(BlackWhitePen, ptStart, ptEnd)
             End If
-            ptEnd.Y = ptStart.Y
-            g.DrawLine(BlackWhitePen, ptStart, ptEnd)
+            BlackWhitePen.Dispose()
 
             If MyDataBox.LocalPosition.Results.IsValid Then
                 'Schwerpunktschild
