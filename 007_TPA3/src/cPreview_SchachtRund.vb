@@ -194,9 +194,13 @@ Public Class cPreview_SchachtRund
             ' A bottom lid shows a darker floor and no lid shows the opening as white. A top lid
             ' keeps the fill from the outer circle and only dashes the inner outline.
             If currentGeometrie.DeckelModus = cInputData.enDeckelModus.Unten Then
-                g.FillEllipse(New SolidBrush(colorFilling), gridRect)
+                Using brushLid As New SolidBrush(colorFilling)
+                    g.FillEllipse(brushLid, gridRect)
+                End Using
             ElseIf currentGeometrie.DeckelModus = cInputData.enDeckelModus.Kein Then
-                g.FillEllipse(New SolidBrush(Color.White), gridRect)
+                Using brushOpen As New SolidBrush(Color.White)
+                    g.FillEllipse(brushOpen, gridRect)
+                End Using
             End If
             If currentGeometrie.DeckelModus = cInputData.enDeckelModus.Oben Then
                 Dim myDash() As Single = {8.0!, 4.0!, 8.0!, 4.0!}
@@ -337,6 +341,7 @@ Public Class cPreview_SchachtRund
                                         g.SmoothingMode = SmoothingMode.HighQuality
                                         g.DrawEllipse(penCircle, New RectangleF(0, 0, anchorRadius * 2 * s, anchorRadius * 2 * s))
                                         g.SmoothingMode = SmoothingMode.Default
+                                        penCircle.Dispose()
                                     End If
                                 End If
                         End Select
@@ -521,10 +526,12 @@ Public Class cPreview_SchachtRund
             myRectangle = New Rectangle(0, 0, CInt(currentElementLength / 2 * s), CInt(currentElementHeight * s))
             brushFilling = New LinearGradientBrush(myRectangle, Color.White, colorFilling, 180)
             g.FillRectangle(brushFilling, myRectangle)
+            brushFilling.Dispose()
             myRectangle = New Rectangle(CInt(currentElementLength / 2 * s), 0, CInt(currentElementLength / 2 * s), CInt(currentElementHeight * s))
             brushFilling = New LinearGradientBrush(myRectangle, Color.White, colorFilling, 0)
             brushFilling.WrapMode = WrapMode.TileFlipXY
             g.FillRectangle(brushFilling, myRectangle)
+            brushFilling.Dispose()
 
             g.DrawRectangle(penLine, gridRect.X, gridRect.Y, gridRect.Width, gridRect.Height)
 
@@ -569,6 +576,7 @@ Public Class cPreview_SchachtRund
                 ptEnd.Y = ptStart.Y
                 g.DrawLine(penRohr, ptStart, ptEnd)
             End If
+            penRohr.Dispose()
 
             With MyDataBox.LocalPosition
                 If .Results.IsValid Then
@@ -742,10 +750,12 @@ Public Class cPreview_SchachtRund
             myRectangle = New Rectangle(0, 0, CInt(currentElementLength / 2 * s), CInt(currentElementHeight * s))
             brushFilling = New LinearGradientBrush(myRectangle, Color.White, colorFilling, 180)
             g.FillRectangle(brushFilling, myRectangle)
+            brushFilling.Dispose()
             myRectangle = New Rectangle(CInt(currentElementLength / 2 * s), 0, CInt(currentElementLength / 2 * s), CInt(currentElementHeight * s))
             brushFilling = New LinearGradientBrush(myRectangle, Color.White, colorFilling, 0)
             brushFilling.WrapMode = WrapMode.TileFlipXY
             g.FillRectangle(brushFilling, myRectangle)
+            brushFilling.Dispose()
 
             g.DrawRectangle(penLine, gridRect.X, gridRect.Y, gridRect.Width, gridRect.Height)
 
@@ -785,6 +795,7 @@ Public Class cPreview_SchachtRund
                 ptEnd.Y = ptStart.Y
                 g.DrawLine(penRohr, ptStart, ptEnd)
             End If
+            penRohr.Dispose()
 
             With MyDataBox.LocalPosition
                 If .Results.IsValid Then
