@@ -331,10 +331,19 @@ Public Class cPreview_WandSandwich
                                 ' scaled by s.
                                 cPreviewBase.g.TranslateTransform(.Item(i).dX * cPreviewBase.s, .Item(i).dY * cPreviewBase.s)
 
+                                Dim oldPointLoadAxe As System.Drawing.Pen = cGraphSymbol_PointLoad.penAxe
+                                Dim oldPointLoadSymbol As System.Drawing.Pen = cGraphSymbol_PointLoad.penSymbol
+                                Dim oldPointLoadBrush As System.Drawing.Brush = cGraphSymbol_PointLoad.brushSymbol
                                 cGraphSymbol_PointLoad.penAxe = New System.Drawing.Pen(System.Drawing.Color.Green)
                                 cGraphSymbol_PointLoad.penSymbol = New System.Drawing.Pen(System.Drawing.Color.DarkGreen)
                                 cGraphSymbol_PointLoad.brushSymbol = New System.Drawing.SolidBrush(System.Drawing.Color.Green)
                                 cGraphSymbol_PointLoad.DrawInWallLayer(wsIndex, i)
+                                cGraphSymbol_PointLoad.penAxe.Dispose()
+                                cGraphSymbol_PointLoad.penSymbol.Dispose()
+                                cGraphSymbol_PointLoad.brushSymbol.Dispose()
+                                cGraphSymbol_PointLoad.penAxe = oldPointLoadAxe
+                                cGraphSymbol_PointLoad.penSymbol = oldPointLoadSymbol
+                                cGraphSymbol_PointLoad.brushSymbol = oldPointLoadBrush
 
                                 ' The selection marker appears only while the weight section
                                 ' "tpGewicht" is active.
@@ -412,6 +421,9 @@ Public Class cPreview_WandSandwich
 
                                         cPreviewBase.g.TranslateTransform(.AnkerLage(i).dX * cPreviewBase.s, .AnkerLage(i).dY * cPreviewBase.s)
 
+                                        Dim oldAnchorAxe As System.Drawing.Pen = cGraphSymbol_Anchor.penAxe
+                                        Dim oldAnchorSymbol As System.Drawing.Pen = cGraphSymbol_Anchor.penSymbol
+                                        Dim oldAnchorBrush As System.Drawing.Brush = cGraphSymbol_Anchor.brushSymbol
                                         ' Valid anchors are drawn blue, invalid ones red.
                                         If .AnkerLage(i).Valid Then
                                             cGraphSymbol_Anchor.penAxe = New System.Drawing.Pen(System.Drawing.Color.Blue)
@@ -424,6 +436,12 @@ Public Class cPreview_WandSandwich
                                         End If
 
                                         cGraphSymbol_Anchor.Draw(i)
+                                        cGraphSymbol_Anchor.penAxe.Dispose()
+                                        cGraphSymbol_Anchor.penSymbol.Dispose()
+                                        cGraphSymbol_Anchor.brushSymbol.Dispose()
+                                        cGraphSymbol_Anchor.penAxe = oldAnchorAxe
+                                        cGraphSymbol_Anchor.penSymbol = oldAnchorSymbol
+                                        cGraphSymbol_Anchor.brushSymbol = oldAnchorBrush
 
                                         ' The selection marker is shown only for manual
                                         ' arrangement while the "tpAnkerAnordnung" section is
@@ -695,6 +713,7 @@ Public Class cPreview_WandSandwich
         cPreviewBase.g.DrawLine(penNull, ptStart, ptEnd)
 
         penNull.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
+        penNull.Dispose()
 
         cPreviewBase.g.ResetTransform()
 
@@ -797,6 +816,7 @@ Public Class cPreview_WandSandwich
                         Dim rectF As New RectangleF(aussparungen(i).dX * cPreviewBase.s, aussparungen(i).dY * cPreviewBase.s, aussparungen(i).Laenge * cPreviewBase.s, aussparungen(i).Breite * cPreviewBase.s)
                         Dim myRegion As Region = New Region(rectF)
                         cPreviewBase.g.ExcludeClip(myRegion)
+                        myRegion.Dispose()
                     Next
 
 
@@ -942,6 +962,7 @@ Public Class cPreview_WandSandwich
                             Dim rectF As New RectangleF(.Item(sInd).dX * cPreviewBase.s, .Item(sInd).dY * cPreviewBase.s, .Item(sInd).Laenge * cPreviewBase.s, .Item(sInd).Breite * cPreviewBase.s)
 
                             Dim selectionPen As New Pen(Color.Red, 2)
+                            selectionPen.Dispose()
                             cGraphSymbol_ItemSelection.Draw(New System.Drawing.RectangleF(rectF.X, rectF.Y, rectF.Width, rectF.Height))
 
                         End If
@@ -1123,6 +1144,7 @@ Public Class cPreview_WandSandwich
 
                 If Not isSelected Then
                     cDimensionLine.Visible = DimLineVisibleTemp
+                    cPreviewBase.penLine.Dispose()
                     cPreviewBase.penLine = penTemp
                 End If
 
@@ -1613,6 +1635,7 @@ Public Class cPreview_WandSandwich
             If openning.dY = 0 Then cPreviewBase.g.DrawLine(drawingPen, rectF.Left, rectF.Top, rectF.Right, rectF.Top)
             If openning.dY + openning.Breite = parentWidth Then cPreviewBase.g.DrawLine(drawingPen, rectF.Left, rectF.Bottom, rectF.Right, rectF.Bottom)
             If openning.dX + openning.Laenge = parentLength Then cPreviewBase.g.DrawLine(drawingPen, rectF.Right, rectF.Bottom, rectF.Right, rectF.Top)
+            drawingPen.Dispose()
 
         End With
 
@@ -2003,6 +2026,7 @@ Public Class cPreview_WandSandwich
             cPreviewBase.g.DrawLine(penNull, ptStart, ptEnd)
 
             penNull.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
+            penNull.Dispose()
 
             cPreviewBase.g.ResetTransform()
 
