@@ -7,6 +7,16 @@ Imports meldeFen.cGeometrie2D
 Public Class cPreview_WandStd
     Inherits cPreview_PlatteStd
 
+    Private Shared ReadOnly penPointLoadAxe As New Pen(Color.Green)
+    Private Shared ReadOnly penPointLoadSymbol As New Pen(Color.DarkGreen)
+    Private Shared ReadOnly brushPointLoadSymbol As New SolidBrush(Color.Green)
+    Private Shared ReadOnly penAnchorValidAxe As New Pen(Color.Blue)
+    Private Shared ReadOnly penAnchorValidSymbol As New Pen(Color.Blue)
+    Private Shared ReadOnly brushAnchorValidSymbol As New SolidBrush(Color.Blue)
+    Private Shared ReadOnly penAnchorInvalidAxe As New Pen(Color.Red)
+    Private Shared ReadOnly penAnchorInvalidSymbol As New Pen(Color.Red)
+    Private Shared ReadOnly brushAnchorInvalidSymbol As New SolidBrush(Color.Red)
+
 
     ''' <summary>
     ''' Extents per view: Top is thickness by length, Front is height by length, Right is height
@@ -286,9 +296,9 @@ Public Class cPreview_WandStd
 
             g.TranslateTransform(punktlasten(i).dX * s, punktlasten(i).dY * s)
 
-            cGraphSymbol_PointLoad.penAxe = New Pen(Color.Green)
-            cGraphSymbol_PointLoad.penSymbol = New Pen(Color.DarkGreen)
-            cGraphSymbol_PointLoad.brushSymbol = New SolidBrush(Color.Green)
+            cGraphSymbol_PointLoad.penAxe = penPointLoadAxe
+            cGraphSymbol_PointLoad.penSymbol = penPointLoadSymbol
+            cGraphSymbol_PointLoad.brushSymbol = brushPointLoadSymbol
 
             cGraphSymbol_PointLoad.Draw(i)
 
@@ -359,13 +369,13 @@ Public Class cPreview_WandStd
 
                         '** Drawing options
                         If .AnkerLage(i).Valid Then
-                            cGraphSymbol_Anchor.penAxe = New Pen(Color.Blue)
-                            cGraphSymbol_Anchor.penSymbol = New Pen(Color.Blue)
-                            cGraphSymbol_Anchor.brushSymbol = New SolidBrush(Color.Blue)
+                            cGraphSymbol_Anchor.penAxe = penAnchorValidAxe
+                            cGraphSymbol_Anchor.penSymbol = penAnchorValidSymbol
+                            cGraphSymbol_Anchor.brushSymbol = brushAnchorValidSymbol
                         Else
-                            cGraphSymbol_Anchor.penAxe = New Pen(Color.Red)
-                            cGraphSymbol_Anchor.penSymbol = New Pen(Color.Red)
-                            cGraphSymbol_Anchor.brushSymbol = New SolidBrush(Color.Red)
+                            cGraphSymbol_Anchor.penAxe = penAnchorInvalidAxe
+                            cGraphSymbol_Anchor.penSymbol = penAnchorInvalidSymbol
+                            cGraphSymbol_Anchor.brushSymbol = brushAnchorInvalidSymbol
                         End If
                         cGraphSymbol_Anchor.Draw(i)
 
