@@ -809,7 +809,9 @@ Public Class cPrinting
             For i As Integer = 0 To calcItem.SubItems.Count - 1
                 line = calcItem.SubItems(i).Text
                 ' Each line keeps its item's font style at the text font size.
-                ev.Graphics.DrawString(line, New Font(textFont, calcItem.Font.Style), Brushes.Black, clientMarginBounds.Left + horizPosition, positionY)
+                Using itemFont As New Font(textFont, calcItem.Font.Style)
+                    ev.Graphics.DrawString(line, itemFont, Brushes.Black, clientMarginBounds.Left + horizPosition, positionY)
+                End Using
                 If i = 1 Then
                     horizPosition += (0.3 * clientMarginBounds.Width)
                 End If
@@ -942,11 +944,11 @@ Public Class cPrinting
                             line = line.Remove(line.Length - 1)
                         Loop
 
-                        Dim txtAreaMaxWidth As New RectangleF(clientMarginBounds.X, positionY, g.MeasureString(line, textFormat).Width, textSize.Height)
+                        Dim txtAreaMaxWidth As New RectangleF(clientMarginBounds.X + horizPosition, positionY, g.MeasureString(line, textFormat).Width, textSize.Height)
                         g.SetClip(txtAreaMaxWidth)
                         ev.Graphics.DrawString(line, textFormat, Brushes.Black, clientMarginBounds.Left + horizPosition, positionY)
                         g.ResetClip()
-                        ev.Graphics.DrawString(C_kuerzung, textFormat, Brushes.Black, clientMarginBounds.Left + txtAreaMaxWidth.Width, positionY)
+                        ev.Graphics.DrawString(C_kuerzung, textFormat, Brushes.Black, clientMarginBounds.Left + horizPosition + txtAreaMaxWidth.Width, positionY)
                         horizPosition += max_X_textExtend
                     End If
                 ElseIf txtWidth > 0.3 * clientMarginBounds.Width Then
@@ -1136,14 +1138,16 @@ Public Class cPrinting
 
             For i As Integer = 0 To lvItem.SubItems.Count - 1
                 line = lvItem.SubItems(i).Text
-                txtWidth = g.MeasureString(line, New Font(textFont, lvItem.Font.Style)).Width
+                txtWidth = g.MeasureString(line, textFormat).Width
 
                 If txtWidth > max_X_textExtend Then    'Zeilenende
                     If i <= 1 Then
                         ' A shortened sub-item keeps its last space-separated word after the "...
-                        ' " marker; only the text before the marker is cut.
+                        ' " marker, unless that word alone is too wide; only the text before the
+                        ' marker is cut.
                         Dim lineSplit = line.Trim.Split(" ")
                         Dim C_kuerzung As String = "... " & lineSplit(lineSplit.GetLength(0) - 1)
+                        If g.MeasureString(C_kuerzung, textFormat).Width >= max_X_textExtend Then C_kuerzung = "... "
                         Dim txtWidth_C_kuerzung As Single = g.MeasureString(C_kuerzung, textFormat).Width
                         Do Until g.MeasureString(line, textFormat).Width <= (max_X_textExtend - txtWidth_C_kuerzung)
                             line = line.Remove(line.Length - 1)
@@ -1418,6 +1422,8 @@ Public Class cPrinting
             initPositionY = positionY + textSize.Height
             positionY = initPositionY
         Else
+            cResultsDisplay.ResultsViewMode = resultsViewMode
+            cResultsDisplay.DetailsViewMode = detailsViewModeBckp
             ev.HasMorePages = True
             yMainPos = 0
             Me.currentTopic.Done = False
@@ -1440,8 +1446,9 @@ Public Class cPrinting
                 linesToPrint = results_total_rows_andExtra - (Me.LastPrintedItemIndex + 1) - nonRows_End
             End If
         Else
-            ' The list is a single column, so a full page takes nrLinesLeft rows.
-            linesToPrint = nrLinesLeft
+            ' The list is a single column, so a full page takes nrLinesLeft rows, or fewer when
+            ' fewer rows remain.
+            linesToPrint = Math.Min(nrLinesLeft, CInt(results_total_rows_andExtra) - nonRows_End - If(Me.LastPrintedItemIndex = -1, nonRows_Beginning, Me.LastPrintedItemIndex + 1))
         End If
 
         If LastPrintedItemIndex = -1 Then
@@ -1497,11 +1504,11 @@ Public Class cPrinting
             extraCol += 1
         Next
 
-        ' The shared modes are restored only on the path that reached drawing.
+        ' The shared modes are restored after drawing.
         cResultsDisplay.ResultsViewMode = resultsViewMode
         cResultsDisplay.DetailsViewMode = detailsViewModeBckp
 
-        If groesseZeile_count <= nrLinesLeft Then
+        If groesseZeile_count <= nrLinesLeft OrElse endIndex >= pl_dgv.Rows.Count - nonRows_End - 1 Then
             ev.HasMorePages = False
             yMainPos = initPositionY + (groesseZeile_count + extraLines) * textSize.Height
             Me.currentTopic.Done = True
@@ -1657,9 +1664,12 @@ Public Class cPrinting
             Else
                 nrLinesToPrint = annotationList.Count - (Me.LastPrintedItemIndex + 1)
             End If
-            ' The fit test needs every remaining line, and at least two. The block therefore tends
-            ' to move whole to a fresh page rather than split.
-            nrLinesMinimum = Math.Max(nrLinesToPrint, nrLinesMinimum)
+            ' The fit test needs every remaining line, and at least two, when they would fit on a
+            ' fresh page. The block therefore tends to move whole to a fresh page rather than split.
+            Dim pageStartY As Single = clientMarginBounds.Y + 3 * g.MeasureString("ABC", mainTitleFont).Height
+            If (clientMarginBounds.Bottom - pageStartY) > (2 * labelSize.Height + nrLinesToPrint * textSize.Height) Then
+                nrLinesMinimum = Math.Max(nrLinesToPrint, nrLinesMinimum)
+            End If
 
             If ((clientMarginBounds.Bottom - yMainPos) > (2 * labelSize.Height + nrLinesMinimum * textSize.Height)) Then
                 positionY = PrintTopicTitle(ev, cPrintTopic.GetUebersetzung_enPrintTopicType(Me.currentTopic.TopicType.ToString))
@@ -1682,7 +1692,7 @@ Public Class cPrinting
             If nrLinesToPrint <= nrLinesLeft Then
                 nrLinesToPrintFinal = nrLinesToPrint
             Else
-                nrLinesToPrintFinal = nrLinesMinimum
+                nrLinesToPrintFinal = nrLinesLeft
             End If
 
             If LastPrintedItemIndex = -1 Then
@@ -1695,21 +1705,24 @@ Public Class cPrinting
 
             Dim iCtr As Integer = 0
             For iLine As Integer = startIndex_annotationCount To endIndex_annotationCount
-                ' The last dsclmrSplitterLines + 2 lines of the range are the blank line before
+                ' The last dsclmrSplitterLines + 2 lines of the list are the blank line before
                 ' the disclaimer, its wrapped lines and the blank line after it. They are drawn
-                ' bold and indented by 1% of the width. This holds only when the range ends with
-                ' the disclaimer block, which is the case when the whole list fits on this page.
-                If iLine > (endIndex_annotationCount - (dsclmrSplitterLines + 2)) Then
-                    If iLine = (endIndex_annotationCount - (dsclmrSplitterLines + 1)) Then
+                ' bold and indented by 1% of the width.
+                If iLine > (annotationList.Count - 1 - (dsclmrSplitterLines + 2)) Then
+                    If iLine = (annotationList.Count - 1 - (dsclmrSplitterLines + 1)) Then
                         ' The red frame starts half a line into the blank line above the
                         ' disclaimer and is (dsclmrSplitterLines + 1) lines high, so it ends half
                         ' a line into the trailing blank line. Example: 3 disclaimer lines at 14
                         ' units a line give a frame 56 units high, starting 7 units below the
                         ' blank line's top.
-                        g.DrawRectangle(New Pen(Color.Red, 3), clientMarginBounds.Left, CSng(positionY + 0.5 * textSize.Height), clientMarginBounds.Width, (dsclmrSplitterLines + 1) * textSize.Height)
+                        Using framePen As New Pen(Color.Red, 3)
+                            g.DrawRectangle(framePen, clientMarginBounds.Left, CSng(positionY + 0.5 * textSize.Height), clientMarginBounds.Width, (dsclmrSplitterLines + 1) * textSize.Height)
+                        End Using
 
                     End If
-                    g.DrawString(annotationList(iLine), New Font(textFont, FontStyle.Bold), Brushes.Black, clientMarginBounds.Left + 0.01 * clientMarginBounds.Width, positionY)
+                    Using boldFont As New Font(textFont, FontStyle.Bold)
+                        g.DrawString(annotationList(iLine), boldFont, Brushes.Black, clientMarginBounds.Left + 0.01 * clientMarginBounds.Width, positionY)
+                    End Using
                     positionY += textSize.Height
                     iCtr += 1
                 Else
@@ -1732,7 +1745,7 @@ Public Class cPrinting
                 If LastPrintedItemIndex = -1 Then
                     LastPrintedItemIndex = nrLinesToPrintFinal - 1
                 Else
-                    LastPrintedItemIndex += (nrLinesToPrintFinal - 1)
+                    LastPrintedItemIndex += nrLinesToPrintFinal
                 End If
             End If
         End If
