@@ -1053,12 +1053,15 @@ Public Class cResultsDisplay
                                                 ByRef errorIconIndex As Integer)
         Dim errorText As String = My.Resources.cResultsDisplay_KeinAnkerMoeglich
         Dim myStrSplttr As New cStringSplitter
-        Dim stParams As New cStringSplitterParams(errorPane.CreateGraphics, _
-                                                  errorText, _
-                                                  errorPane.Width, _
-                                                  errorPane.Font, _
-                                                  cStringSplitterParams.enSplitMode.byWordReflow)
-        Dim errorArry As List(Of String) = myStrSplttr.SplitLine(stParams)
+        Dim errorArry As List(Of String)
+        Using paneGraphics As Graphics = errorPane.CreateGraphics
+            Dim stParams As New cStringSplitterParams(paneGraphics, _
+                                                      errorText, _
+                                                      errorPane.Width, _
+                                                      errorPane.Font, _
+                                                      cStringSplitterParams.enSplitMode.byWordReflow)
+            errorArry = myStrSplttr.SplitLine(stParams)
+        End Using
 
         ' The height is the wrapped line count plus one spare line, times the font height; for
         ' example, 3 lines at 13 px give 52 px. The width is kept.
@@ -1413,12 +1416,12 @@ Public Class cResultsDisplay
                 myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblLaenge & ": ", myGeom.BauteilLaenge, 0))
                 myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblBreite & ": ", myGeom.BauteilBreite, 0))
                 myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblDicke_1 & ": ", myGeom.PlattenDicke, 0))
-                myLV.Add(AddResultItem(myFont, "Y - " & My.Resources.frmGeometrie_lblDicke_1 & ": ", myGeom.RippenGeometrie_Y.RippenHoehe, 0))
+                myLV.Add(AddResultItem(myFont, "Y - " & My.Resources.frmGeometrie_lblDicke_2 & ": ", myGeom.RippenGeometrie_Y.RippenHoehe, 0))
                 myLV.Add(AddResultItem(myFont, "Y - " & My.Resources.frmGeometrie_lblBreite_1 & ": ", myGeom.RippenGeometrie_Y.RippenBreiteOben, 0))
                 myLV.Add(AddResultItem(myFont, "Y - " & My.Resources.frmGeometrie_lblBreite_2 & ": ", myGeom.RippenGeometrie_Y.RippenBreiteUnten, 0))
                 myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblAchse_1 & ": ", myGeom.RippenGeometrie_Y.Achse(myGeom.BauteilBreite), 0))
 
-                myLV.Add(AddResultItem(myFont, "X - " & My.Resources.frmGeometrie_lblDicke_1 & ": ", myGeom.RippenGeometrie_X.RippenHoehe, 0))
+                myLV.Add(AddResultItem(myFont, "X - " & My.Resources.frmGeometrie_lblDicke_2 & ": ", myGeom.RippenGeometrie_X.RippenHoehe, 0))
                 myLV.Add(AddResultItem(myFont, "X - " & My.Resources.frmGeometrie_lblBreite_1 & ": ", myGeom.RippenGeometrie_X.RippenBreiteOben, 0))
                 myLV.Add(AddResultItem(myFont, "X - " & My.Resources.frmGeometrie_lblBreite_2 & ": ", myGeom.RippenGeometrie_X.RippenBreiteUnten, 0))
                 myLV.Add(AddResultItem(myFont, My.Resources.frmGeometrie_lblAchse_2 & ": ", myGeom.RippenGeometrie_X.Achse(myGeom.BauteilLaenge), 0))
