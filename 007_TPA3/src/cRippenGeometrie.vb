@@ -48,10 +48,10 @@ Public Class cRippenGeometrie
                 Case cGeometrie_PlatteStandard.enPlattenTyp.Kasettendecke
                     If value > (elementLaenge - _RippenBreiteOben) Or value < _RippenBreiteOben Then Exit Property
                     ' Axis count from length and spacing. Example: length 500 and spacing 120 give
-                    ' 500 \ 120 + 1 = 5. The remainder 500 Mod 120 = 20 is below a top width of
+                    ' Floor(500 / 120) + 1 = 5. The remainder 500 Mod 120 = 20 is below a top width of
                     ' 22, so the count becomes 4. A remainder of at least the top width keeps the
                     ' extra axis.
-                    Dim tmpAchsenAnzahl As Integer = ((elementLaenge \ value) + 1)
+                    Dim tmpAchsenAnzahl As Integer = (CInt(Math.Floor(elementLaenge / value)) + 1)
                     If tmpAchsenAnzahl < 2 Then
                         ' _AchsenAnzahl is written directly; its only notification is the
                         ' SetProperty call for _Achse below.
