@@ -95,8 +95,8 @@ Public Class cWallList
         For i As Integer = 0 To Count - 1
             Me.Item(i).Num = i + 1
         Next
-        ' Sets the field directly, so the offset backups keep their previous values.
-        _SelectedIndex = index
+        ' Sets the property, so the offset backups take the inserted layer's origin.
+        SelectedIndex = index
         RaiseEvent ValueChanged(Me)
     End Sub
     Public Sub RemoveWallLayerAt(ByVal index As Integer)
@@ -111,9 +111,9 @@ Public Class cWallList
         For i As Integer = 0 To Count - 1
             Me.Item(i).Num = i + 1
         Next
-        ' If the last layer was removed, the selection moves to the new last layer. Otherwise the
-        ' index stays and now points at the next layer.
-        If index = Count Then
+        ' If the last layer was removed or the selection is past the end, the selection moves to
+        ' the new last layer. Otherwise the index stays.
+        If index = Count OrElse _SelectedIndex >= Count Then
             _SelectedIndex = Count - 1
             If _SelectedIndex < 0 Then _SelectedIndex = 0
         End If
@@ -247,8 +247,8 @@ Public Class cWallList
 
                     ' remove all openings
                     For j As Integer = 0 To Me.Count - 1
-                        ' This also empties the layer at index 1, and the loop below never refills
-                        ' it.
+                        ' The layer at index 1 keeps its openings.
+                        If j = 1 Then Continue For
                         Me.Item(j).Aussparungen.Clear()
                     Next
                     ' add new openings to all wall layer
