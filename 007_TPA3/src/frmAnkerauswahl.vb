@@ -251,6 +251,7 @@ Public Class frmAnkerauswahl
         Dim lp As cResults = frmMain.DataBox.LocalPosition.Results
         ' The data source is cleared before the columns are removed.
         dgvAnkerauswahl.DataSource = Nothing
+        dgvAnkerauswahl.RowTemplate.Height = CInt(DGV_BaseRowHeight * sff.Y)
 
         Dim ColumnCount As Integer = dgvAnkerauswahl.Columns.Count
         For iCol As Integer = 0 To ColumnCount - 1
@@ -281,8 +282,6 @@ Public Class frmAnkerauswahl
 
         dgvAnkerauswahl.Columns.Item(refCol).DisplayIndex = 0
         dgvAnkerauswahl.Columns.Item(refCol).HeaderText = My.Resources.frmAnkerauswahl_dgvAnkerauswahl_colSelectedAnchors
-
-        dgvAnkerauswahl.RowTemplate.Height = CInt(DGV_BaseRowHeight * sff.Y)
 
         Dim i As Integer
         For i = 0 To dgvAnkerauswahl.Columns.Count - 1
@@ -418,7 +417,9 @@ Public Class frmAnkerauswahl
 
         ' The border is drawn only for short lists.
         If dgvAnkerauswahl.RowCount < 10 Then
-            e.Graphics.DrawRectangle(New Pen(SystemColors.ActiveBorder), 0, 0, dgvAnkerauswahl.Width - 1, dgvAnkerauswahl.Height - 1)
+            Using p As New Pen(SystemColors.ActiveBorder)
+                e.Graphics.DrawRectangle(p, 0, 0, dgvAnkerauswahl.Width - 1, dgvAnkerauswahl.Height - 1)
+            End Using
         End If
 
     End Sub
@@ -426,7 +427,7 @@ Public Class frmAnkerauswahl
 
     Private Sub dgvAnkerauswahl_Click(sender As Object, e As EventArgs) Handles dgvAnkerauswahl.Click
 
-        If dgvAnkerauswahl.Rows.Count > 0 Then
+        If dgvAnkerauswahl.Rows.Count > 0 AndAlso dgvAnkerauswahl.SelectedRows.Count > 0 Then
 
             Dim lp As cResults = frmMain.DataBox.LocalPosition.Results
             Dim dPos As cInputData = frmMain.DataBox.LocalPosition.InputData
