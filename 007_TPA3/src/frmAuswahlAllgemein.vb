@@ -118,6 +118,8 @@ Public Class frmAuswahlAllgemein
       myGraphics.DrawLine(myPen, width - borderSize, height - borderSize, width - borderSize - handleSize, height - borderSize)
       myGraphics.DrawLine(myPen, width - borderSize, height - borderSize, width - borderSize, height - borderSize - handleSize)
 
+      myPen.Dispose()
+
    End Sub
 
    ''' <summary>shared: imgListElementTyp_dark_blue</summary>
