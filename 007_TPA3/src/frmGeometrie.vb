@@ -838,7 +838,7 @@ Partial Public Class frmGeometrie
         With dgvAussparungen
             ' The grids have no border of their own (BorderStyle None). Width - 1 and Height - 1
             ' keep the 1 px frame inside the control.
-            cnvs.DrawRectangle(New Pen(SystemColors.ActiveBorder), 0, 0, .Width - 1, .Height - 1)
+            cnvs.DrawRectangle(SystemPens.ActiveBorder, 0, 0, .Width - 1, .Height - 1)
         End With
     End Sub
 
@@ -846,7 +846,7 @@ Partial Public Class frmGeometrie
         Dim cnvs As Graphics = e.Graphics
 
         With dgvWandSchichten
-            cnvs.DrawRectangle(New Pen(SystemColors.ActiveBorder), 0, 0, .Width - 1, .Height - 1)
+            cnvs.DrawRectangle(SystemPens.ActiveBorder, 0, 0, .Width - 1, .Height - 1)
         End With
     End Sub
 
@@ -1361,8 +1361,8 @@ Partial Public Class frmGeometrie
         Next
 
         ' Numerics start right of the label column: for a panel width of 270 the labels are 135
-        ' wide, so x = 12 + 135 + 8 = 155 at sff = (1, 1). The horizontal gap is scaled by sff.Y.
-        ptNumericBase = New Point(ptLabelBase.X + liLabels.Item(0).Width + 8 * sff.Y, 8 * sff.Y)
+        ' wide, so x = 12 + 135 + 8 = 155 at sff = (1, 1). The horizontal gap is scaled by sff.X.
+        ptNumericBase = New Point(ptLabelBase.X + liLabels.Item(0).Width + 8 * sff.X, 8 * sff.Y)
         For indx As Integer = 0 To liNumerics.Count - 1
             liNumerics.Item(indx).Location = New Point(ptNumericBase.X, ptNumericBase.Y + dy * indx)
         Next
@@ -1400,6 +1400,8 @@ Partial Public Class frmGeometrie
     Private Sub dgvAussparungen_RowEnter(sender As Object, e As DataGridViewCellEventArgs)
         'Fix Bug on startup of DoPage()
         If dgvAussparungen.Focused = False Then Exit Sub
+
+        My.Forms.frmMain.DataBox.LocalPosition.InputData.RemoveEventHandlers()
 
         Select Case My.Forms.frmMain.DataBox.LocalPosition.InputData.ElementTyp
             Case cInputData.enElementTyp.Platte_Standard
@@ -1441,7 +1443,7 @@ Partial Public Class frmGeometrie
                 End With
         End Select
 
-        My.Forms.frmMain.DataBox.LocalPosition.InputData.RemoveEventHandlers()
+        My.Forms.frmMain.DataBox.LocalPosition.InputData.AddEventHandlers()
     End Sub
 
     ''' <summary>
@@ -1476,6 +1478,8 @@ Partial Public Class frmGeometrie
 
         'Fix Bug on startup of DoPage()
         If dgvWandSchichten.Focused = False Then Exit Sub
+
+        My.Forms.frmMain.DataBox.LocalPosition.InputData.RemoveEventHandlers()
 
         Select Case My.Forms.frmMain.DataBox.LocalPosition.InputData.ElementTyp
             Case cInputData.enElementTyp.Platte_Standard
@@ -1512,7 +1516,7 @@ Partial Public Class frmGeometrie
                 End With
         End Select
 
-        My.Forms.frmMain.DataBox.LocalPosition.InputData.RemoveEventHandlers()
+        My.Forms.frmMain.DataBox.LocalPosition.InputData.AddEventHandlers()
     End Sub
 
     ''' <summary>
