@@ -373,7 +373,9 @@ Public Class frmGewicht
         Dim NewDGV As DataGridView = DirectCast(sender, DataGridView)
         ' DrawRectangle covers width + 1 pixels, so Width - 1 and Height - 1 keep the right and
         ' bottom edges inside the grid.
-        grafik.DrawRectangle(New Pen(SystemColors.ActiveBorder), 0, 0, NewDGV.Width - 1, NewDGV.Height - 1)
+        Using borderPen As New Pen(SystemColors.ActiveBorder)
+            grafik.DrawRectangle(borderPen, 0, 0, NewDGV.Width - 1, NewDGV.Height - 1)
+        End Using
 
     End Sub
     Private Sub numSpezGewicht_ValueChanged(sender As Object, e As EventArgs)
@@ -720,8 +722,9 @@ Public Class frmGewicht
                                     Dim Rm As Single = R2 / 2
                                     Dim x As Single = .Geom_SchachtRund.DurchmesserInnen / 4 + R2
                                     G.Punktlasten.AddLoad(New cPointLoad(G.Punktlasten.Count + 1, 0, x, R1, 1, G))
-                                ' With no lid no load is added, and the method returns at once.
+                                ' With no lid no load is added; the handlers are attached again and the method returns.
                                 Case cInputData.enDeckelModus.Kein
+                                    .AddEventHandlers()
                                     Exit Sub
                             End Select
 
