@@ -37,7 +37,8 @@ Public Class frmHelp_v2
         Dim oCSplitter As New SellaVia.StringSplitter.cStringSplitter
         ' Each source line is wrapped by word to the label's current width, measured with this
         ' form's graphics and the label's font.
-        Dim oSplitParams As New SellaVia.StringSplitter.cStringSplitterParams(CreateGraphics, "", lblInfoText.Width, lblInfoText.Font, SellaVia.StringSplitter.cStringSplitterParams.enSplitMode.spWord)
+        Dim oGraphics As Graphics = CreateGraphics()
+        Dim oSplitParams As New SellaVia.StringSplitter.cStringSplitterParams(oGraphics, "", lblInfoText.Width, lblInfoText.Font, SellaVia.StringSplitter.cStringSplitterParams.enSplitMode.spWord)
         Dim lstNewLines As New List(Of String)
         Dim lstSplittedLine As New List(Of String)
         For Each sLine As String In _InfoTextLines
@@ -47,6 +48,7 @@ Public Class frmHelp_v2
                 lstNewLines.Add(item)
             Next
         Next
+        oGraphics.Dispose()
 
         lblInfoText.Text = ""
         For Each sLine In lstNewLines
@@ -58,7 +60,7 @@ Public Class frmHelp_v2
         ' lines at 13 pixels give 169 pixels, and the client area becomes 169 + 104 = 273.
         lblInfoText.Size = New Size(lblInfoText.Width, lblInfoText.Font.Height * (lstNewLines.Count + iAdditionalLines))
         Dim iHeightDifferences As Integer = 104
-        Me.ClientSize = New Size(Me.Width, lblInfoText.Height + iHeightDifferences)
+        Me.ClientSize = New Size(Me.ClientSize.Width, lblInfoText.Height + iHeightDifferences)
 
     End Sub
 
