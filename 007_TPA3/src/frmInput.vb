@@ -806,6 +806,7 @@ Public Class frmInput
         ' The line is 10 px down, inset 4 px on each side.
         gr.DrawLine(p1, 4, 10, Me.panBackgroundBottom.Width - 4, 10)
         p1.DashStyle = Drawing2D.DashStyle.Solid
+        p1.Dispose()
 
     End Sub
 
@@ -828,9 +829,9 @@ Public Class frmInput
         frmAnkeranordnungHeight = frmAnkeranordnung.Height
 
         Dim sCurrentVersion As String = My.Computer.Info.OSVersion
-        ' Only the first character of the OS version string is parsed, so "6.1.7601" gives 6.
+        ' The part of the OS version string before the first dot is parsed, so "6.1.7601" gives 6.
         ' Above 4 the pages get the light background.
-        Dim iMainVersion As Integer = CInt(sCurrentVersion.Substring(0, 1))
+        Dim iMainVersion As Integer = CInt(sCurrentVersion.Split("."c)(0))
 
         If iMainVersion > 4 Then
             wGeometrie.BackColor = bkColor
@@ -895,6 +896,7 @@ Public Class frmInput
         p1.DashPattern = dashValues
         gr.DrawLine(p1, 0, yPos, Me.Width, yPos)
         p1.DashStyle = Drawing2D.DashStyle.Solid
+        p1.Dispose()
 
     End Sub
 
