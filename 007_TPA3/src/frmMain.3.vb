@@ -102,6 +102,8 @@ Partial Public Class frmMain
                 End If
             End If
         Catch ex As Exception
+            Dim msg As String = "Error checking the application version in Citrix local path." & vbNewLine & ex.Message
+            MessageBox.Show(msg, "Citrix connection", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -308,10 +310,10 @@ Partial Public Class frmMain
             ' aborting the load.
             itemNode = cSettings.XMLDoc.DocumentElement
             itemNode = itemNode.FirstChild
-            itemNode = itemNode.SelectSingleNode("MainForm\RecentFiles")
+            itemNode = itemNode.SelectSingleNode("MainForm/RecentFiles")
             If itemNode.ChildNodes.Count > 0 Then
                 For Each subNode As Xml.XmlNode In itemNode.ChildNodes
-                    RecentFiles.Enqueue(subNode.Attributes("Value").ToString)
+                    RecentFiles.Enqueue(subNode.Attributes("Value").Value)
                 Next
             Else : RecentFiles = New Queue(Of String)
             End If
@@ -325,8 +327,8 @@ Partial Public Class frmMain
         AppOptions.RecentFilesNumber = CInt(sVal)
         UpdateRecentFilesMenu()
 
-        sVal = CStr(cSettings.GetValue("MainForm", "ProjExplorerVisible", False))
-        spcMain.Panel1Collapsed = CBool(sVal)
+        sVal = CStr(cSettings.GetValue("MainForm", "ProjExplorerVisible", True))
+        spcMain.Panel1Collapsed = Not CBool(sVal)
 
         sVal = CStr(cSettings.GetValue("MainForm", "ViewMode", enViewMode.Standard))
         ' Only the field is restored here; this method does not apply the layout.
@@ -545,8 +547,10 @@ Partial Public Class frmMain
         ' Height − 6. tsResultsLeft.Height is used for both strips, so they are assumed to share
         ' its height.
         gr.DrawLine(linePen, 124, 4, 124, tsResultsLeft.Height - 6)
+        linePen.Dispose()
         linePen = New Pen(Color.White)
         gr.DrawLine(linePen, 125, 4, 125, tsResultsLeft.Height - 6)
+        linePen.Dispose()
     End Sub
 
     Private Sub SchliessenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsMnuSchliessen.Click
