@@ -151,7 +151,7 @@ Partial Public Class frmMain
     Private Sub panInput_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles panInput.Paint
 
         Dim gr As Graphics = e.Graphics
-        Dim p As New Pen(SystemColors.ControlDark)
+        Using p As New Pen(SystemColors.ControlDark)
 
         '(Obere)Linie  Breite
         gr.DrawLine(p, 2, 1, Me.panInput.Width - 3, 1)
@@ -162,6 +162,7 @@ Partial Public Class frmMain
         gr.DrawLine(p, 1, 2, 1, Me.panInput.Height - 3)
         '(Rechte)Linie Höhe
         gr.DrawLine(p, Me.panInput.Width - 2, 2, Me.panInput.Width - 2, Me.panInput.Height - 3)
+        End Using
 
 
     End Sub
