@@ -445,6 +445,7 @@ Partial Public Class frmMain
                   ' from inside it use the settings made here.
                   Dim fDruckVorschau As New SellaVia.HDPrintPreviewDialog.HDPrintPreviewDialog With {.Document = PrintDocument1, .PageSetupDialog = PageSetupDialog1, .PrintDialog = PrintDialog1}
                   DirectCast(fDruckVorschau, Form).ShowDialog()
+                  DirectCast(fDruckVorschau, Form).Dispose()
                End If
             End If
 
@@ -499,6 +500,8 @@ Partial Public Class frmMain
 
       End Select
 
+      fPrintSelection.Dispose()
+
       ' The preview is redrawn after every menu action, including cancelled ones.
       wPreview.Invalidate()
 
@@ -542,6 +545,7 @@ Partial Public Class frmMain
       myDlg.numScaleFactor.Value = cPrinting.ScaleFactor
 
       myDlg.ShowDialog()
+      myDlg.Dispose()
    End Sub
 
 #End Region
