@@ -19,6 +19,18 @@ Public Class frmPreview
 
     Private coordSymbol As New cCoordSymbol
 
+    ' Schrift der Optionsbuttons, einmal angelegt und bei jedem Paint wiederverwendet
+    Private optionFont As New Font("Tahoma", 7)
+
+    ' Zuletzt für MouseMove angelegtes Graphics-Objekt
+    Private mouseGraphics As Graphics
+
+    Private Function NewMouseGraphics() As Graphics
+        If mouseGraphics IsNot Nothing Then mouseGraphics.Dispose()
+        mouseGraphics = Me.CreateGraphics
+        Return mouseGraphics
+    End Function
+
     ''' <summary>
     ''' There is one preview object per element type, all created with the form. Only the one
     ''' selected by InputData.ElementTyp receives calls, so an element type without a Case here is
@@ -88,6 +100,7 @@ Public Class frmPreview
 
         Dim g As Graphics = Me.CreateGraphics
         g.Clear(Me.BackColor)
+        g.Dispose()
 
         Dim intGap As Integer = 2   ' Abstand zum Rand, in Pixel
         Dim sz As Size
@@ -155,7 +168,7 @@ Public Class frmPreview
     ''' </summary>
     Private Sub frmPreview_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         ' g and DrawingSurface are set even when the handler then exits on Split.
-        cPreviewBase.g = Me.CreateGraphics
+        cPreviewBase.g = NewMouseGraphics()
         cPreviewBase.DrawingSurface = sender
 
         If cPreviewBase.ViewType = cPreviewBase.enViewType.Split Then Exit Sub
@@ -252,7 +265,7 @@ Public Class frmPreview
             cPreviewBase.ViewType = cPreviewBase.enViewType.Iso
         End If
 
-        cPreviewBase.g = Me.CreateGraphics
+        cPreviewBase.g = NewMouseGraphics()
         cPreviewBase.DrawingSurface = sender
 
         With frmMain.DataBox
@@ -423,13 +436,13 @@ Public Class frmPreview
                                     ' In single-view mode the buttons are moved onto the form
                                     ' itself, out of panISO where the designer placed them.
                                     .Parent = Me
-                                    .Font = New Font("Tahoma", 7)
+                                    .Font = optionFont
                                     .Text = "X"
                                     .Visible = True
                                 End With
                                 With radOptionalView2
                                     .Parent = Me
-                                    .Font = New Font("Tahoma", 7)
+                                    .Font = optionFont
                                     .Text = "Y"
                                     .Visible = True
                                 End With
@@ -445,19 +458,19 @@ Public Class frmPreview
                             If cPreviewBase.ViewType = cPreviewBase.enViewType.Iso Then
                                 With radOptionalView1
                                     .Parent = Me
-                                    .Font = New Font("Tahoma", 7)
+                                    .Font = optionFont
                                     .Text = "h1"
                                     .Visible = True
                                 End With
                                 With radOptionalView2
                                     .Parent = Me
-                                    .Font = New Font("Tahoma", 7)
+                                    .Font = optionFont
                                     .Text = "H"
                                     .Visible = True
                                 End With
                                 With radOptionalView3
                                     .Parent = Me
-                                    .Font = New Font("Tahoma", 7)
+                                    .Font = optionFont
                                     .Text = "h2"
                                     .Visible = True
                                 End With
@@ -520,13 +533,13 @@ Public Class frmPreview
                                 ' In Split mode the buttons are moved into the 3D view window so
                                 ' they appear on top of its drawing.
                                 .Parent = wISO
-                                .Font = New Font("Tahoma", 7)
+                                .Font = optionFont
                                 .Text = "X"
                                 .Visible = True
                             End With
                             With radOptionalView2
                                 .Parent = wISO
-                                .Font = New Font("Tahoma", 7)
+                                .Font = optionFont
                                 .Text = "Y"
                                 .Visible = True
                             End With
@@ -542,19 +555,19 @@ Public Class frmPreview
                         If cPreviewBase.ViewType = cPreviewBase.enViewType.Iso Then
                             With radOptionalView1
                                 .Parent = wISO
-                                .Font = New Font("Tahoma", 7)
+                                .Font = optionFont
                                 .Text = "h1"
                                 .Visible = True
                             End With
                             With radOptionalView2
                                 .Parent = wISO
-                                .Font = New Font("Tahoma", 7)
+                                .Font = optionFont
                                 .Text = "H"
                                 .Visible = True
                             End With
                             With radOptionalView3
                                 .Parent = wISO
-                                .Font = New Font("Tahoma", 7)
+                                .Font = optionFont
                                 .Text = "h2"
                                 .Visible = True
                             End With
@@ -575,13 +588,13 @@ Public Class frmPreview
 
 
     ''' <summary>
-    ''' Centers the picture using the form's size: with a width of 292 and a 32 pixel image, x =
-    ''' (292 - 32) / 2 = 130. The picture's parent is panISO, and the designer leaves it hidden.
+    ''' Centers the picture using the size of panISO.
+    ''' The picture's parent is panISO, and the designer leaves it hidden.
     ''' </summary>
     Private Sub panISO_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles panISO.Resize
         picPreviewNotAvailable.Location = New Point( _
-             ((Me.Width - picPreviewNotAvailable.Width) / 2), _
-             ((Me.Height - picPreviewNotAvailable.Height) / 2))
+             ((panISO.Width - picPreviewNotAvailable.Width) / 2), _
+             ((panISO.Height - picPreviewNotAvailable.Height) / 2))
     End Sub
 
 End Class
