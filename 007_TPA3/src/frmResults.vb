@@ -148,6 +148,7 @@ Public Class frmResults
   Private Sub btnFullResults_Click(sender As Object, e As EventArgs)
     Dim frmFullResults As New frmResultsDataset
     frmFullResults.ShowDialog()
+    frmFullResults.Dispose()
   End Sub
 
 
@@ -163,6 +164,7 @@ Public Class frmResults
     ' the panel with an 8 px gap. Example: panel 600, label X 40, link 120 gives a label width of
     ' 600 - 40 - 120 - 8 = 432.
     linkErrorInfo.Width = CInt(myGraphics.MeasureString(linkErrorInfo.Text, linkErrorInfo.Font).Width + 16)
+    myGraphics.Dispose()
     lblErrorText.Width = panErrors.Width - lblErrorText.Location.X - linkErrorInfo.Width - 8
     linkErrorInfo.Location = New Point(lblErrorText.Right + 8, linkErrorInfo.Location.Y)
 
@@ -352,7 +354,7 @@ Public Class frmResults
 
       Case enResultsViewMode.currentPosition
 
-        If dgvResults.Rows.Count > 0 Then
+        If dgvResults.SelectedRows.Count > 0 Then
           Dim res As cResults = frmMain.DataBox.LocalPosition.Results
           Dim inp As cInputData = frmMain.DataBox.LocalPosition.InputData
           ' MultiSelect is off and SelectionMode is FullRowSelect, so at most one row is selected.
@@ -774,6 +776,7 @@ Public Class frmResults
     End Select
     'Help-Form anzeigen
     frmInfo.ShowDialog()
+    frmInfo.Dispose()
   End Sub
 
 
@@ -784,6 +787,7 @@ Public Class frmResults
       ' the results below it.
       Dim olderror As New Pen(Color.FromArgb(220, 220, 220))
       .DrawLine(olderror, 1, panErrors.Height - 1, panErrors.Width - 1, panErrors.Height - 1)
+      olderror.Dispose()
     End With
   End Sub
 
