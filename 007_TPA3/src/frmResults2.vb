@@ -65,7 +65,7 @@ Public Class frmResults2
     Private Sub dgvResults_Click(sender As Object, e As System.EventArgs) Handles dgvResults.Click
 
 
-        If (Me.dgvResults.Rows.Count > 0) Then
+        If (Me.dgvResults.Rows.Count > 0 AndAlso Me.dgvResults.SelectedRows.Count > 0) Then
             With frmMain.DataBox.LocalPosition.Results
                 Dim SelIndex As Integer = Me.dgvResults.SelectedRows(0).Index
 
