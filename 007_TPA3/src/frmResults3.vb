@@ -118,7 +118,7 @@ Public Class frmResults3
         Dim lCount As Integer = Me.dgvResults.Rows.Count
 
         ' This guards SelectedRows(0) against an empty grid.
-        If lCount > 0 Then
+        If lCount > 0 AndAlso Me.dgvResults.SelectedRows.Count > 0 Then
             Dim myResults As cResults = frmMain.DataBox.LocalPosition.Results
             Dim myInputData As cInputData = frmMain.DataBox.LocalPosition.InputData
             ' This index is used as the row number in both tables, so grid rows must stay in table
@@ -158,7 +158,7 @@ Public Class frmResults3
         Dim g = e.Graphics ' Get reference to the Graphics object to paint with.
 
         'underline at bottom panel
-        g.DrawLine(New Pen(Color.LightGray), 0, panel.Height - 1, _
+        g.DrawLine(Pens.LightGray, 0, panel.Height - 1, _
                     panel.Width, panel.Height - 1)
     End Sub
 End Class
