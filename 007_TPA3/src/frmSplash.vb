@@ -136,6 +136,8 @@ Public Class frmSplash
         _g.DrawImage(_bmp, _r, 0, 0, _bmp.Width, _bmp.Height, GraphicsUnit.Pixel, _ia)
 
         _g.Dispose()
+        _ia.Dispose()
+        _bmp.Dispose()
 
         With cboLanguages.Items
             .Add(New ImageComboItem("Deutsch", cImage.Flag_Deutschland, cLanguage.eLanguage.Germany))
@@ -209,7 +211,7 @@ Public Class frmSplash
 
     End Function
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
-        cLanguage.Obj.SetLanguage(CType(CType(cboLanguages.SelectedItem, ImageComboItem).Tag, cLanguage.eLanguage), True)
+        If cboLanguages.SelectedItem IsNot Nothing Then cLanguage.Obj.SetLanguage(CType(CType(cboLanguages.SelectedItem, ImageComboItem).Tag, cLanguage.eLanguage), True)
 
         ''-------------------------------------------------------------------------------------------------------------------
         ''' Currency settings to OS-locale settings
