@@ -38,32 +38,37 @@ Public Class DataTests
         End Sub
     End Class
 
-    <Fact>
-    Public Sub SaveAndLoad_RoundTripsProjectTreeAndValues()
+    ''' <summary>
+    ''' Texts with the characters that XML reserves come back as they were entered.
+    ''' </summary>
+    <Theory>
+    <InlineData("P-17", "EG", "Nord", "Garage")>
+    <InlineData("P&17", "EG & <UG>", "Nord ""alt""", "R&D")>
+    Public Sub SaveAndLoad_RoundTripsProjectTreeAndValues(prNr As String, storeyText As String, comment As String, positionText As String)
         Dim fileName As String = Path.GetTempFileName()
         Dim data As New Building()
-        data.Project.PrNr = "P-17"
+        data.Project.PrNr = prNr
         data.Project.BP(1) = "0711 123"
         Dim storey As StructureComponent = data.RootComponent.AddComponent()
-        storey.Text = "EG"
-        storey.Comment = "Nord"
+        storey.Text = storeyText
+        storey.Comment = comment
         CType(storey.AddPosition(), Room).Area = 12.5
-        data.RootComponent.AddPosition().Text = "Garage"
+        data.RootComponent.AddPosition().Text = positionText
         data.Save(fileName)
         Assert.False(data.Changed)
 
         Dim loaded As New Building()
         loaded.Load(fileName)
         File.Delete(fileName)
-        Assert.Equal({"P-17", "0711 123"}, {loaded.Project.PrNr, loaded.Project.BP(1)})
+        Assert.Equal({prNr, "0711 123"}, {loaded.Project.PrNr, loaded.Project.BP(1)})
         Dim list As StructureCollection = loaded.RootComponent.List
         Assert.Equal(2, list.Count)
         Dim s As StructureComponent = Assert.IsType(Of StructureComponent)(list(0))
-        Assert.Equal({"EG", "Nord"}, {s.Text, s.Comment})
+        Assert.Equal({storeyText, comment}, {s.Text, s.Comment})
         Dim r As Room = Assert.IsType(Of Room)(Assert.Single(s.List))
         Assert.Equal({"Neue Position", "12.5"}, {r.Text, r.Area.ToString(CultureInfo.InvariantCulture)})
         Assert.Same(s, r.Parent)
-        Assert.Equal("Garage", list(1).Text)
+        Assert.Equal(positionText, list(1).Text)
         Assert.Same(s, loaded.SelectedElement)
         Assert.False(loaded.Changed)
     End Sub

@@ -110,4 +110,20 @@ Public Class InputTests
                    End Sub)
     End Sub
 
+    ''' <summary>
+    ''' An opening removed before the selected one leaves that opening selected, so the geometry
+    ''' page can still read the selected row.
+    ''' </summary>
+    <Fact>
+    Public Sub OpeningRemovedBeforeTheSelectionKeepsItSelected()
+        Dim list As New cOpeningsList
+        For i As Integer = 1 To 3
+            list.AddOpening(New cOpening(Nothing))
+        Next
+        list.SelectedIndex = 2
+        Dim selected As cOpening = list(2)
+        list.RemoveOpeningAt(0)
+        Assert.Same(selected, list(list.SelectedIndex))
+    End Sub
+
 End Class
