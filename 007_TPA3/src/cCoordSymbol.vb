@@ -118,7 +118,6 @@ Public Class cCoordSymbol
         Dim pAxe As Pen = Nothing
 
         Dim fontComponentTitle As New Font("Tahoma", 8)
-        Dim brushBlack As New SolidBrush(Color.Black)
 
         cPreviewBase.g.TranslateTransform(straightAxeLenght, straightAxeLenght)
 
@@ -179,7 +178,6 @@ Public Class cCoordSymbol
 
         cPreviewBase.g.ResetTransform()
 
-        brushBlack.Dispose()
         fontComponentTitle.Dispose()
         stringFormatCenter.Dispose()
 
