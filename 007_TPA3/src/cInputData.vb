@@ -1332,38 +1332,7 @@ Imports meldeFen.cGeometrie2D
     ''' </summary>
     Private Sub CheckLinearLoads()
         Dim elementLimits As New System.Drawing.RectangleF(0, 0, 0, 0)
-        Select Case Me.ElementTyp
-            Case enElementTyp.Platte_Standard
-                If Me.Geom_PlatteStd Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlatteStd.BauteilLaenge, Me.Geom_PlatteStd.BauteilBreite)
-            Case enElementTyp.Platte_Pi
-                If Me.Geom_PlattePi Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlattePi.BauteilLaenge, Me.Geom_PlattePi.BauteilBreite)
-            Case enElementTyp.Platte_Kassettendecke
-                If Me.Geom_PlatteKasettendecke Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlatteKasettendecke.BauteilLaenge, Me.Geom_PlatteKasettendecke.BauteilBreite)
-            Case enElementTyp.Wand_Standard
-                If Me.Geom_WandStd Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_WandStd.Wand.BauteilLaenge, Me.Geom_WandStd.Wand.BauteilDicke)
-            Case enElementTyp.Wand_Sandwich
-                If Me.Geom_WandSandwich Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_WandSandwich.WandSchichten.Item(0).BauteilLaenge, Me.Geom_WandSandwich.WandSchichten.Item(0).BauteilDicke)
-            Case enElementTyp.Balken_Rechteck
-                If Me.Geom_BalkenRechteck Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenRechteck.BauteilLaenge, Me.Geom_BalkenRechteck.BauteilBreite)
-            Case enElementTyp.Balken_Doppel_T_Traeger
-                If Me.Geom_BalkenDoppelTtraeger Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenDoppelTtraeger.BauteilLaenge, Me.Geom_BalkenDoppelTtraeger.BreiteOben)
-            Case enElementTyp.Balken_Binder
-                If Me.Geom_BalkenBinder Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenBinder.BauteilLaenge, Me.Geom_BalkenBinder.BreiteOben)
-            Case enElementTyp.SchachtKasten_Rund
-                If Me.Geom_SchachtRund Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_SchachtRund.DurchmesserAussen, Me.Geom_SchachtRund.DurchmesserAussen)
-            Case enElementTyp.SchachtKasten_Rechteckig
-                If Me.Geom_SchachtRechteckig Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_SchachtRechteckig.BauteilLaenge, Me.Geom_SchachtRechteckig.BauteilBreite)
-        End Select
+        If Not GetElementLimits(elementLimits) Then Exit Sub
 
         Dim geoBasis As cGeometrie_PlatteStandard
         geoBasis = GetCurrentGeometry()
@@ -1388,54 +1357,60 @@ Imports meldeFen.cGeometrie2D
     End Sub
 
     ''' <summary>
+    ''' The clamp rectangle for loads starts at (0, 0) and spans the length by the second
+    ''' cross-section dimension. Types not listed keep the rectangle passed in. False means the
+    ''' geometry of the current type has not been created.
+    ''' </summary>
+    Private Function GetElementLimits(ByRef elementLimits As System.Drawing.RectangleF) As Boolean
+        Select Case Me.ElementTyp
+            Case enElementTyp.Platte_Standard
+                If Me.Geom_PlatteStd Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlatteStd.BauteilLaenge, Me.Geom_PlatteStd.BauteilBreite)
+            Case enElementTyp.Platte_Pi
+                If Me.Geom_PlattePi Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlattePi.BauteilLaenge, Me.Geom_PlattePi.BauteilBreite)
+            Case enElementTyp.Platte_Kassettendecke
+                If Me.Geom_PlatteKasettendecke Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlatteKasettendecke.BauteilLaenge, Me.Geom_PlatteKasettendecke.BauteilBreite)
+            Case enElementTyp.Wand_Standard
+                If Me.Geom_WandStd Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_WandStd.Wand.BauteilLaenge, Me.Geom_WandStd.Wand.BauteilDicke)
+            Case enElementTyp.Wand_Sandwich
+                If Me.Geom_WandSandwich Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_WandSandwich.WandSchichten.Item(0).BauteilLaenge, Me.Geom_WandSandwich.WandSchichten.Item(0).BauteilDicke)
+            Case enElementTyp.Balken_Rechteck
+                If Me.Geom_BalkenRechteck Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenRechteck.BauteilLaenge, Me.Geom_BalkenRechteck.BauteilBreite)
+            Case enElementTyp.Balken_Doppel_T_Traeger
+                If Me.Geom_BalkenDoppelTtraeger Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenDoppelTtraeger.BauteilLaenge, Me.Geom_BalkenDoppelTtraeger.BreiteOben)
+            Case enElementTyp.Balken_Binder
+                If Me.Geom_BalkenBinder Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenBinder.BauteilLaenge, Me.Geom_BalkenBinder.BreiteOben)
+            Case enElementTyp.Stuetze
+                If Me.Geom_Stuetze Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_Stuetze.BauteilLaenge, Me.Geom_Stuetze.BauteilBreite)
+            Case enElementTyp.Rohr
+                If Me.Geom_Rohr Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_Rohr.BauteilLaenge, Me.Geom_Rohr.DurchmesserAussen)
+            Case enElementTyp.SchachtKasten_Rund
+                If Me.Geom_SchachtRund Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_SchachtRund.DurchmesserAussen, Me.Geom_SchachtRund.DurchmesserAussen)
+            Case enElementTyp.SchachtKasten_Rechteckig
+                If Me.Geom_SchachtRechteckig Is Nothing Then Return False
+                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_SchachtRechteckig.BauteilLaenge, Me.Geom_SchachtRechteckig.BauteilBreite)
+        End Select
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Moves every point load of the current geometry to a position the element can carry. It
     ''' writes _dX and _dY directly, so the loads raise no change events of their own.
     ''' </summary>
     Private Sub CheckPointLoads()
         ' assume element size to be 1m x 1m (satisfying all needs)
         Dim elementLimits As New System.Drawing.RectangleF(0, 0, 1, 1)
-
-        ' The clamp rectangle starts at (0, 0) and spans the length by the second cross-section
-        ' dimension. Types not listed keep the 1 by 1 default. Each branch exits quietly when the
-        ' geometry of the current type has not been created.
-        Select Case Me.ElementTyp
-            Case enElementTyp.Platte_Standard
-                If Me.Geom_PlatteStd Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlatteStd.BauteilLaenge, Me.Geom_PlatteStd.BauteilBreite)
-            Case enElementTyp.Platte_Pi
-                If Me.Geom_PlattePi Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlattePi.BauteilLaenge, Me.Geom_PlattePi.BauteilBreite)
-            Case enElementTyp.Platte_Kassettendecke
-                If Me.Geom_PlatteKasettendecke Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_PlatteKasettendecke.BauteilLaenge, Me.Geom_PlatteKasettendecke.BauteilBreite)
-            Case enElementTyp.Wand_Standard
-                If Me.Geom_WandStd Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_WandStd.Wand.BauteilLaenge, Me.Geom_WandStd.Wand.BauteilDicke)
-            Case enElementTyp.Wand_Sandwich
-                If Me.Geom_WandSandwich Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_WandSandwich.WandSchichten.Item(0).BauteilLaenge, Me.Geom_WandSandwich.WandSchichten.Item(0).BauteilDicke)
-            Case enElementTyp.Balken_Rechteck
-                If Me.Geom_BalkenRechteck Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenRechteck.BauteilLaenge, Me.Geom_BalkenRechteck.BauteilBreite)
-            Case enElementTyp.Balken_Doppel_T_Traeger
-                If Me.Geom_BalkenDoppelTtraeger Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenDoppelTtraeger.BauteilLaenge, Me.Geom_BalkenDoppelTtraeger.BreiteOben)
-            Case enElementTyp.Balken_Binder
-                If Me.Geom_BalkenBinder Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_BalkenBinder.BauteilLaenge, Me.Geom_BalkenBinder.BreiteOben)
-            Case enElementTyp.Stuetze
-                If Me.Geom_Stuetze Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_Stuetze.BauteilLaenge, Me.Geom_Stuetze.BauteilBreite)
-            Case enElementTyp.Rohr
-                If Me.Geom_Rohr Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_Rohr.BauteilLaenge, Me.Geom_Rohr.DurchmesserAussen)
-            Case enElementTyp.SchachtKasten_Rund
-                If Me.Geom_SchachtRund Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_SchachtRund.DurchmesserAussen, Me.Geom_SchachtRund.DurchmesserAussen)
-            Case enElementTyp.SchachtKasten_Rechteckig
-                If Me.Geom_SchachtRechteckig Is Nothing Then Exit Sub
-                elementLimits = New System.Drawing.RectangleF(0, 0, Me.Geom_SchachtRechteckig.BauteilLaenge, Me.Geom_SchachtRechteckig.BauteilBreite)
-        End Select
+        If Not GetElementLimits(elementLimits) Then Exit Sub
 
         Dim geoBasis As cGeometrie_PlatteStandard
         geoBasis = GetCurrentGeometry()
