@@ -24,16 +24,7 @@ Public Class cPreview_BalkenBinder
         End Set
     End Property
 
-    ' Symbol pens and brushes for the top view, created once and reused on every redraw.
-    Private Shared ReadOnly penTopPointLoadAxe As New Pen(Color.Green)
-    Private Shared ReadOnly penTopPointLoadSymbol As New Pen(Color.DarkGreen)
-    Private Shared ReadOnly brushTopPointLoad As New SolidBrush(Color.Green)
-    Private Shared ReadOnly penTopAnchorValidAxe As New Pen(Color.Blue)
-    Private Shared ReadOnly penTopAnchorValidSymbol As New Pen(Color.Blue)
-    Private Shared ReadOnly brushTopAnchorValid As New SolidBrush(Color.Blue)
-    Private Shared ReadOnly penTopAnchorInvalidAxe As New Pen(Color.Red)
-    Private Shared ReadOnly penTopAnchorInvalidSymbol As New Pen(Color.Red)
-    Private Shared ReadOnly brushTopAnchorInvalid As New SolidBrush(Color.Red)
+    ' Gray symbol pen and brush of the top view's drag preview, created once.
     Private Shared ReadOnly penTopMovingGray As New Pen(Color.Gray)
     Private Shared ReadOnly brushTopMovingGray As New SolidBrush(Color.Gray)
 
@@ -252,9 +243,9 @@ Public Class cPreview_BalkenBinder
                 g.TranslateTransform(PLL(i).dX * s, PLL(i).dY * s)
                 ' The symbol pens are set before every draw because Draw_TOP_Moving switches the
                 ' same members to gray.
-                cGraphSymbol_PointLoad.penAxe = penTopPointLoadAxe
-                cGraphSymbol_PointLoad.penSymbol = penTopPointLoadSymbol
-                cGraphSymbol_PointLoad.brushSymbol = brushTopPointLoad
+                cGraphSymbol_PointLoad.penAxe = penPointLoadAxe
+                cGraphSymbol_PointLoad.penSymbol = penPointLoadSymbol
+                cGraphSymbol_PointLoad.brushSymbol = brushPointLoadSymbol
                 cGraphSymbol_PointLoad.Draw(i)
                 ' The selection marker appears only on the weight tab.
                 If i = PLL.SelectedIndex AndAlso DataSectionName = "tpGewicht" Then
@@ -314,13 +305,13 @@ Public Class cPreview_BalkenBinder
                                                  .AnkerLage(i).dY * s)
                             ' Valid anchors are drawn in blue and invalid ones in red.
                             If .AnkerLage(i).Valid Then
-                                cGraphSymbol_Anchor.penAxe = penTopAnchorValidAxe
-                                cGraphSymbol_Anchor.penSymbol = penTopAnchorValidSymbol
-                                cGraphSymbol_Anchor.brushSymbol = brushTopAnchorValid
+                                cGraphSymbol_Anchor.penAxe = penAnkerAxeValid
+                                cGraphSymbol_Anchor.penSymbol = penAnkerSymbolValid
+                                cGraphSymbol_Anchor.brushSymbol = brushAnkerValid
                             Else
-                                cGraphSymbol_Anchor.penAxe = penTopAnchorInvalidAxe
-                                cGraphSymbol_Anchor.penSymbol = penTopAnchorInvalidSymbol
-                                cGraphSymbol_Anchor.brushSymbol = brushTopAnchorInvalid
+                                cGraphSymbol_Anchor.penAxe = penAnkerAxeInvalid
+                                cGraphSymbol_Anchor.penSymbol = penAnkerSymbolInvalid
+                                cGraphSymbol_Anchor.brushSymbol = brushAnkerInvalid
                             End If
 
                             cGraphSymbol_Anchor.Draw(i)

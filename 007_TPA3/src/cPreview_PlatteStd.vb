@@ -8,12 +8,16 @@ Imports meldeFen
 ''' </summary>
 Public Class cPreview_PlatteStd : Inherits cPreviewBase
     Protected Shared MIN_GEHAENGEHOEHE_INVIEW As Integer = 50
-    Private Shared ReadOnly penAnkerAxeValid As New Pen(Color.Blue)
-    Private Shared ReadOnly penAnkerSymbolValid As New Pen(Color.Blue)
-    Private Shared ReadOnly brushAnkerValid As New SolidBrush(Color.Blue)
-    Private Shared ReadOnly penAnkerAxeInvalid As New Pen(Color.Red)
-    Private Shared ReadOnly penAnkerSymbolInvalid As New Pen(Color.Red)
-    Private Shared ReadOnly brushAnkerInvalid As New SolidBrush(Color.Red)
+    ' Symbol pens and brushes of the views, created once and reused on every redraw.
+    Protected Shared ReadOnly penAnkerAxeValid As New Pen(Color.Blue)
+    Protected Shared ReadOnly penAnkerSymbolValid As New Pen(Color.Blue)
+    Protected Shared ReadOnly brushAnkerValid As New SolidBrush(Color.Blue)
+    Protected Shared ReadOnly penAnkerAxeInvalid As New Pen(Color.Red)
+    Protected Shared ReadOnly penAnkerSymbolInvalid As New Pen(Color.Red)
+    Protected Shared ReadOnly brushAnkerInvalid As New SolidBrush(Color.Red)
+    Protected Shared ReadOnly penPointLoadAxe As New Pen(Color.Green)
+    Protected Shared ReadOnly penPointLoadSymbol As New Pen(Color.DarkGreen)
+    Protected Shared ReadOnly brushPointLoadSymbol As New SolidBrush(Color.Green)
 #Region "Construction"
 
 #End Region

@@ -331,19 +331,10 @@ Public Class cPreview_WandSandwich
                                 ' scaled by s.
                                 cPreviewBase.g.TranslateTransform(.Item(i).dX * cPreviewBase.s, .Item(i).dY * cPreviewBase.s)
 
-                                Dim oldPointLoadAxe As System.Drawing.Pen = cGraphSymbol_PointLoad.penAxe
-                                Dim oldPointLoadSymbol As System.Drawing.Pen = cGraphSymbol_PointLoad.penSymbol
-                                Dim oldPointLoadBrush As System.Drawing.Brush = cGraphSymbol_PointLoad.brushSymbol
-                                cGraphSymbol_PointLoad.penAxe = New System.Drawing.Pen(System.Drawing.Color.Green)
-                                cGraphSymbol_PointLoad.penSymbol = New System.Drawing.Pen(System.Drawing.Color.DarkGreen)
-                                cGraphSymbol_PointLoad.brushSymbol = New System.Drawing.SolidBrush(System.Drawing.Color.Green)
+                                cGraphSymbol_PointLoad.penAxe = penPointLoadAxe
+                                cGraphSymbol_PointLoad.penSymbol = penPointLoadSymbol
+                                cGraphSymbol_PointLoad.brushSymbol = brushPointLoadSymbol
                                 cGraphSymbol_PointLoad.DrawInWallLayer(wsIndex, i)
-                                cGraphSymbol_PointLoad.penAxe.Dispose()
-                                cGraphSymbol_PointLoad.penSymbol.Dispose()
-                                cGraphSymbol_PointLoad.brushSymbol.Dispose()
-                                cGraphSymbol_PointLoad.penAxe = oldPointLoadAxe
-                                cGraphSymbol_PointLoad.penSymbol = oldPointLoadSymbol
-                                cGraphSymbol_PointLoad.brushSymbol = oldPointLoadBrush
 
                                 ' The selection marker appears only while the weight section
                                 ' "tpGewicht" is active.
@@ -421,27 +412,18 @@ Public Class cPreview_WandSandwich
 
                                         cPreviewBase.g.TranslateTransform(.AnkerLage(i).dX * cPreviewBase.s, .AnkerLage(i).dY * cPreviewBase.s)
 
-                                        Dim oldAnchorAxe As System.Drawing.Pen = cGraphSymbol_Anchor.penAxe
-                                        Dim oldAnchorSymbol As System.Drawing.Pen = cGraphSymbol_Anchor.penSymbol
-                                        Dim oldAnchorBrush As System.Drawing.Brush = cGraphSymbol_Anchor.brushSymbol
                                         ' Valid anchors are drawn blue, invalid ones red.
                                         If .AnkerLage(i).Valid Then
-                                            cGraphSymbol_Anchor.penAxe = New System.Drawing.Pen(System.Drawing.Color.Blue)
-                                            cGraphSymbol_Anchor.penSymbol = New System.Drawing.Pen(System.Drawing.Color.Blue)
-                                            cGraphSymbol_Anchor.brushSymbol = New System.Drawing.SolidBrush(System.Drawing.Color.Blue)
+                                            cGraphSymbol_Anchor.penAxe = penAnkerAxeValid
+                                            cGraphSymbol_Anchor.penSymbol = penAnkerSymbolValid
+                                            cGraphSymbol_Anchor.brushSymbol = brushAnkerValid
                                         Else
-                                            cGraphSymbol_Anchor.penAxe = New System.Drawing.Pen(System.Drawing.Color.Red)
-                                            cGraphSymbol_Anchor.penSymbol = New System.Drawing.Pen(System.Drawing.Color.Red)
-                                            cGraphSymbol_Anchor.brushSymbol = New System.Drawing.SolidBrush(System.Drawing.Color.Red)
+                                            cGraphSymbol_Anchor.penAxe = penAnkerAxeInvalid
+                                            cGraphSymbol_Anchor.penSymbol = penAnkerSymbolInvalid
+                                            cGraphSymbol_Anchor.brushSymbol = brushAnkerInvalid
                                         End If
 
                                         cGraphSymbol_Anchor.Draw(i)
-                                        cGraphSymbol_Anchor.penAxe.Dispose()
-                                        cGraphSymbol_Anchor.penSymbol.Dispose()
-                                        cGraphSymbol_Anchor.brushSymbol.Dispose()
-                                        cGraphSymbol_Anchor.penAxe = oldAnchorAxe
-                                        cGraphSymbol_Anchor.penSymbol = oldAnchorSymbol
-                                        cGraphSymbol_Anchor.brushSymbol = oldAnchorBrush
 
                                         ' The selection marker is shown only for manual
                                         ' arrangement while the "tpAnkerAnordnung" section is

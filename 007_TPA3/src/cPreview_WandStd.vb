@@ -7,16 +7,6 @@ Imports meldeFen.cGeometrie2D
 Public Class cPreview_WandStd
     Inherits cPreview_PlatteStd
 
-    Private Shared ReadOnly penPointLoadAxe As New Pen(Color.Green)
-    Private Shared ReadOnly penPointLoadSymbol As New Pen(Color.DarkGreen)
-    Private Shared ReadOnly brushPointLoadSymbol As New SolidBrush(Color.Green)
-    Private Shared ReadOnly penAnchorValidAxe As New Pen(Color.Blue)
-    Private Shared ReadOnly penAnchorValidSymbol As New Pen(Color.Blue)
-    Private Shared ReadOnly brushAnchorValidSymbol As New SolidBrush(Color.Blue)
-    Private Shared ReadOnly penAnchorInvalidAxe As New Pen(Color.Red)
-    Private Shared ReadOnly penAnchorInvalidSymbol As New Pen(Color.Red)
-    Private Shared ReadOnly brushAnchorInvalidSymbol As New SolidBrush(Color.Red)
-
 
     ''' <summary>
     ''' Extents per view: Top is thickness by length, Front is height by length, Right is height
@@ -369,13 +359,13 @@ Public Class cPreview_WandStd
 
                         '** Drawing options
                         If .AnkerLage(i).Valid Then
-                            cGraphSymbol_Anchor.penAxe = penAnchorValidAxe
-                            cGraphSymbol_Anchor.penSymbol = penAnchorValidSymbol
-                            cGraphSymbol_Anchor.brushSymbol = brushAnchorValidSymbol
+                            cGraphSymbol_Anchor.penAxe = penAnkerAxeValid
+                            cGraphSymbol_Anchor.penSymbol = penAnkerSymbolValid
+                            cGraphSymbol_Anchor.brushSymbol = brushAnkerValid
                         Else
-                            cGraphSymbol_Anchor.penAxe = penAnchorInvalidAxe
-                            cGraphSymbol_Anchor.penSymbol = penAnchorInvalidSymbol
-                            cGraphSymbol_Anchor.brushSymbol = brushAnchorInvalidSymbol
+                            cGraphSymbol_Anchor.penAxe = penAnkerAxeInvalid
+                            cGraphSymbol_Anchor.penSymbol = penAnkerSymbolInvalid
+                            cGraphSymbol_Anchor.brushSymbol = brushAnkerInvalid
                         End If
                         cGraphSymbol_Anchor.Draw(i)
 
