@@ -2156,8 +2156,7 @@ Imports meldeFen.cGeometrie2D
     ''' family and return Nothing.
     ''' </summary>
     Public Function Get_Betonklassen() As Integer()
-        Dim dp As cInputData = Me
-        Dim ankTypSplitted() As String = dp.Ankertyp.ToString.Split("_"c)
+        Dim ankTypSplitted() As String = Me.Ankertyp.ToString.Split("_"c)
         If ankTypSplitted(0) = "LANLADEX" Then
             Return GetBetonklassen_LANLADEX_KKT()
         ElseIf ankTypSplitted(0) = "Obvotra" Then
@@ -2175,8 +2174,7 @@ Imports meldeFen.cGeometrie2D
     ''' Same family rule and same source as Get_Betonklassen; Alle and Kein return Nothing.
     ''' </summary>
     Public Function Get_MatAusfuehrungen() As enMatAusfuehrung()
-        Dim dp As cInputData = Me
-        Dim ankTypSplitted() As String = dp.Ankertyp.ToString.Split("_"c)
+        Dim ankTypSplitted() As String = Me.Ankertyp.ToString.Split("_"c)
         If ankTypSplitted(0) = "LANLADEX" Then
             Return GetMatAusfuehrungen_LANLADEX_KKT07()
         ElseIf ankTypSplitted(0) = "Obvotra" Then
