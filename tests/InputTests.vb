@@ -126,4 +126,29 @@ Public Class InputTests
         Assert.Same(selected, list(list.SelectedIndex))
     End Sub
 
+    ''' <summary>
+    ''' Lining the openings up checks them in each layer they go to: an opening that fits the
+    ''' selected 5 m layer but not the 3 m outer one is refused, even when every question is
+    ''' answered Yes, and the outer layer stays without it.
+    ''' </summary>
+    <Fact>
+    Public Sub OpeningsLinedUpMustFitEachLayer()
+        Dim layers As cWallList = New cGeometrie_WandSandwich().WandSchichten
+        layers(2).BauteilLaenge = 300
+        layers(0).Aussparungen.AddOpening(New cOpening(1, 100, 100, 350, 50, cOpening.enOpeningType.layer, layers(0)))
+        layers.SelectedIndex = 0
+        Dim answer As EventHandler = Sub(s, e)
+                                         For Each box In Application.OpenForms.OfType(Of Form).Where(Function(f) f.Modal).ToList
+                                             box.DialogResult = DialogResult.Yes
+                                         Next
+                                     End Sub
+        AddHandler Application.Idle, answer
+        Try
+            Assert.False(layers.SetAussparungenDeckungsgleich())
+        Finally
+            RemoveHandler Application.Idle, answer
+        End Try
+        Assert.Empty(layers(2).Aussparungen)
+    End Sub
+
 End Class

@@ -229,13 +229,13 @@ Public Class cWallList
             ' layer's openings.
             If j = 1 Then Continue For
             For i As Integer = 0 To OpeningsList.Count - 1
-                Dim Oo As Object = OpeningsList.Item(i)
-                List.Item(j).Aussparungen.AddOpening(Oo)
+                Dim Oo As cOpening = OpeningsList.Item(i)
+                List.Item(j).Aussparungen.AddOpening(New cOpening(Oo.Num, Oo.Laenge, Oo.Breite, Oo.dX, Oo.dY, Oo.OpeningType, List.Item(j)))
             Next
         Next
 
         List.UpdateParentElementsOfOpenings()
-        Dim IsOK As Boolean = ValidateOpenings()
+        Dim IsOK As Boolean = List.ValidateOpenings()
 
         If IsOK Then
             Dim message As String = ""
