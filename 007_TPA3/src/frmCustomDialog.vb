@@ -13,6 +13,7 @@ Public Class frmCustomDialog
 
         ' Add any initialization after the InitializeComponent() call.
         _ImageList = BuildImageListFromResources()
+        picIcon.Image = _ImageList.Images(IconIndex)
         _Caption = Caption
         _Message = Message
         btnOK.Visible = True
@@ -39,6 +40,7 @@ Public Class frmCustomDialog
 
         ' Add any initialization after the InitializeComponent() call.
         _ImageList = BuildImageListFromResources()
+        picIcon.Image = _ImageList.Images(IconIndex)
         _Caption = Caption
         _Message = Message
 
@@ -57,6 +59,7 @@ Public Class frmCustomDialog
 
         ' Add any initialization after the InitializeComponent() call.
         _ImageList = BuildImageListFromResources()
+        picIcon.Image = _ImageList.Images(ImageIndex)
         Me.Width = 400
         Me.Height = 240
         _Caption = Caption
@@ -91,6 +94,7 @@ Public Class frmCustomDialog
 
         ' Add any initialization after the InitializeComponent() call.
         _ImageList = BuildImageListFromResources()
+        picIcon.Image = _ImageList.Images(IconIndex)
         _Caption = Caption
         _Message = Message
 
