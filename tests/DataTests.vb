@@ -43,7 +43,7 @@ Public Class DataTests
     ''' </summary>
     <Theory>
     <InlineData("P-17", "EG", "Nord", "Garage")>
-    <InlineData("P&17", "EG & <UG>", "Nord ""alt""", "R&D")>
+    <InlineData("P&17", "EG & <UG>", "Nord ""alt""", "R&D's")>
     Public Sub SaveAndLoad_RoundTripsProjectTreeAndValues(prNr As String, storeyText As String, comment As String, positionText As String)
         Dim fileName As String = Path.GetTempFileName()
         Dim data As New Building()
