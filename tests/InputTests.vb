@@ -129,7 +129,8 @@ Public Class InputTests
     ''' <summary>
     ''' Lining the openings up checks them in each layer they go to: an opening that fits the
     ''' selected 5 m layer but not the 3 m outer one is refused, even when every question is
-    ''' answered Yes, and the outer layer stays without it.
+    ''' answered Yes, and the outer layer stays without it. Moved to fit, it is taken over, and
+    ''' the outer layer's copy is later checked against that layer as it is then, grown to 6 m.
     ''' </summary>
     <Fact>
     Public Sub OpeningsLinedUpMustFitEachLayer()
@@ -145,10 +146,15 @@ Public Class InputTests
         AddHandler Application.Idle, answer
         Try
             Assert.False(layers.SetAussparungenDeckungsgleich())
+            Assert.Empty(layers(2).Aussparungen)
+            layers(0).Aussparungen(0).dX = 150
+            Assert.True(layers.SetAussparungenDeckungsgleich())
         Finally
             RemoveHandler Application.Idle, answer
         End Try
-        Assert.Empty(layers(2).Aussparungen)
+        layers(2).BauteilLaenge = 600
+        layers(2).Aussparungen(0).dX = 450
+        Assert.True(layers(2).Aussparungen(0).Validate())
     End Sub
 
 End Class

@@ -256,6 +256,7 @@ Public Class cWallList
                         If j = 1 Then Continue For
                         For i As Integer = 0 To List.Item(j).Aussparungen.Count - 1
                             Dim Oo As cOpening = CType(List.Item(j).Aussparungen.Item(i), cOpening)
+                            Oo.ParentElement = Me.Item(j)
                             Me.Item(j).Aussparungen.AddOpening(Oo)
                         Next
                     Next
